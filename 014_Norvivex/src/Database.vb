@@ -1,0 +1,97 @@
+Imports System.Data.SqlClient
+Imports System.Data.OleDb
+Public Interface database
+    Sub command(ByVal cmdSql As String)
+    Sub commandAccess(ByVal cmdSql As String)
+    Function filldatasetAccess(ByVal strsql As String, ByVal tablename As String) As DataSet
+    Function filldataset(ByVal strsql As String, ByVal tablename As String) As DataSet
+End Interface
+Public Class SqlDB
+    Implements database
+    ''' <summary>
+    ''' The same string opens both the SqlConnection and the OleDbConnection, so one instance serves
+    ''' one kind of database: either a SqlClient string or a Jet OLE DB string.
+    ''' </summary>
+    Dim strcnn As String
+    Dim cnn As SqlConnection
+    Dim cnnAccess As OleDbConnection
+    Public da As SqlDataAdapter
+    Public daAccess As New OleDbDataAdapter
+    ''' <summary>
+    ''' One DataSet lasts for the life of the instance and every fill returns it. Filling a table
+    ''' name already in it adds rows to that table.
+    ''' </summary>
+    Dim ds As New DataSet
+    Dim cmd As SqlCommand
+    Dim cmdAccess As OleDbCommand
+
+    Sub New(ByVal strconn As String)
+        strcnn = strconn
+    End Sub
+
+    ''' <summary>
+    ''' Each call opens its own connection and closes it after the statement runs.
+    ''' </summary>
+    Public Sub command(ByVal cmdSql As String) Implements database.command
+        cnn = New SqlConnection(strcnn)
+        cmd = New SqlCommand(cmdSql, cnn)
+        cnn.Open()
+        cmd.ExecuteNonQuery()
+        cnn.Close()
+    End Sub
+
+    Public Sub commandAccess(ByVal cmdSql As String) Implements database.commandAccess
+        cnnAccess = New OleDbConnection(strcnn)
+        cmdAccess = New OleDbCommand(cmdSql, cnnAccess)
+        cnnAccess.Open()
+        cmdAccess.ExecuteNonQuery()
+        cnnAccess.Close()
+    End Sub
+
+    Public Function filldatasetAccess(ByVal strsql As String, ByVal tablename As String) As DataSet Implements database.filldatasetAccess
+        cnnAccess = New OleDbConnection(strcnn)
+        daAccess = New OleDbDataAdapter(strsql, cnnAccess)
+        cnnAccess.Open()
+        daAccess.Fill(ds, tablename)
+        cnnAccess.Close()
+        Return ds
+    End Function
+
+    Public Function filldataset(ByVal strsql As String, ByVal tablename As String) As DataSet Implements database.filldataset
+        cnn = New SqlConnection(strcnn)
+        da = New SqlDataAdapter(strsql, cnn)
+        cnn.Open()
+        da.Fill(ds, tablename)
+        cnn.Close()
+        Return ds
+    End Function
+
+    Private Function count(ByVal strsql As String, ByVal tablename As String) As Boolean
+        cnn = New SqlConnection(strcnn)
+        da = New SqlDataAdapter(strsql, cnn)
+        cnn.Open()
+        da.Fill(ds, tablename)
+        cnn.Close()
+        ' The result is True only when the named table holds exactly one row.
+        If ds.Tables(tablename).Rows.Count <> 1 Then
+            count = False
+        ElseIf ds.Tables(tablename).Rows.Count = 1 Then
+            count = True
+        End If
+    End Function
+
+    ''' <summary>
+    ''' This is the default property, used as instance(sql, table). The setter ignores the assigned
+    ''' value and only runs the query.
+    ''' </summary>
+    Default Public Property counter(ByVal strsql As String, ByVal tablename As String) As Boolean
+        Get
+            Return count(strsql, tablename)
+        End Get
+
+        Set(ByVal av As Boolean)
+            count(strsql, tablename)
+        End Set
+    End Property
+
+End Class

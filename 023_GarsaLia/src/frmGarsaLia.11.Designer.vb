@@ -1,0 +1,51 @@
+Partial Class frmGarsaLia
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnRefreshVirtualsOfGreen As System.Windows.Forms.Button
+    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
+    Friend WithEvents TableLayoutPanel36 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel47 As System.Windows.Forms.Panel
+    Friend WithEvents UcDGVVirtualOfGold As TFUIIDEApp.ucDGV
+    Friend WithEvents Panel48 As System.Windows.Forms.Panel
+    Friend WithEvents btnVirtualOfGold As System.Windows.Forms.Button
+    Friend WithEvents btnRefreshVirtualOfGold As System.Windows.Forms.Button
+    Friend WithEvents HorizontalTableToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreateInTFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreateInSQLToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DataEntryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteFromTFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DeleteFromSQLToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DeleteDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chBoxMultiSelectModeForTree As System.Windows.Forms.CheckBox
+    Friend WithEvents btnExportSelectedDataOfTF As System.Windows.Forms.Button
+    Friend WithEvents btnExportSelectedTable As System.Windows.Forms.Button
+    Friend WithEvents btnImportSelectedTable As System.Windows.Forms.Button
+    Friend WithEvents btnImportAllFilesInDirectory As System.Windows.Forms.Button
+    Friend WithEvents lblLogTools As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CreateInTFCreateInSQLDataEntryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteFromTFDeleteFromSQLDeleteDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowTableToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckPropertyRelationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel37 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents UcDGVAllRedNodes As TFUIIDEApp.ucDGV
+    Friend WithEvents UcDGVAllBlueNodes As TFUIIDEApp.ucDGV
+    Friend WithEvents TableLayoutPanel38 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnGettAllBlueNodes As System.Windows.Forms.Button
+    Friend WithEvents btnGettAllRedNodes As System.Windows.Forms.Button
+    Friend WithEvents CheckSingleRelationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FolderBrowserDialogXmlDirectory As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents btnShowXml As System.Windows.Forms.Button
+    Friend WithEvents OpenFileDialogShowXml As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents CreateScriptToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SchemaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SchemaAndDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveFileDialogCreateScriptTable As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CreateScriptToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SchemaToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DataToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmGarsaLia
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DropAndSchemaAndDataToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowFormToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConvertDataToXmlToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NotActiveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActiveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReverseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NotActiveToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActiveToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReverseToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UIItemsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ValidDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ValidDataAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ValidPropertyRelationAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SecondRelationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GoldNodeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlueOrRedNodeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtBoxNewNode As System.Windows.Forms.TextBox
+    Friend WithEvents cmbBoxNewNode_ValidDataData As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbBoxNewNode_ValidDataId As System.Windows.Forms.ComboBox
+    Friend WithEvents ValidPropertyRelationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmbBoxGetPropertyId As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbBoxGetPropertyData As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnAdvancedSelectedNode As System.Windows.Forms.Button
+    Friend WithEvents pnlAdvancedselectedNode As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox18 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnChangeOrderByButtomNode As System.Windows.Forms.Button
+    Friend WithEvents btnChangeOrderByUpperrNode As System.Windows.Forms.Button
+    Friend WithEvents btnOrderingByColorAlphabet As System.Windows.Forms.Button
+    Friend WithEvents btnOrderingByColor As System.Windows.Forms.Button
+    Friend WithEvents btnOrderingRegardnessGrayNode As System.Windows.Forms.Button
+    Friend WithEvents btnOrderingCompatibleByValidDataAll As System.Windows.Forms.Button
+    Friend WithEvents btnOrderingByCompatibleByValidRelationAll As System.Windows.Forms.Button
+    Friend WithEvents btnOrderingByCompatibleBySecondRelationAll As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents pnlGetVirtualType As System.Windows.Forms.Panel
+    Friend WithEvents rbtnGetVirtualOriginOfThisNode As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtnGetVirtualThisNode As System.Windows.Forms.RadioButton
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents btnGetVirtualTypeNodeOK As System.Windows.Forms.Button
+    Friend WithEvents btnAdvancedOrderingTools As System.Windows.Forms.Button
+    Friend WithEvents pnlAdvancedOrderingTools As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CProgramDefineCodeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CProgramDefineImportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

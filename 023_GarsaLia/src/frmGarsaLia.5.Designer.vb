@@ -1,0 +1,56 @@
+Partial Class frmGarsaLia
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TreeView2 As System.Windows.Forms.TreeView
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ContextMenuStrip2 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ClearAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents ContextMenuStrip3 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ClearToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip4 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents GetPropertyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetVirtualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents treeNodes As System.Windows.Forms.TreeView
+    Friend WithEvents txtBoxDataOfProperty As System.Windows.Forms.RichTextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtBoxLimitedQuery As System.Windows.Forms.TextBox
+    Friend WithEvents btnAddVirtual As System.Windows.Forms.Button
+    Friend WithEvents btnAddProperty As System.Windows.Forms.Button
+    Friend WithEvents txtBoxGetVirtual As System.Windows.Forms.TextBox
+    Friend WithEvents btnGetVirtual As System.Windows.Forms.Button
+    Friend WithEvents btnAddNew_Child As System.Windows.Forms.Button
+    Friend WithEvents txtBoxGetProperty As System.Windows.Forms.TextBox
+    Friend WithEvents btnGetProperty As System.Windows.Forms.Button
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents NewNodeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AddToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DetailToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PropertyToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VirtualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FolderWithContentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FolderContentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents JustContentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PasteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RefreshToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents noActiveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PropertiesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ShowXMLToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MakeSetupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowHelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepairToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TelsaFrameWorkConstantToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents gBoxDetailOfPropertyRelationOf As System.Windows.Forms.GroupBox
+End Class

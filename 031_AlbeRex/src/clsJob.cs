@@ -1,0 +1,14 @@
+using MSILog;
+using BRIREVEL;
+
+
+namespace AlbeRex
+{
+    class clsJob
+    {
+        
+        public clsJob()
+        {
+        }
+    }
+}

@@ -1,0 +1,56 @@
+Partial Class frmEmploy
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnSearch As System.Windows.Forms.Button
+    Friend WithEvents SSTab As System.Windows.Forms.TabControl
+    Friend WithEvents Cooperation As System.Windows.Forms.TabPage
+    Friend WithEvents WorkHistory As System.Windows.Forms.TabPage
+    Friend WithEvents SchoolDoc As System.Windows.Forms.TabPage
+    Friend WithEvents PersonInfo As System.Windows.Forms.TabPage
+    Friend WithEvents grpPersonInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents txtChildNo As System.Windows.Forms.TextBox
+    Friend WithEvents mskBirthDate As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtId As System.Windows.Forms.TextBox
+    Friend WithEvents txtHomeTel As System.Windows.Forms.TextBox
+    Friend WithEvents txtMeliCd As System.Windows.Forms.TextBox
+    Friend WithEvents txtShNo As System.Windows.Forms.TextBox
+    Friend WithEvents txtDadName As System.Windows.Forms.TextBox
+    Friend WithEvents txtMobileTel As System.Windows.Forms.TextBox
+    Friend WithEvents txtHomeAddress As System.Windows.Forms.TextBox
+    Friend WithEvents txtLName As System.Windows.Forms.TextBox
+    Friend WithEvents txtFName As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents Knowledge As System.Windows.Forms.TabPage
+    Friend WithEvents cmbCity As System.Windows.Forms.ComboBox
+    Friend WithEvents rbFemail As System.Windows.Forms.RadioButton
+    Friend WithEvents rbMail As System.Windows.Forms.RadioButton
+    Friend WithEvents rbSingle As System.Windows.Forms.RadioButton
+    Friend WithEvents rbMarried As System.Windows.Forms.RadioButton
+    Friend WithEvents txtEmergencyTel As System.Windows.Forms.TextBox
+    Friend WithEvents txtE_Mail As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents cmbSoldierState As System.Windows.Forms.ComboBox
+    Friend WithEvents grpCooperation As System.Windows.Forms.GroupBox
+    Friend WithEvents txtSalaryPrice As System.Windows.Forms.TextBox
+    Friend WithEvents picCooperation As System.Windows.Forms.PictureBox
+    Friend WithEvents grpKnowledge As System.Windows.Forms.GroupBox
+    Friend WithEvents Opinion As System.Windows.Forms.TabPage
+    Friend WithEvents grpOpinion As System.Windows.Forms.GroupBox
+    Friend WithEvents picOpinion As System.Windows.Forms.PictureBox
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents rbEmploy2 As System.Windows.Forms.RadioButton
+    Friend WithEvents rbEmploy1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents rbEmploy3 As System.Windows.Forms.RadioButton
+    Friend WithEvents rbEmploy4 As System.Windows.Forms.RadioButton
+    Friend WithEvents grpWorkHistory As System.Windows.Forms.GroupBox
+    Friend WithEvents chk2 As System.Windows.Forms.CheckBox
+    Friend WithEvents chk1 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtPNote As System.Windows.Forms.TextBox
+    Friend WithEvents chk3 As System.Windows.Forms.CheckBox
+    Friend WithEvents rbHYes As System.Windows.Forms.RadioButton
+    Friend WithEvents rbHNo As System.Windows.Forms.RadioButton
+End Class

@@ -1,0 +1,46 @@
+Imports DraleDor
+Imports System.Data.SqlClient
+
+Imports TFCustomerAcceptance.TFCustomerAcceptance
+Imports TFLicenceGeneralTools
+Public Class frmChangPassword
+
+    Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles btnOk.Click
+        If (txtBoxConfirm.Text = txtBoxPass.Text) Then
+            SetNewPassword(txtBoxPass.Text)
+            Me.Close()
+        Else
+            MsgBox("رمز عبور وارد شده همخوانی ندارد")
+        End If
+    End Sub
+
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs)
+        Me.Close()
+    End Sub
+
+    Private Function SetNewPassword(ByVal strNewPass As String) As Boolean
+        Try
+            Dim strNewPassHash As String = HashPassword(strNewPass)
+
+            Dim cmd As New SqlCommand
+            cmd.Connection = New SqlConnection(g_strConnectionString)
+            cmd.Connection.Open()
+            cmd.CommandText = "UPDATE [dbo].[User]             SET Password = @Pass WHERE Nickname = 'ADMIN'"
+            cmd.Parameters.AddWithValue("@Pass", strNewPassHash)
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "UPDATE [dbo].[tblIMS_Personnel] SET    chPas = @Pass WHERE chUserName = 'ADMIN'"
+            cmd.ExecuteNonQuery()
+            g_strPassword = strNewPass
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+
+    End Function
+
+    Private Function HashPassword(ByVal strPass As String) As String
+        Dim strTemp As String = ""
+        strTemp = clsHSA.ComputeHash(strPass, "SHA256", Nothing)
+        Return (strTemp)
+    End Function
+End Class

@@ -1,0 +1,42 @@
+using System;
+
+namespace Network
+{
+    /// <summary>
+    /// CTransportHeader 클래스.
+    /// </summary>
+    public class CTransportHeader
+    {
+        /// <summary>
+        /// 헤더를 버퍼에 추가합니다.
+        /// </summary>
+        /// <param name="buf">헤더를 추가할 버퍼</param>
+        /// <param name="bufsize">버퍼사이즈</param>
+        /// <param name="Sender">보낸사람</param>
+        /// <param name="Receiver">받는사람</param>
+        /// <returns>추가된 버퍼를 가르키는 포인터</returns>
+        public static byte[] AddHeader(byte[] buf, int bufsize, string Sender, string Receiver)
+        {
+            // The header is two 20-byte fields, sender then receiver, so the payload always starts
+            // at offset 40.
+            byte[] headerbuffer = new byte[40]; // 20바이트 + 20바이트로 CN(Client Name) 을 담을 버퍼
+            byte[] result = new byte[bufsize + 40];
+
+            // Padding to 20 characters lets GetBytes below always read exactly 20 characters. For
+            // example, "AB" becomes "AB" plus 18 spaces, and only the first 20 characters of a
+            // longer name are used.
+            Sender = Sender.PadRight(20, ' ');
+            Receiver = Receiver.PadRight(20, ' ');
+
+            var convertBytes = System.Text.Encoding.UTF8.GetBytes(Sender, 0, 20, headerbuffer, 0);
+            convertBytes = System.Text.Encoding.UTF8.GetBytes(Receiver, 0, 20, headerbuffer, 20);
+
+            Array.Copy(headerbuffer, 0, result, 0, 40);
+            // Only the first bufsize bytes of buf are copied, so the result is always bufsize + 40
+            // bytes long.
+            Array.Copy(buf, 0, result, 40, bufsize);
+
+            return result;
+        }
+    }
+}

@@ -1,0 +1,23 @@
+Imports System.Windows.Forms
+
+Public Class Form1
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+
+
+        Dim sVar As String
+        Dim sSplitVar() As String
+        sVar = "<encrypted-password>"
+
+
+        sSplitVar = Split("513|data source=SQLServer;uid=sa;pwd=<password>;Database='ElriRix'|USER01|SQLServer|Password|Version 1.0.0.0|BravoVio", "|")
+
+        sSplitVar(4) = sVar
+
+        ' No password or permission check runs here. "513" is converted to the integer user id,
+        ' and Show opens the window without blocking.
+        Dim frmOptions As New frmOptions(sSplitVar(1), sSplitVar(0), "~bFullAccess|3")
+        frmOptions.Show()
+
+    End Sub
+End Class

@@ -1,0 +1,10 @@
+namespace Generals.Models
+{
+    /// <summary>
+    /// Internal and currently without members.
+    /// </summary>
+    class FileOptionModel
+    {
+
+    }
+}

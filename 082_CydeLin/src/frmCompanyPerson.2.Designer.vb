@@ -1,0 +1,59 @@
+Partial Class frmCompanyPerson
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnR As System.Windows.Forms.Button
+    Friend WithEvents lblPersonnel As System.Windows.Forms.Label
+    Friend WithEvents lblQ As System.Windows.Forms.Label
+    Friend WithEvents lblTime As System.Windows.Forms.Label
+    Friend WithEvents rbFirst As System.Windows.Forms.RadioButton
+    Friend WithEvents rbEveryWhere As System.Windows.Forms.RadioButton
+    Friend WithEvents rbLast As System.Windows.Forms.RadioButton
+    Friend WithEvents lblRecNo As System.Windows.Forms.Label
+    Friend WithEvents lblCity As System.Windows.Forms.Label
+    Friend WithEvents btnQurantine As System.Windows.Forms.Button
+    Friend WithEvents btnWork As System.Windows.Forms.Button
+    Friend WithEvents dgNo As System.Windows.Forms.DataGridView
+    Friend WithEvents chkP As System.Windows.Forms.CheckBox
+    Friend WithEvents chkC As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAdvanceSearch As System.Windows.Forms.CheckBox
+    Friend WithEvents txtAdvanceSearch As System.Windows.Forms.TextBox
+    Friend WithEvents lblAdvanceSearch As System.Windows.Forms.Label
+    Friend WithEvents tv As System.Windows.Forms.TreeView
+    Friend WithEvents cmbTBase As System.Windows.Forms.ComboBox
+    Friend WithEvents chkAllGroup As System.Windows.Forms.CheckBox
+    Friend WithEvents btnCallInfo As System.Windows.Forms.Button
+    Friend WithEvents bwOffLineCallInfo As System.ComponentModel.BackgroundWorker
+    Friend WithEvents btnListen As System.Windows.Forms.Button
+    Friend WithEvents dgWork As System.Windows.Forms.DataGridView
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents bwRefresh As System.ComponentModel.BackgroundWorker
+    Friend WithEvents grpWorkWait As System.Windows.Forms.GroupBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents grpColor As System.Windows.Forms.GroupBox
+    Friend WithEvents btnAdd As System.Windows.Forms.Button
+    Friend WithEvents btnSub As System.Windows.Forms.Button
+    Friend WithEvents cmbState As System.Windows.Forms.ComboBox
+    Friend WithEvents txtCustNo As System.Windows.Forms.TextBox
+    Friend WithEvents lblCustNo As System.Windows.Forms.Label
+    Friend WithEvents cmbCustLevel As System.Windows.Forms.ComboBox
+    Friend WithEvents lblCustLevel As System.Windows.Forms.Label
+    Friend WithEvents btnCustLevel As System.Windows.Forms.Button
+    Friend WithEvents cmbCustLevelCd As System.Windows.Forms.ComboBox
+    Friend WithEvents lblWeb_Page As System.Windows.Forms.Label
+    Friend WithEvents lblE_Mail As System.Windows.Forms.Label
+    Friend WithEvents lblFax As System.Windows.Forms.Label
+    Friend WithEvents lblAddress As System.Windows.Forms.Label
+    Friend WithEvents lblNote As System.Windows.Forms.Label
+    Friend WithEvents lblPostalCode As System.Windows.Forms.Label
+    Friend WithEvents grpEmploy As System.Windows.Forms.GroupBox
+    Friend WithEvents nEmployId As System.Windows.Forms.NumericUpDown
+    Friend WithEvents btnEmploy As System.Windows.Forms.Button
+    Friend WithEvents btnListenVoice As System.Windows.Forms.Button
+    Friend WithEvents btnClearPath As System.Windows.Forms.Button
+    Friend WithEvents lblA As System.Windows.Forms.Label
+    Friend WithEvents btnCartablVoice As System.Windows.Forms.Button
+    Friend WithEvents lblATemp As System.Windows.Forms.Label
+    Friend WithEvents cmbC As System.Windows.Forms.ComboBox
+
+End Class

@@ -1,0 +1,67 @@
+Partial Class frmGroupComponentProduct
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtCount As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents btnAddComponent As System.Windows.Forms.Button
+    Friend WithEvents lvComponent As System.Windows.Forms.ListView
+    Friend WithEvents iCId As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colComponentName As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colCount As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colType As System.Windows.Forms.ColumnHeader
+    Friend WithEvents txtCCount As System.Windows.Forms.TextBox
+    Friend WithEvents lblProductName As System.Windows.Forms.Label
+    Friend WithEvents iImage As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colIndex As System.Windows.Forms.ColumnHeader
+    Friend WithEvents btnReturn As System.Windows.Forms.Button
+    Friend WithEvents btnPDelete As System.Windows.Forms.Button
+    Friend WithEvents btnPAdd As System.Windows.Forms.Button
+    Friend WithEvents btnPUpdate As System.Windows.Forms.Button
+    Friend WithEvents btnRe2 As System.Windows.Forms.Button
+    Friend WithEvents cmbGroup As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbGroupCd As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents chkMatchCase As System.Windows.Forms.CheckBox
+    Friend WithEvents chkComplate As System.Windows.Forms.CheckBox
+    Friend WithEvents ParentId As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Type As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Image As System.Windows.Forms.ColumnHeader
+    Friend WithEvents grp1 As System.Windows.Forms.GroupBox
+    Friend WithEvents imlStateImages As System.Windows.Forms.ImageList
+    Friend WithEvents rbService As System.Windows.Forms.RadioButton
+    Friend WithEvents Pic2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Pic3 As System.Windows.Forms.PictureBox
+    Friend WithEvents Pic1 As System.Windows.Forms.PictureBox
+    Friend WithEvents grpWeb As System.Windows.Forms.GroupBox
+    Friend WithEvents P1 As System.Windows.Forms.PictureBox
+    Friend WithEvents P2 As System.Windows.Forms.PictureBox
+    Friend WithEvents dgW2 As System.Windows.Forms.DataGridView
+    Friend WithEvents dgW1 As System.Windows.Forms.DataGridView
+    Friend WithEvents btnSaveP1 As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteP1 As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteP2 As System.Windows.Forms.Button
+    Friend WithEvents btnSaveP2 As System.Windows.Forms.Button
+    Friend WithEvents grpImage As System.Windows.Forms.GroupBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents PicSmall As System.Windows.Forms.PictureBox
+    Friend WithEvents PicBig As System.Windows.Forms.PictureBox
+    Friend WithEvents c1iId As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents chNote As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents c2iId As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents chNote1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents chNote2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents btnChangePlace As System.Windows.Forms.Button
+    Friend WithEvents grpChangePlace As System.Windows.Forms.GroupBox
+    Friend WithEvents lblN1 As System.Windows.Forms.Label
+    Friend WithEvents lblParentId1 As System.Windows.Forms.Label
+    Friend WithEvents btnChange As System.Windows.Forms.Button
+    Friend WithEvents lblN2 As System.Windows.Forms.Label
+    Friend WithEvents lblParentId2 As System.Windows.Forms.Label
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents lblId2 As System.Windows.Forms.Label
+    Friend WithEvents lblId1 As System.Windows.Forms.Label
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+
+End Class

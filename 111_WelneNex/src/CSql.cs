@@ -1,0 +1,14 @@
+using System.Data.SqlClient;
+
+namespace WelneNex
+{
+    /// <summary>
+    /// Holds no state or behaviour.
+    /// </summary>
+    public class CSql
+    {
+        public CSql()
+        {
+        }
+    }
+}

@@ -1,0 +1,19 @@
+using System.IO;
+using System.Reflection;
+
+namespace WelneNex.Services
+{
+    /// <summary>
+    /// Finds the directory of the running assembly. CodeBase is a URI, so its path comes escaped.
+    /// </summary>
+    public static class LocationService
+    {
+        public static string GetAssemblyPath()
+        {
+            var info = Path.GetDirectoryName(new System.Uri(Assembly.GetExecutingAssembly().CodeBase).AbsolutePath);
+            if (info == null) return string.Empty;
+            // Only %20 is turned back into a space. Other escaped characters stay encoded.
+            return info.Replace("%20", " ");
+        }
+    }
+}

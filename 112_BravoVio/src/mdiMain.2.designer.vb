@@ -1,0 +1,54 @@
+Partial Class mdiMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnCartabl As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolWork As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolCompanyPerson As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolRepQuarantine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents toolError As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolProject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolProvince As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolProvinceCity As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnInternalTel As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnNoteBook As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolNoteBook As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolUser As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolDBManage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolMeeting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolRepMeeting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnA As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolSendMsg As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolSoundMsg As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents انبارToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolPersonnelStrap As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolInternalTel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolDebug As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents toolPersonnelState As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolProduct As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolEmploymentRep As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolBylawView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolDocType As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolCompanyBuilding As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolRepVersion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolOpacity As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents toolRepFinance As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolRepFinanceContrast As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolCustLevel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolFilePath As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents گزارشمکالToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolCartabl As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolCalendar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStore As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStoreDoc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStoreSellFactore As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStoreAcount As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStoreProduct As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolNorvivexWebSiteUpload As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblUId As System.Windows.Forms.Label
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolRepFinance1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolRepFinance2 As System.Windows.Forms.ToolStripMenuItem
+End Class
