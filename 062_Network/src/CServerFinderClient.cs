@@ -39,7 +39,8 @@ namespace Network
                 // earlier send does not make later receives fail with a connection reset.
                 var SIO_UDP_CONNRESET = IOC_IN | IOC_VENDOR | 12;
 
-                _senderUdpClient.Client.IOControl((int)SIO_UDP_CONNRESET, new[] { Convert.ToByte(false) }, null);
+                if (Environment.OSVersion.Platform == PlatformID.Win32NT)
+                    _senderUdpClient.Client.IOControl((int)SIO_UDP_CONNRESET, new[] { Convert.ToByte(false) }, null);
                 IsStarted = true;
 
                 return true;

@@ -33,7 +33,8 @@ namespace Network
                 // next receive fail with a connection reset.
                 var SIO_UDP_CONNRESET = IOC_IN | IOC_VENDOR | 12;
 
-                _receiverUdpClient.Client.IOControl((int)SIO_UDP_CONNRESET, new[] { Convert.ToByte(false) }, null);
+                if (Environment.OSVersion.Platform == PlatformID.Win32NT)
+                    _receiverUdpClient.Client.IOControl((int)SIO_UDP_CONNRESET, new[] { Convert.ToByte(false) }, null);
                 IsStarted = true;
                 return true;
             }

@@ -4,7 +4,7 @@ namespace Generals
 {
     public class CNetwork
     {
-        public static bool GetIpAddressByDns(string hostName, out IPAddress[] addresslist) {
+        public static bool GetIpAddressByDns(string hostName, ref IPAddress[] addresslist) {
             addresslist = null;
             try {
                 addresslist = Dns.GetHostAddresses(hostName);

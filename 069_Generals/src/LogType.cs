@@ -9,7 +9,18 @@ namespace Generals
             TXT_LOGTYPE_INFO,
             TXT_LOGTYPE_INFODETAIL,
             TXT_LOGTYPE_INFODETAIL2,
-            TXT_LOGTYPE_INFODETAIL3
+            TXT_LOGTYPE_INFODETAIL3,
+            TXT_LOGTYPE_WARNING,
+            Error = TXT_LOGTYPE_ERROR,
+            Exception = TXT_LOGTYPE_EXCEPTION,
+            Information = TXT_LOGTYPE_INFO,
+            Info = TXT_LOGTYPE_INFO,
+            Initializing = TXT_LOGTYPE_INFO,
+            Verbose = TXT_LOGTYPE_INFODETAIL,
+            Warning = TXT_LOGTYPE_WARNING,
+            LOG_ERROR = TXT_LOGTYPE_ERROR,
+            LOG_INFO = TXT_LOGTYPE_INFO,
+            LOG_WARNING = TXT_LOGTYPE_WARNING
         }
 
 		public static string GetTxtLogTypeName(LogType LogType)
@@ -34,6 +45,9 @@ namespace Generals
                     break;
                 case LogType.TXT_LOGTYPE_INFODETAIL3:
                     result = "DETAIL3";
+                    break;
+                case LogType.TXT_LOGTYPE_WARNING:
+                    result = "WARNING";
                     break;
             }
 
@@ -62,6 +76,9 @@ namespace Generals
                     break;
                 case "DETAIL3":
                     result = LogType.TXT_LOGTYPE_INFODETAIL3;
+                    break;
+                case "WARNING":
+                    result = LogType.TXT_LOGTYPE_WARNING;
                     break;
             }
 

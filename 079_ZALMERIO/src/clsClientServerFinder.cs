@@ -16,7 +16,7 @@ namespace ZALMERIO
         public delegate void delFindServerNameAndArgument(string strServerName, string strArgument);
         public event delFindServerNameAndArgument m_eventFindServerNameAndArgument;
 
-        public enum eMode { ClientReceiveAlways = 0, ServerSendOnClientRequest };
+        public enum eMode { ClientReceiveAlways = 0, ServerSendOnClientRequest, eBothSenderListener };
         private eMode m_Mode = eMode.ClientReceiveAlways;
 
         /// <summary>
@@ -36,14 +36,14 @@ namespace ZALMERIO
                 //Receive 모드면 계속 수신만 함
                 //Send 안해도 됨
             }
-            else if (mode == eMode.ServerSendOnClientRequest)
+            else if (mode == eMode.ServerSendOnClientRequest || mode == eMode.eBothSenderListener)
             {
-                // Only this mode can send, so SendServerNameRequest throws NullReferenceException
+                // Only these modes can send, so SendServerNameRequest throws NullReferenceException
                 // on m_udpSender in ClientReceiveAlways mode.
                 m_udpSender = new clsUDPSender(iSenederPort);//서버로 신호를 보낸다.                
             }
 
-            // Both modes listen; the receiver binds iReceiverPort immediately, so two finders on
+            // All modes listen; the receiver binds iReceiverPort immediately, so two finders on
             // one machine and port will fail here.
             m_udpReceiver = new clsUDPReceiver(iReceiverPort);//서버로부터 신호를 받는다.
             m_udpReceiver.m_eventReceived += M_udpReceiver_m_eventReceived;
