@@ -73,6 +73,11 @@ namespace MSILog
             eEqual,
             ePass,
         }
+        /// <summary>Levels and groups other parts pass to Add*Log; the level is the iLevel.</summary>
+        public enum eLogLevel { low = 1, medium }
+        public enum eLogGroups { Parser }
+        public enum MessageTypes { TRACE = 1 }
+        public enum MessageDestination { FILE_CONSOLE }
         private enumCharOfLogState m_enumCharState = enumCharOfLogState.eNormal;
         private bool m_bDaily = false;
         private int m_iLevelLog = 1;
@@ -107,7 +112,7 @@ namespace MSILog
         /// <param name="strProjectName">Project name, used as the log sub-directory</param>
         /// <param name="bByTcp">Whether logs are also sent by TCP</param>
         /// <param name="iTcpPort">TCP Port</param>
-        public clsLog(string strProjectName, bool bByTcp, int iTcpPort)
+        public clsLog(string strProjectName, bool bByTcp, int iTcpPort = 0)
         {
             try
             {
@@ -202,6 +207,7 @@ namespace MSILog
                 m_bHeader = bHeader;
                 m_enumCharState = enumCharOfLogState.eNormal;
                 m_bByTcp = bByTcp;
+                m_iTcpPort = iTcpPort;
                 m_strFileName = strFileName;
                 m_strDirectory = strDirectory;
                 // Both "txt" and ".txt" give ".txt".
@@ -387,25 +393,7 @@ namespace MSILog
                             CreateFile();
                         }
                     }
-                    // Read Buffer and combine to String
-                    string strLog = "";
-                    // Only the count seen now is taken, so entries queued during the drain wait
-                    // for the next pass.
-                    int iLogCount = m_arrLog.Count;
-                    clsLogStruct log;
-                    for (int i = 0; i < iLogCount; ++i)
-                    {
-                        m_arrLog.TryDequeue(out log);
-                        if (log != null)
-                        {
-                            strLog += log.m_strDate + " > " +
-                                      log.m_strType + " > " +
-                                      log.m_strLog + " > " +
-                                      log.m_strSender + Environment.NewLine;
-                        }
-                    }
-                    // Write to file
-                    WriteToFile(strLog);
+                    WriteBuffer();
                     // Loop
                     for (int i = 0; (i < 30) && m_bContinu; ++i)
                     {
@@ -417,6 +405,29 @@ namespace MSILog
                     // Ignored
                 }
             }
+        }
+        // ================================================================================================================
+        private void WriteBuffer()
+        {
+            // Read Buffer and combine to String
+            string strLog = "";
+            // Only the count seen now is taken, so entries queued during the drain wait
+            // for the next pass.
+            int iLogCount = m_arrLog.Count;
+            clsLogStruct log;
+            for (int i = 0; i < iLogCount; ++i)
+            {
+                m_arrLog.TryDequeue(out log);
+                if (log != null)
+                {
+                    strLog += log.m_strDate + " > " +
+                              log.m_strType + " > " +
+                              log.m_strLog + " > " +
+                              log.m_strSender + Environment.NewLine;
+                }
+            }
+            // Write to file
+            WriteToFile(strLog);
         }
         // ================================================================================================================
         private string ConvertPasswordToStartIfHasPassword(string strLog)
@@ -717,7 +728,7 @@ namespace MSILog
         /// <param name="strLog">Log</param>
         /// <param name="iLevel">Log Level that large than 0.</param>
         /// <param name="iFrame">Frame of stack, which is used to analysis sender name.</param>
-        public void AddReportLog(string strLog, int iLevel, int iFrame = 3)
+        public void AddReportLog(string strLog, int iLevel = 1, int iFrame = 3)
         {
             // Only Info entries get a trailing period added to the message.
             AddLog("Info", strLog + ".", iLevel, iFrame);
@@ -729,7 +740,7 @@ namespace MSILog
         /// <param name="strLog">Log</param>
         /// <param name="iLevel">Log Level that large than 0.</param>
         /// <param name="iFrame">Frame of stack, which is used to analysis sender name.</param>
-        public void AddSuccessfullyLog(string strLog, int iLevel, int iFrame = 3)
+        public void AddSuccessfullyLog(string strLog, int iLevel = 1, int iFrame = 3)
         {
             AddLog("Success", strLog, iLevel, iFrame);
         }
@@ -740,7 +751,7 @@ namespace MSILog
         /// <param name="strLog">Log</param>
         /// <param name="iLevel">Log Level that large than 0.</param>
         /// <param name="iFrame">Frame of stack, which is used to analysis sender name.</param>
-        public void AddErrorLog(string strLog, int iLevel, int iFrame = 3)
+        public void AddErrorLog(string strLog, int iLevel = 1, int iFrame = 3)
         {
             AddLog("Error", strLog, iLevel, iFrame);
         }
@@ -751,9 +762,26 @@ namespace MSILog
         /// <param name="strLog">Log</param>
         /// <param name="iLevel">Log Level that large than 0.</param>
         /// <param name="iFrame">Frame of stack, which is used to analysis sender name.</param>
-        public void AddExceptionLog(string strLog, int iLevel, int iFrame = 3)
+        public void AddExceptionLog(string strLog, int iLevel = 1, int iFrame = 3)
         {
             AddLog("Exception", strLog, iLevel, iFrame);
+        }
+        // ================================================================================================================
+        /// <summary>
+        /// Add Report Log with a level given as an enum (eLogLevel, CCommon.eReportServerity, MessageTypes);
+        /// the group or destination is not used.
+        /// </summary>
+        public void AddReportLog(string strLog, IConvertible level, IConvertible group)
+        {
+            AddReportLog(strLog, level.ToInt32(null), 4);
+        }
+        // ================================================================================================================
+        /// <summary>
+        /// Add Exception Log with a level given as an enum; the group is not used.
+        /// </summary>
+        public void AddExceptionLog(string strLog, IConvertible level, IConvertible group)
+        {
+            AddExceptionLog(strLog, level.ToInt32(null), 4);
         }
         // ================================================================================================================
         /// <summary>
@@ -767,17 +795,19 @@ namespace MSILog
                 WriteToBuffer(new clsLogStruct("", "", "", "*************************"));
                 WriteToBuffer(new clsLogStruct("", "", "", "*         Stop          *"));
                 WriteToBuffer(new clsLogStruct("", "", "", "*************************"));
-                // 關閉檔案
-                m_streamWriter.Close();
-                m_bFileIsCreated = false;
                 // 終止迴圈
                 m_bContinu = false;
                 // m_bContinu is cleared first so the loop would end by itself; the thread is then
-                // aborted instead of waiting out its sleep.
+                // aborted instead of waiting out its sleep, and what is still queued is written here.
                 if (m_thLog != null)
                 {
                     m_thLog.Abort();
+                    m_thLog.Join();
                 }
+                WriteBuffer();
+                // 關閉檔案
+                m_streamWriter.Close();
+                m_bFileIsCreated = false;
                 // 終止TCP
                 if (m_bByTcp)
                 {

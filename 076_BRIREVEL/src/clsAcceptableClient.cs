@@ -28,7 +28,10 @@ namespace BRIREVEL
         public event ClientDisconnectHandler m_eventClientDisconnect;
         private Thread m_thReceived;
 
-        public enum eClientState {  eGetPass,  eOk };
+        public enum eClientState {  eGetPass,  eOk,
+            // Names other parts give the state of a client that has given the password.
+            eAuthentication = eOk, Authentication = eOk, Authenticated = eOk, eState_Authenticated = eOk, Approved = eOk,
+            eLogin = eOk, Login = eOk, eConnect = eOk, eConnected = eOk, e_Connected = eOk, eCommandMode = eOk, ClientReady = eOk, Ready = eOk };
 
         public clsAcceptableClient(TcpClient c, int iId,string strPassword )
         {

@@ -120,6 +120,7 @@ namespace BRIREVEL
                     Disconnect();
                     m_TCPClient = new TcpClient();
                     InitTcpClient(m_strServer, m_iPort);
+                    m_TimerCheckConnection.Start();
                 }
                 catch (Exception)
                 {
@@ -434,6 +435,7 @@ namespace BRIREVEL
             try
             {
                 m_bContiue = false;
+                if (m_TimerCheckConnection != null) m_TimerCheckConnection.Stop();
                 this.m_TCPClient.Close();
                 if (this.m_eventLog != null)
                 {
