@@ -160,6 +160,16 @@ namespace ZendeZa
             return clsStringCipher.Decrypt(strPassword, "CIPHER_KEY_PLACEHOLDER");
         }
 
+        public string GetNorvivexUserName()
+        {
+            return GetTelsaUserName();
+        }
+
+        public string GetNorvivexPassword()
+        {
+            return GetTelsaPassword();
+        }
+
         public string GetLastConnectionString()
         {
             return clsStringCipher.Decrypt(GetValue(m_cConnectionString)[0], "CIPHER_KEY_PLACEHOLDER");
@@ -223,6 +233,16 @@ namespace ZendeZa
         public bool SetTelsaPassword(string strValue, ref string strLog)
         {
             return SetValue(m_cTelsaPassword, clsStringCipher.Encrypt(strValue, "CIPHER_KEY_PLACEHOLDER"), ref strLog);
+        }
+
+        public bool SetNorvivexUserName(string strValue, ref string strLog)
+        {
+            return SetTelsaUserName(strValue, ref strLog);
+        }
+
+        public bool SetNorvivexPassword(string strValue, ref string strLog)
+        {
+            return SetTelsaPassword(strValue, ref strLog);
         }
 
         public bool SetLastConnectionString(string strValue, ref string strLog)

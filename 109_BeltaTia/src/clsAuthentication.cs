@@ -3,7 +3,7 @@ using System.Runtime.InteropServices;
 
 namespace BeltaTia
 {
-    class clsAutentiion
+    public class clsAutentiion
     {
         public class clsAuthentication
         {
@@ -15,7 +15,7 @@ namespace BeltaTia
                 string UncServerName,
                 string UseName,
                 uint ForceCond);
-            public static bool IsAuthenticated(string strDomainName, string strUserName, string strPassword)
+            public static bool IsAuthenticated(string strDomainName, string strUserName, string strPassword, bool bIPTest = true, bool bShowError = false)
             {
                 try
                 {

@@ -5,9 +5,9 @@ using System.Text;
 
 namespace BeltaTia
 {
-    static class clsStringCipher
+    public class clsStringCipher
     {
-        static readonly byte[] initVectorBytes = Encoding.ASCII.GetBytes("tu89geji340t89u2");
+        protected static readonly byte[] initVectorBytes = Encoding.ASCII.GetBytes("tu89geji340t89u2");
         private const int keysize = 256;
 
         public static string Encrypt(string plainText, string passPhrase)
