@@ -19,7 +19,14 @@ namespace ZennoLin
         eGrayBlue = 7,
         eGrayRed = 8,
         eGrayGreen = 9,
-        eGrayGold = 10
+        eGrayGold = 10,
+        // Names the callers use for the same colours.
+        Black = eBlack, Blue = eBlue, Red = eRed, Green = eGreen, Gold = eGold, Yellow = eGold,
+        DisableBlack = eGrayBlack, DisableBlue = eGrayBlue, DisableRed = eGrayRed, DisableGreen = eGrayGreen, DisableYellow = eGrayGold,
+        clrBlack = eBlack, clrBlue = eBlue, clrRed = eRed, clrGreen = eGreen,
+        TelsaFrameWorkBlue = eBlue, TelsaFrameWorkRed = eRed, TelsaFrameWorkGreen = eGreen, TelsaFrameWorkYellow = eGold,
+        clrBlack_extraDetail = 11, clrBlack_virtual, clrBlack_extraDetail_virtual, clrGreen_virtual, clrGreen_extraDetail_virtual, clrRed_virtual,
+        TelsaFrameWorkGreyed, MSINewsTelsaFrameWorkBlue, MSINewsTelsaFrameWorkRed, MSINewsTelsaFrameWorkGreen, MSINewsTelsaFrameWorkYellow, MSINewsTelsaFrameWorkGreyed
     }
 
     /// <summary>
@@ -45,6 +52,26 @@ namespace ZennoLin
         RELATION_OF_AS_MASTER = 14,
         RELATION_OF_AS_DETAIL = 15,
         MASTER_OF_PROPERTYRELATION_OF = 16,
-        DETAIL_OF_PROPERTYRELATION_OF = 17
+        DETAIL_OF_PROPERTYRELATION_OF = 17,
+        // Names the callers use for the same commands.
+        eMain = MAIN_OF, eVirtual = VIRTUAL_OF, eVirtualGreen = VIRTUAL_OF_GREEN, eVirtualGold = VIRTUAL_OF_GOLD,
+        eMains = MAINS_OF, eVirtuals = VIRTUALS_OF, eVirtualsGreen = VIRTUALS_OF_GREEN, eVirtualsGold = VIRTUALS_OF_GOLD,
+        eDetail = DETAIL_OF, eMaster = MASTER_OF, eProperty = PROPERTY_OF, eWithProperty = WITH_PROPERTY, WithPrperty = WITH_PROPERTY,
+        eInRelationAsManster = IN_RELATION_AS_MASTER, InRelationAsMaster = IN_RELATION_AS_MASTER,
+        eInRelationAsDetail = IN_RELATION_AS_DETAIL, InRelationAsDetail = IN_RELATION_AS_DETAIL,
+        eRelationAsMaster = RELATION_OF_AS_MASTER, eRelationAsDetail = RELATION_OF_AS_DETAIL,
+        eMasterOfRelation = MASTER_OF_PROPERTYRELATION_OF, eDetailOfRelation = DETAIL_OF_PROPERTYRELATION_OF, DetailOfRelation = DETAIL_OF_PROPERTYRELATION_OF,
+        tcGetChildRows = DETAIL_OF_PROPERTYRELATION_OF, ColumnTableId = DETAIL_OF_PROPERTYRELATION_OF, eXMLLanguageGeneratorFunc = DETAIL_OF_PROPERTYRELATION_OF,
+        eData_Child_Data_GetSPO_GuidOfData = DETAIL_OF_PROPERTYRELATION_OF, IsTableColumnId = MASTER_OF_PROPERTYRELATION_OF, eRelatedRevFunc = MASTER_OF_PROPERTYRELATION_OF,
+        IdColumnIsPk = WITH_PROPERTY, eRelatedFunc = PROPERTY_OF,
+        // Commands of other callers that this engine does not answer (MainFunc gives them an empty list).
+        GetRow = 18, GET_ROW, GetListOfChilds, GetListOfParents, GetListOfParentsRelation, GetListOfTable, GetListOfTableRelation,
+        GetParent_ByGuid, GetPropertyAfterTag, GetSingleValue, GetHasRight, GetIdsFromCache, GetTablesRowsIdsFromTablesRows,
+        CALL_STORE_PROCEDURE, COMMAND_CELL_IN_RELATION_EQUAL_DETAIL, COMMAND_CELL_IN_RELATION_EQUAL_MASTER, COMMAND_DATA_AS_RELATION_ROWS,
+        COMMAND_DATA_AS_VALID, COMMAND_DATA_SHOW_WITH_PROPERTY, InsertInternal_MainOfNode,
+        InternalPointing, PropertyOfNode, TelsaWork_IsInRelation, TelsaWork_RelatedChild, TelsaWork_RelatedProperty, TelsaWork_RelatedType,
+        ValidData, eClassInfoFunc, eData_CallItself_GetHistoryPaint, eData_Parent_GetSPO_GuidOfDators,
+        eData_Parent_GetSPO_GuidOfLinkers, eExecuteID, eGetParentRowWithoutLinkInfo, eGetTableAllRowsByParentRow_Active_OrderBySortDesc_WithoutLinkInfo,
+        eSelectChildren, eSelectRecord
     }
 }

@@ -17,7 +17,8 @@ namespace RalneTra
         eNone       = 0,
         eTel        = 1,
         eFax        = 2,
-        eMob        = 3
+        eMob        = 3,
+        None = eNone, Tel = eTel, Fax = eFax, Mob = eMob
     }
 
     internal class clsSQL

@@ -10,7 +10,7 @@ namespace BRADATEC
         /// Runs a non-query on the given database; returns false and sets the log to the exception
         /// message on any failure, including a failed open.
         /// </summary>
-        public static bool ExecuteCommand(string strConnectionString, string strCommand, ref string strExceptionLog, string strDatabaseNameConnection)
+        public static bool ExecuteCommand(string strConnectionString, string strCommand, ref string strExceptionLog, string strDatabaseNameConnection = "")
         {
             try
             {
@@ -46,7 +46,7 @@ namespace BRADATEC
         /// Appends query results to the caller's DataSet; the adapter opens and closes the
         /// connection itself.
         /// </summary>
-        public static bool FillDataSet(string strConnctionString, string strSelect, ref DataSet ds, ref string strExceptionLog, string strDatabaseNameConnection)
+        public static bool FillDataSet(string strConnctionString, string strSelect, ref DataSet ds, ref string strExceptionLog, string strDatabaseNameConnection = "")
         {
             try
             {
@@ -61,7 +61,7 @@ namespace BRADATEC
             }
         }
 
-        public static bool FillDataTable(string strConnctionString, string strSelect, ref DataTable dt, ref string strExceptionLog, string strDatabaseNameConnection)
+        public static bool FillDataTable(string strConnctionString, string strSelect, ref DataTable dt, ref string strExceptionLog, string strDatabaseNameConnection = "")
         {
             try
             {

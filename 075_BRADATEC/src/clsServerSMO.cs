@@ -22,7 +22,7 @@ namespace BRADATEC
         public clsServerSMO(string strConnectionString)
         {
             m_strConnectionString = strConnectionString;
-            m_ServerConnection = new ServerConnection(new System.Data.SqlClient.SqlConnection(m_strConnectionString));
+            m_ServerConnection = new ServerConnection(new Microsoft.Data.SqlClient.SqlConnection(m_strConnectionString));
             m_Server = new Server(m_ServerConnection);
         }
 

@@ -4,7 +4,7 @@ using System.Data;
 
 namespace DraleDor
 {
-   public class clsGeneralTools
+   public class clsGeneralTools : BRADATEC.clsGeneralTools
     {
         public static List<string> GetAllCallInfoTables(string strConnectionString)
         {

@@ -17,7 +17,8 @@ namespace DraleDor
         {
             eExist,
             eNotExist,
-            eUnderProcess
+            eUnderProcess,
+            eNO = eNotExist
         }
         #endregion 
         #region "Struct"        

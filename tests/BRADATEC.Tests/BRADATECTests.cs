@@ -1,0 +1,71 @@
+using System;
+using System.Data;
+using BRADATEC;
+using Xunit;
+
+/// <summary>clsGeneralTools and clsGenerateScript against the SQL Server stand-in (127.0.0.1:1433).</summary>
+public class BRADATECTests
+{
+    static readonly string Server = "Data Source=127.0.0.1," + (Environment.GetEnvironmentVariable("SQLSERVER_PORT") ?? "1433")
+        + ";Initial Catalog=master;User ID=sa;Password=sa;Encrypt=false;";
+    readonly string m_strDb, m_strConn;
+
+    public BRADATECTests()
+    {
+        string err = "";
+        m_strDb = "Bra" + Guid.NewGuid().ToString("N").Substring(0, 8);
+        Assert.True(clsGeneralTools.ExecuteCommand(Server, "CREATE DATABASE " + m_strDb, ref err, "master"), err);
+        m_strConn = Server.Replace("Initial Catalog=master", "Initial Catalog=" + m_strDb);
+        Assert.True(clsGeneralTools.ExecuteCommand(Server, "CREATE TABLE Person ([Id] [int] NOT NULL, [Name] [nvarchar] (50) NULL, [Active] [bit] NULL)", ref err, m_strDb), err);
+        Assert.True(clsGeneralTools.ExecuteCommand(m_strConn, "insert into Person values (1, N'O''Neil', 1)", ref err), err);
+    }
+
+    [Fact]
+    public void ShortCallsRunOnTheGivenCatalogAndNamedCallsSwitchIt()
+    {
+        string err = "";
+        DataTable dt = new DataTable();
+        Assert.True(clsGeneralTools.FillDataTable(m_strConn, "select Name from Person where Id = 1", ref dt, ref err), err);
+        Assert.Equal("O'Neil", dt.Rows[0][0]);
+
+        DataSet ds = new DataSet();
+        Assert.True(clsGeneralTools.FillDataSet(Server, "select * from Person", ref ds, ref err, m_strDb), err);
+        Assert.Single(ds.Tables[0].Rows);
+
+        // "master" drops the catalog, so the table of the user database is not found.
+        Assert.False(clsGeneralTools.FillDataTable(m_strConn, "select * from Person", ref dt, ref err, "master"));
+    }
+
+    [Fact]
+    public void FailuresReturnFalseWithTheMessage()
+    {
+        string err = "";
+        Assert.False(clsGeneralTools.ExecuteCommand(m_strConn, "insert into NoSuchTable values (1)", ref err));
+        Assert.NotEqual("", err);
+        err = "";
+        DataSet ds = new DataSet();
+        Assert.False(clsGeneralTools.FillDataSet(m_strConn, "select * from NoSuchTable", ref ds, ref err));
+        Assert.NotEqual("", err);
+    }
+
+    [Fact]
+    public void ImportDataScriptCopiesRowsWithQuotesBitsAndNulls()
+    {
+        string err = "";
+        Assert.True(clsGeneralTools.ExecuteCommand(m_strConn, "insert into Person values (2, NULL, 0)", ref err), err);
+        clsTable t = new clsTable { m_strName = "Person" };
+        foreach (var c in new[] { Tuple.Create("Id", "Int"), Tuple.Create("Name", "NVarChar"), Tuple.Create("Active", "Bit") })
+            t.m_arrColumn.Add(new clsColumn { m_strName = c.Item1, m_structDataType = new clsColumn.structDataType(c.Item2, 50, 0, 0) });
+        string strScript = clsGenerateScript.GenerateImportDataScript_FromDS(m_strConn, t);
+
+        Assert.True(clsGeneralTools.ExecuteCommand(m_strConn, "delete from Person", ref err), err);
+        Assert.True(clsGeneralTools.ExecuteCommand(m_strConn, strScript, ref err), err + strScript);
+        DataTable dt = new DataTable();
+        Assert.True(clsGeneralTools.FillDataTable(m_strConn, clsGenerateScript.GenerateSelectCommand("Person", "*", "") + " order by Id", ref dt, ref err), err);
+        Assert.Equal(2, dt.Rows.Count);
+        Assert.Equal("O'Neil", dt.Rows[0]["Name"]);
+        Assert.Equal(true, dt.Rows[0]["Active"]);
+        Assert.Equal(DBNull.Value, dt.Rows[1]["Name"]);
+        Assert.Equal(false, dt.Rows[1]["Active"]);
+    }
+}
