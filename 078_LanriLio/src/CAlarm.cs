@@ -14,6 +14,9 @@ namespace LanriLio
             Ok,
             Err,
             Null,
+            Normal = Ok,
+            Abnormal = Err,
+            Noncard = Null,
         }
 
         private enum eStatus

@@ -507,11 +507,9 @@ namespace LanriLio
                     {
                         if (listData[i].m_strName == "RdVoiceChNumbers" || listData[i].m_strName == "RdDataChNumbers" || listData[i].m_strName == "WrVoiceChNumbers")
                         {
-                            // Every channel-count entry tests listData[0] rather than its own
-                            // value, so the decision rests on the first item only; when the whole
-                            // structure is judged empty the call reports success and stores
-                            // nothing.
-                            if (listData[0].m_strValue == "0")
+                            // When every channel count is 0 the structure is judged empty,
+                            // and the call reports success and stores nothing.
+                            if (listData[i].m_strValue == "0")
                                 bClearXmlIfCard &= true;
                             else
                                 bClearXmlIfCard &= false;

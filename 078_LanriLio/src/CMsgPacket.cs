@@ -18,7 +18,9 @@ namespace LanriLio
         public const Int32 m_iIndexInit = -1;
         public const Int32 m_iAll = 0xFE;
 
-        public enum eTypeProject { eNotImportant, eCard, eServer, eClient }
+        public enum eTypeProject { eNotImportant, eCard, eServer, eClient,
+            HW = eCard, Service = eServer, Client = eClient, eRecorder, ePH, HwClient, ElriRix, Telsa, TelsaRecorder, TelsaTranslator, Tfc, TPHOPCU, AUTO, ALL,
+            CentralSubject, Empty, General, SubNetwork, TF_CalCenter, Tc_Level1, XmlFromOtherProject, _3 }
         public String GetProjectString(eTypeProject t)
         {
             switch (t)

@@ -1,9 +1,10 @@
 using System;
 using System.Collections.Generic;
 using System.Timers;
-using CXmlStructure;
+using static LanriLio.CXmlStructure;
 using CSqlLogNameSpace;
 using PELRAVELLog;
+using clsLog = MSILog.clsLog;
 
 
 namespace LanriLio
@@ -32,7 +33,16 @@ namespace LanriLio
             eTelsaOfflineCartable,
             eQuateDor,
             eValvaFen,
-            eAlbeRex
+            eAlbeRex,
+            queueManager,
+            Telsa4CallCenterDecoder = eTelsaCallcenterDecoder,
+            clsJalvoVex = eJalvoVex,
+            FileRecycle = eValvaFen,
+            OfflinePhoneBook = eBelteLix,
+            QuateDor = eQuateDor,
+            TelsaOfflineCartable = eTelsaOfflineCartable,
+            Telsa4OfflineProcess = eTelsaOfflineProcess,
+            Centrex_NorvivexIVR = eAlbeRex
         }
 
         public enum eProjectStatus
@@ -40,6 +50,9 @@ namespace LanriLio
             Start = 1,
             Stop = 0,
             Update = 2,
+            Run = Start, eRun = Start, Running = Start, Starter = Start, started = Start,
+            GracefullyStarted = Start, e_StartProject = Start, eInstalled = Start,
+            eNone = Stop, eUnInstalled = Stop,
         }
 
         private System.Timers.Timer m_timerPrsesentation = new System.Timers.Timer();
@@ -95,6 +108,8 @@ namespace LanriLio
                     return new CDataStructure("ProjectName", "13", "ValvaFen");
                 case eProjects.eAlbeRex:
                     return new CDataStructure("ProjectName", "14", "AlbeRex");
+                case eProjects.queueManager:
+                    return new CDataStructure("ProjectName", "15", "queueManager");
                 default:
                     return null;
             }
