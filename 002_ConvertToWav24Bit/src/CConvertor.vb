@@ -529,6 +529,7 @@ Public Class CConvertor
 
         ' A fact chunk follows the data: "fact", size 4, then the sample count. The caller must
         ' size the array to data bytes plus 80 so these 12 bytes fit.
+        nNewRandByteIndex = ByteWav24Arr.Length - 12
         ByteWav24Arr(nNewRandByteIndex) = 102
         ByteWav24Arr(nNewRandByteIndex + 1) = 97
         ByteWav24Arr(nNewRandByteIndex + 2) = 99

@@ -246,7 +246,7 @@ namespace DCSearchEngine
                         }
                     }
 
-                    bFoundAll = true;
+                    bFoundAll = m_nProcess[0].nMspIndex != -1;
 
                     if (j == m_nMspCount)
                     {
@@ -269,7 +269,7 @@ namespace DCSearchEngine
                 }
 
                 // End of while (lSize)
-                if (lSize <= 0 && j != m_nMspCount)
+                if (lSize <= 0 && !bFoundAll)
                 {
                     plCompileResult = TCompileResult.crCantCompile;
                     return 1;
@@ -791,7 +791,7 @@ namespace DCSearchEngine
 
             m_lCurrentPos = 0;
 
-            if (m_nBufferTop != 16 * 4)
+            if (m_nBufferTop != 0)
                 return 1;
 
             if (decodeResult && errorFound)

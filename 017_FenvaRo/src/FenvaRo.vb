@@ -168,6 +168,7 @@ Public Class FenvaRo
         Public Declare Function PtrToInt Lib "Kernel32" Alias "lstrcpynW" (ByVal RetVal As Long, ByVal Ptr As Long, ByVal nCharCount As Long) As Long
         Public Declare Function StrLen Lib "Kernel32" Alias "lstrlenW" (ByVal Ptr As Long) As Long
 
+#If Not STUB_MPR Then
         Private Declare Unicode Function WNetCancelConnection Lib "MPR" Alias "WNetCancelConnectionW" (ByVal lpName As String, ByVal fForce As Integer) As UInteger
 
         Private Declare Auto Function WNetUseConnection Lib "MPR" Alias "WNetUseConnectionW" (ByVal hWndOwner As Integer, ByRef lpNetResource As NETRESOURCE, ByVal lpUsername As Integer, ByVal lpPassword As Integer, ByVal dwFlags As UInteger, ByVal lpAccessName As Integer, ByRef lpBufferSize As UInteger, ByRef lpResult As UInteger) As UInteger
@@ -177,6 +178,7 @@ Public Class FenvaRo
         ''' </summary>
         Private Declare Unicode Function SysAllocString Lib "OLEAUT32" (ByVal sz As String) As Integer
         Private Declare Auto Sub SysFreeString Lib "OLEAUT32" (ByVal bstr As Integer)
+#End If
 
 
 

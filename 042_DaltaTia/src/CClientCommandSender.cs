@@ -1,7 +1,7 @@
 using Generals;
 using Generals.Models;
 using LanriLio;
-using LanriLio.CXmlStructure;
+using static LanriLio.CXmlStructure;
 using Network;
 using System.Collections.Generic;
 

@@ -13,7 +13,8 @@ namespace Network
         {
             Log,
             Event,
-            Command
+            Command,
+            Text
         }
 
         public CPacketType PacketType;

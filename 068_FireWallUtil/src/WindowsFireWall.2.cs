@@ -10,7 +10,7 @@ namespace FireWallUtil
         {
             try
             {
-                Type tSqlServer = Type.GetTypeFromProgID("SQLDMO.SQLServer");
+                Type tSqlServer = ComActivation.GetTypeFromProgID("SQLDMO.SQLServer");
                 SQLServer oSQLServer;
 
                 oSQLServer = (SQLServer)Activator.CreateInstance(tSqlServer);

@@ -18,7 +18,7 @@ namespace FireWallUtil
             {
                 // Creating the manager is split from the rest so a missing firewall COM class
                 // fails early with its own error text.
-                tFWMgr = Type.GetTypeFromProgID("HNetCfg.FwMgr");
+                tFWMgr = ComActivation.GetTypeFromProgID("HNetCfg.FwMgr");
                 oFireWallMgr = (INetFwMgr)Activator.CreateInstance(tFWMgr);
             }
             catch (Exception e)
@@ -32,7 +32,7 @@ namespace FireWallUtil
             Type tFWPort;
             try
             {
-                tFWPort = Type.GetTypeFromProgID("HNetCfg.FWOpenPort");
+                tFWPort = ComActivation.GetTypeFromProgID("HNetCfg.FWOpenPort");
                 oOpenPort = (INetFwOpenPort)Activator.CreateInstance(tFWPort);
             
                 // Only the current profile is changed, so the port stays closed under the other
@@ -74,7 +74,7 @@ namespace FireWallUtil
             Type tFWMgr;
             try
             {
-                tFWMgr = Type.GetTypeFromProgID("HNetCfg.FwMgr");
+                tFWMgr = ComActivation.GetTypeFromProgID("HNetCfg.FwMgr");
                 oFireWallMgr = (INetFwMgr)Activator.CreateInstance(tFWMgr);
             }
             catch (Exception e)
@@ -88,7 +88,7 @@ namespace FireWallUtil
             Type tFWApp;
             try
             {
-                tFWApp = Type.GetTypeFromProgID("HNetCfg.FwAuthorizedApplication");
+                tFWApp = ComActivation.GetTypeFromProgID("HNetCfg.FwAuthorizedApplication");
                 oApplication = (INetFwAuthorizedApplication)Activator.CreateInstance(tFWApp);
 
                 oFireWallProfile = oFireWallMgr.LocalPolicy.CurrentProfile;

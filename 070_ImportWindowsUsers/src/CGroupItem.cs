@@ -12,7 +12,8 @@ namespace ImportWindowsUsers
         public string comment;
         public CGroupItem(string gn) { groupname = gn; }
     } // CGroupItem
-    class CGroups : System.Collections.ObjectModel.KeyedCollection<string, CGroupItem> {  // CGroups
+    partial class CGroups : System.Collections.ObjectModel.KeyedCollection<string, CGroupItem> {  // CGroups
+#if !STUB_NETAPI32
         [DllImport("Netapi32.dll")]
         static extern int NetGroupEnum(
              string servername,  // null for local
@@ -26,6 +27,7 @@ namespace ImportWindowsUsers
         [DllImport("Netapi32.dll")]
         static extern int NetApiBufferFree(
             IntPtr Buffer);
+#endif
 
         /// <summary>
         /// Groups are keyed by name, so a repeated group name makes Add throw.
@@ -50,9 +52,8 @@ namespace ImportWindowsUsers
                 IntPtr iter = bufptr;
                 for (int i = 0; i < entriesread; i++) {
                     gInfo[i] = (GROUP_INFO_1)Marshal.PtrToStructure(iter, typeof(GROUP_INFO_1));
-                    // Advances by one struct size per row; the cast to int truncates pointers on a
-                    // 64-bit process.
-                    iter = (IntPtr)((int)iter + Marshal.SizeOf(typeof(GROUP_INFO_1)));
+                    // Advances by one struct size per row.
+                    iter = (IntPtr)((long)iter + Marshal.SizeOf(typeof(GROUP_INFO_1)));
                     gi = new CGroupItem(gInfo[i].grpi1_name);
                     gi.comment = gInfo[i].grpi1_comment;
                     this.Add(gi);

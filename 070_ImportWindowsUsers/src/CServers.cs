@@ -11,7 +11,7 @@ namespace ImportWindowsUsers
         public CServer() { }
     } // CServer
 
-    class CServers : System.Collections.Generic.List<CServer>
+    partial class CServers : System.Collections.Generic.List<CServer>
     {
         public struct SERVER_INFO_101
         {
@@ -77,6 +77,7 @@ namespace ImportWindowsUsers
             SV_TYPE_ALL = 0xFFFFFFFF             // All Infrastructure Object Types
         }; // SV_101_TYPES
 
+#if !STUB_NETAPI32
         [DllImport("Netapi32.dll")]
         private static extern int NetApiBufferFree(IntPtr Buffer);
 
@@ -91,6 +92,7 @@ namespace ImportWindowsUsers
             SV_101_TYPES dwServerType,
             [MarshalAs(UnmanagedType.LPWStr)] string domain, // enum local if NULL
             IntPtr dwResumeHandle);
+#endif
 
         /// <summary>
         /// Always reports success without connecting to anything.
@@ -110,17 +112,16 @@ namespace ImportWindowsUsers
             IntPtr bufptr = new IntPtr();
             CServer server = null;
 
-            // The level is 1 here while rows are read as SERVER_INFO_101; the -1 length asks for
+            // Level 101 returns SERVER_INFO_101 rows; the -1 length asks for
             // all entries in one buffer. The return code is ignored, so an error leaves the list
             // empty yet still returns true.
-            NetServerEnum(null, 1, out bufptr, -1, ref entriesread, ref totalentries, servertype, "", resumehandle);
+            NetServerEnum(null, 101, out bufptr, -1, ref entriesread, ref totalentries, servertype, "", resumehandle);
             if (entriesread > 0) {
                 SERVER_INFO_101[] svInfo = new SERVER_INFO_101[entriesread];
                 IntPtr iter = bufptr;
                 for (int i = 0; i < entriesread; i++) {
                     svInfo[i] = (SERVER_INFO_101)Marshal.PtrToStructure(iter, typeof(SERVER_INFO_101));
-                    // Pointer arithmetic through int truncates addresses in a 64-bit process.
-                    iter = (IntPtr)((int)iter + Marshal.SizeOf(typeof(SERVER_INFO_101)));
+                    iter = (IntPtr)((long)iter + Marshal.SizeOf(typeof(SERVER_INFO_101)));
                     server = new CServer();
                     server.name = svInfo[i].sv101_name;
                     server.comment = svInfo[i].sv101_comment;

@@ -12,7 +12,7 @@ namespace ImportWindowsUsers {
         public CUser () {}
     }
 
-    class CUsers: System.Collections.Generic.List <CUser> {
+    partial class CUsers: System.Collections.Generic.List <CUser> {
         [StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential, CharSet = CharSet.Unicode)]
         public struct USER_INFO_0 {
             public string Username;
@@ -49,6 +49,7 @@ namespace ImportWindowsUsers {
             PLATFORM_ID_VMS = 700
         }; // PLATFORM_ID
 
+#if !STUB_NETAPI32
         [DllImport("Netapi32.dll")]
         static extern int NetUserEnum(
             [MarshalAs(UnmanagedType.LPWStr)] string servername,  // null for the local computer.
@@ -80,6 +81,7 @@ namespace ImportWindowsUsers {
            int prefmaxlen,    // -1 to retunr all information.
            out int entriesread,   // pointer to count of elements in the buffer.
            out int totalentries); // pointer to count of elements available to return.
+#endif
 
         /// <summary>
         /// Returns only the last group reported, or an empty string when the user has none or the
@@ -102,7 +104,7 @@ namespace ImportWindowsUsers {
                 for (int i = 0; i < e; i++) {
                     ui[i] = (LOCALGROUP_USERS_INFO_0)Marshal.PtrToStructure(iter, typeof(LOCALGROUP_USERS_INFO_0));
                     // Each row holds one string pointer, so the step is one pointer size.
-                    iter = (IntPtr)((int)iter + Marshal.SizeOf(typeof(LOCALGROUP_USERS_INFO_0)));
+                    iter = (IntPtr)((long)iter + Marshal.SizeOf(typeof(LOCALGROUP_USERS_INFO_0)));
                     g=ui[i].groupname ;
                 }
                 NetApiBufferFree(b);
@@ -128,7 +130,7 @@ namespace ImportWindowsUsers {
                 IntPtr iter = b;
                 for (int i = 0; i < e; i++) {
                     ui[i] = (USER_INFO_1)Marshal.PtrToStructure(iter, typeof(USER_INFO_1));
-                    iter = (IntPtr)((int)iter + Marshal.SizeOf(typeof(USER_INFO_1)));
+                    iter = (IntPtr)((long)iter + Marshal.SizeOf(typeof(USER_INFO_1)));
                     usr = new CUser();
                     usr.username = ui[i].usri1_name;
                     // Raw privilege level from USER_INFO_1, left unmapped.

@@ -1,5 +1,5 @@
 namespace ImportWindowsUsers {
-    class clsImportWindowsUsers {
+    public class clsImportWindowsUsers {
         /// <summary>
         /// Returns null when the dialog is cancelled or closed without OK, so callers must check
         /// before use.

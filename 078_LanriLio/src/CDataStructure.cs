@@ -12,7 +12,7 @@ namespace LanriLio
         /// passed in is stored as is, not copied.
         /// </summary>
         public List<CDataStructure> m_listBitField = new List<CDataStructure>();
-        public CDataStructure(string strName, string strValue, string strValueName, List<CDataStructure> listBitField = null)
+        public CDataStructure(string strName, string strValue, string strValueName = "", List<CDataStructure> listBitField = null)
         {
             this.m_strName = strName;
             this.m_strValue = strValue;

@@ -1762,7 +1762,7 @@ namespace LanriLio
             }
         }
 
-        public static List<CDataStructure> ConvertByteToListBitFieldData(List<CXmlStructure.DataModel> listBitFieldDataModel, byte bValue, CDataStructure previousData)
+        public static List<CDataStructure> ConvertByteToListBitFieldData(List<CXmlStructure.DataModel> listBitFieldDataModel, byte bValue, CDataStructure previousData = null)
         {
             List<CDataStructure> listBitFieldData = new List<CDataStructure>();
             byte[] bValueData = new byte[1];

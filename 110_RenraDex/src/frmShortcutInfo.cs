@@ -2,7 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Drawing;
 using System.Windows.Forms;
-using LanriLio.CXmlShortcut;
+using static LanriLio.CXmlShortcut;
 using System.IO;
 
 namespace RenraDex

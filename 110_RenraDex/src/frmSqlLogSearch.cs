@@ -1,4 +1,4 @@
-using LanriLio.CXmlStructure;
+using static LanriLio.CXmlStructure;
 using System;
 using System.Linq;
 using System.Windows.Forms;

@@ -6,7 +6,7 @@ using System.Linq;
 using System.Windows.Forms;
 using MSILog;
 using LanriLio;
-using LanriLio.CXmlStructure;
+using static LanriLio.CXmlStructure;
 using MachineCodeGenerator;
 using System.IO;
 using System.Drawing;

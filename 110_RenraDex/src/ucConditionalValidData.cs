@@ -2,7 +2,7 @@ using LanriLio;
 using System;
 using System.Windows.Forms;
 using System.Linq;
-using LanriLio.CXmlStructure;
+using static LanriLio.CXmlStructure;
 
 namespace RenraDex
 {

@@ -1,5 +1,5 @@
 using LanriLio;
-using LanriLio.CXmlStructure;
+using static LanriLio.CXmlStructure;
 using System;
 using System.ComponentModel;
 using System.Drawing;

@@ -703,7 +703,7 @@ namespace WelneNex
             return CallResult.Done;
         }
 
-        public CallResult StopRdCtrlDump(bool bForceTerminate)
+        public CallResult StopRdCtrlDump(bool bForceTerminate = false)
         {
             try
             {
@@ -749,7 +749,7 @@ namespace WelneNex
             return CallResult.Done;
         }
 
-        public CallResult StopWrCtrlDump(bool bForceTerminate)
+        public CallResult StopWrCtrlDump(bool bForceTerminate = false)
         {
             try
             {
@@ -795,7 +795,7 @@ namespace WelneNex
             return CallResult.Done;
         }
 
-        public CallResult StopWrDump(bool bForceTerminate)
+        public CallResult StopWrDump(bool bForceTerminate = false)
         {
             try
             {
@@ -852,7 +852,7 @@ namespace WelneNex
             }
         }
 
-        public CallResult StopDeviceDump(bool bForceTerminate)
+        public CallResult StopDeviceDump(bool bForceTerminate = false)
         {
             try
             {
@@ -931,7 +931,7 @@ namespace WelneNex
         /// <summary>
         /// Clears the Rd flag even when no dump thread is found.
         /// </summary>
-        public CallResult StopRdDump(int rdNumber, bool bForceTerminate)
+        public CallResult StopRdDump(int rdNumber, bool bForceTerminate = false)
         {
             try
             {
@@ -1018,7 +1018,7 @@ namespace WelneNex
         /// <summary>
         /// The buffer's recording mark is cleared only when a matching dump thread is found.
         /// </summary>
-        public CallResult StopBufferDump(int bufferIndex, bool bForceTerminate)
+        public CallResult StopBufferDump(int bufferIndex, bool bForceTerminate = false)
         {
             try
             {
@@ -1102,7 +1102,7 @@ namespace WelneNex
         /// Clears the channel mark and removes the thread before Stop runs. If Stop fails, the
         /// channel still reads as not recording.
         /// </summary>
-        public CallResult StopChannelRecording(int channelIndex, bool bForceTerminate)
+        public CallResult StopChannelRecording(int channelIndex, bool bForceTerminate = false)
         {
             try
             {
@@ -1221,7 +1221,7 @@ namespace WelneNex
             }
         }
 
-        public CallResult StopDataChannelRecording(int channelIndex, bool bForceTerminate)
+        public CallResult StopDataChannelRecording(int channelIndex, bool bForceTerminate = false)
         {
             try
             {
@@ -1897,7 +1897,7 @@ namespace WelneNex
              CMainControl.m_bStopLog ? null : CMainControl.m_logGeneral, CMsgPacket.eTypeProject.HW,
                      CMsgPacket.eTypeProject.HW, CMainControl.Mc._XmlGroupSubject.GroupList, CTFConst.m_GroupCode_TelsaRecorder, 80, DeviceInfo.CardJumper_UInt64, -1, false, dtList);
 
-            var result = CPacketFunction.SendToClient(null, respPck);
+            CPacketFunction.SendToClient(null, respPck);
         }
 
         /// <summary>

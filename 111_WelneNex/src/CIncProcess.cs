@@ -129,7 +129,7 @@ namespace WelneNex
                             byte[] Packet = new byte[126];
                             // Each pass allocates fresh buffers; on an empty queue the thread
                             // sleeps briefly instead of spinning.
-                            if (_deviceBufferReader.Pop(ref read_Buffer1, BufferSize, out _) == CWriteBuffer.QUEUE_NOERROR)
+                            if (_deviceBufferReader.Pop(ref read_Buffer1, BufferSize) == CWriteBuffer.QUEUE_NOERROR)
                             {
                                 // The slice for card iRdNumber (1-based) and slot iBufferIndex
                                 // starts at (iRdNumber-1)*4096 + iBufferIndex*128; byte 0 of each

@@ -896,7 +896,7 @@ namespace WelneNex
                         // 5 ms sleeps at the end of the pass.
                         case 9:
                             {
-                                LanriLio.CWrite.CBuffToWrite data = new LanriLio.CWrite.CBuffToWrite();
+                                CWrite.CBuffToWrite data = new CWrite.CBuffToWrite();
                                 var result = Device.m_writeJob.ReadToSave(ref data);
                                 if (result == CWrite.eReturn.SUCESS)
                                 {

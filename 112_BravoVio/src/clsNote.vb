@@ -26,7 +26,7 @@ Public Class clsNote
             Dim Max As Integer = clsG.MaxNo(iUserId, sConnect, "iId", "tblIMS_Note")
             If Max = 0 Then Return "Error"
             cn = Connect.ConnectDB(sConnect)
-            sSQL = "insert into tblIMS_Note (iUseriId,chDay,chDate,chDes) values (" & Max & ",@chDay,@chDate,@chDes)"
+            sSQL = "insert into tblIMS_Note (iId,iUserId,chDay,chDate,chDes) values (" & Max & "," & iUId & ",@chDay,@chDate,@chDes)"
             cmd = New SqlClient.SqlCommand(sSQL, cn)
             cmd.Parameters.AddWithValue("@chDay", If(chDay, ""))
             cmd.Parameters.AddWithValue("@chDate", If(chDate, ""))

@@ -455,21 +455,21 @@ Public Class clsCreateTables
             dr.Close()
             ' This table has no text column, so no TEXTIMAGE_ON clause is needed.
             cmd.CommandText = "CREATE TABLE [dbo].[tblIMS_Cartabl] " & _
-                              "([chCd] [nvarchar] (50) COLLATE Arabic_CI_AS NOT NULL ," & _
-                              "[chDes] [nvarchar] (50) COLLATE Arabic_CI_AS NULL , " & _
+                              "([iId] [int] NOT NULL , [iTreeId] [int] NULL , [iParentId] [int] NULL , [chName] [nvarchar] (50) COLLATE Arabic_CI_AS NULL , " & _
+                              "[chNote] [nvarchar] (500) COLLATE Arabic_CI_AS NULL , [chDTMFCode] [nvarchar] (50) COLLATE Arabic_CI_AS NULL , [chVoice] [nvarchar] (300) COLLATE Arabic_CI_AS NULL , " & _
+                              "[iFixCartablCd] [int] NULL , [iFId] [int] NULL , [bWebShow] [bit] NULL , [chIP] [nvarchar] (15) COLLATE Arabic_CI_AS NULL , " & _
                               "[iUserId] [int] NULL , " & _
                               "[iDate] [int] NULL , " & _
                               "[chColor] [nvarchar] (11) COLLATE Arabic_CI_AS NULL " & _
                               ") " & _
                               "ON [PRIMARY] "
             cmd.ExecuteNonQuery()
-            ' As in tblIMS_Bylaw, the nvarchar chColor defaults to the text '0', and chCd keys
-            ' compare without regard to case.
+            ' As in tblIMS_Bylaw, the nvarchar chColor defaults to the text '0'.
             cmd.CommandText = "ALTER TABLE [dbo].[tblIMS_Cartabl] ADD " & _
                                 "CONSTRAINT [DF_tblIMS_Cartabl_chColor] DEFAULT (0) FOR [chColor] , " & _
                                 "CONSTRAINT [PK_tblIMS_Cartabl] PRIMARY KEY  CLUSTERED " & _
                                 "( " & _
-                                "[chCd]" & _
+                                "[iId]" & _
                                 ")  ON [PRIMARY] "
             cmd.ExecuteNonQuery()
 
@@ -1441,7 +1441,8 @@ Public Class clsCreateTables
                               "[bWebShow] [bit] NULL ," & _
                               "[chPic1] [nvarchar] (100) COLLATE Arabic_CI_AS NULL ," & _
                               "[chPic2] [nvarchar] (100) COLLATE Arabic_CI_AS NULL ," & _
-                              "[iTreeId] [int] NULL  " & _
+                              "[iTreeId] [int] NULL , " & _
+                              "[ProductPriceInDollar] [int] NULL " & _
                               ") " & _
                               "ON [PRIMARY] TEXTIMAGE_ON [PRIMARY] "
             cmd.ExecuteNonQuery()
@@ -1773,6 +1774,7 @@ Public Class clsCreateTables
             ' iUserId is the key, so there is one row per user.
             cmd.CommandText = "CREATE TABLE [dbo].[tblIMS_Personnel] " & _
                              "([iUserId] [int] NOT NULL ," & _
+                             "[chUserName] [nvarchar] (50) COLLATE Arabic_CI_AS NULL ," & _
                              "[chDadName] [nvarchar] (50) COLLATE Arabic_CI_AS NULL ," & _
                              "[chShNo] [nvarchar] (50) COLLATE Arabic_CI_AS NULL," & _
                              "[chMeliCd] [nvarchar] (50) COLLATE Arabic_CI_AS NULL," & _
@@ -1963,6 +1965,7 @@ Public Class clsCreateTables
                                 "[iByLawGeneral] [int] NULL , " & _
                                 "[iByLawUnit] [int] NULL , " & _
                                 "[bInsurance] [bit] NULL , " & _
+                                "[bBenefit] [bit] NULL , " & _
                                 "[chDes] [text] COLLATE Arabic_CI_AS NULL " & _
                                 ") ON [PRIMARY] "
             cmd.ExecuteNonQuery()
@@ -2169,7 +2172,8 @@ Public Class clsCreateTables
                                 "[bEndOk] [bit] NULL , " & _
                                 "[bDailyWorkOk] [bit] NULL , " & _
                                 "[bParticularDay] [bit] NULL , " & _
-                                "[iDeviceNo] [int] NULL  " & _
+                                "[iDeviceNo] [int] NULL , " & _
+                                "[bChange] [bit] NULL " & _
                                 ") " & _
                                 "ON [PRIMARY] TEXTIMAGE_ON [PRIMARY] "
             cmd.ExecuteNonQuery()
@@ -2617,7 +2621,8 @@ Public Class clsCreateTables
                                   "[chFilePath] [nvarchar] (300) COLLATE Arabic_CI_AS NULL, " & _
                                   "[bAlarmSee] [bit] NULL , " & _
                                   "[chAlarmTime] [nvarchar] (5) COLLATE Arabic_CI_AS NULL , " & _
-                                  "[chKartablCd] [nvarchar] (50) COLLATE Arabic_CI_AS NULL " & _
+                                  "[chKartablCd] [nvarchar] (50) COLLATE Arabic_CI_AS NULL , " & _
+                                  "[iCartablId] [int] NULL , [SerialNumber] [nvarchar] (50) COLLATE Arabic_CI_AS NULL , [ProductId] [int] NULL " & _
                                 ") ON [PRIMARY] TEXTIMAGE_ON [PRIMARY] "
             cmd.ExecuteNonQuery()
             cmd.CommandText = "ALTER TABLE [dbo].[tblIMS_Work] ADD " & _

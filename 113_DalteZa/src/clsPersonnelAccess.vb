@@ -151,6 +151,8 @@ Public Class clsPersonnelAccess
             DR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
 
             If DR.HasRows Then
+                ' A leading separator lets the first entry match "~name|" too.
+                sResult = sChar
 
                 Do While DR.Read = True
 

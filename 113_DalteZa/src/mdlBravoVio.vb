@@ -18,5 +18,6 @@ Module mdlBravoVio
     Public cn As New SqlConnection
     Public Connect As New clsConnectDB
     Public bug As New clsBug
+    Public Const sChar As String = "~", sChar1 As String = "|"
 
 End Module

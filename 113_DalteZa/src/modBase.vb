@@ -101,7 +101,7 @@ Public Class clsLogFile
     Private fs As System.IO.FileStream
     Public fxs As System.IO.FileStream
 
-    Function Addlog(ByVal log As String, ByVal Rank) As Object
+    Function Addlog(ByVal log As String, ByVal Rank As Object) As Object
         Addlog = (True)
     End Function
     Function CreatLogFile() As Boolean

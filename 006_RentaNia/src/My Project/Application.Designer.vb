@@ -1,0 +1,15 @@
+'Startup settings of the program: frmMain is the main form.
+Namespace My
+    Partial Friend Class MyApplication
+        Public Sub New()
+            MyBase.New(Global.Microsoft.VisualBasic.ApplicationServices.AuthenticationMode.Windows)
+            Me.IsSingleInstance = False
+            Me.EnableVisualStyles = True
+            Me.ShutDownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
+        End Sub
+
+        Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = Global.RentaNia.frmMain
+        End Sub
+    End Class
+End Namespace

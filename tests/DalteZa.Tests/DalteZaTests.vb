@@ -1,0 +1,191 @@
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports DalteZa
+Imports Xunit
+
+' Needs the SQL Server stand-in on 127.0.0.1:1433 and a display (xvfb-run).
+Public Class DalteZaDb
+    Public Const Cs As String = "Data Source=127.0.0.1;Initial Catalog=DalteZaTest;User ID=sa;Password=sa;Encrypt=false"
+    Public ReadOnly Created As String
+
+    ' An empty database, the program's own tables (clsCreateTables), [User] as BravoVio.sql has it and DalteZa.sql.
+    Public Sub New()
+        Using c As New SqlConnection(Replace(Cs, "DalteZaTest", "master"))
+            c.Open()
+            Try
+                Call New SqlCommand("DROP DATABASE DalteZaTest", c).ExecuteNonQuery()
+            Catch ex As SqlException
+            End Try
+            Call New SqlCommand("CREATE DATABASE DalteZaTest", c).ExecuteNonQuery()
+        End Using
+        Created = New clsCreateTables().Create_Tables(0, Cs)
+        Call New clsGenaral().ExecuteQuery(0, Cs, "CREATE TABLE [dbo].[User] ([Id] [int] NOT NULL PRIMARY KEY, [NickName] [nvarchar] (50) NOT NULL, [Password] [nvarchar] (50) NOT NULL)")
+        For Each sBatch As String In Split(IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(DalteZaDb).Assembly.Location), "DalteZa.sql")), vbLf & "GO")
+            If InStr(sBatch, "CREATE") > 0 Then Call New clsGenaral().ExecuteQuery(0, Cs, Mid(sBatch, InStr(sBatch, "CREATE")))
+        Next
+    End Sub
+End Class
+
+Public Class DalteZaTests
+    Implements IClassFixture(Of DalteZaDb)
+    Const Cs As String = DalteZaDb.Cs
+    ReadOnly db As DalteZaDb
+
+    Public Sub New(ByVal d As DalteZaDb)
+        db = d
+    End Sub
+
+    ' Runs job while a timer closes (and counts) the message boxes it shows.
+    Shared Function WithMessages(ByVal job As Func(Of Object), ByRef iShown As Integer) As Object
+        Dim seen As New List(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim n As Integer = 0
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   If Not seen.Contains(f) Then seen.Add(f) : f.Close() : n += 1
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            Return job()
+        Finally
+            t.Dispose()
+            iShown = n
+        End Try
+    End Function
+
+    Shared Function NewUser(ByVal iId As Integer, ByVal sNick As String, ByVal sPass As String, ByVal bActive As Integer) As String
+        Return New clsPersonnel().Save(iId, Cs, "dad", "1", "2", 13500101, sNick, sPass, 0, bActive, "", iId, 0, 0)
+    End Function
+
+    <Fact>
+    Public Sub CreateTables_BuildsEmptyDatabaseOnceAndSeedsFormRegistry()
+        Assert.Contains("جدول خطاها|", db.Created)
+        Dim t As New clsCreateTables
+        Assert.Equal("", t.tblExist(0, Cs))
+        Assert.Equal("", t.Create_Tables(0, Cs))
+        Dim sForms As String = New clsPersonnelAccess().Load_Tables(0, Cs)
+        Assert.Contains("|frmError|", sForms)
+    End Sub
+
+    <Fact>
+    Public Sub CdDes_SavesNewCodesRefusesDuplicateAndLoads()
+        Dim c As New cls_CdDes
+        Dim iCd = c.Save(1, Cs, "tblIMS_PJobTitle", "Manager")
+        Assert.Equal(iCd + 1, New cls_CdDes().Save(1, Cs, "tblIMS_PJobTitle", "Clerk"))
+        Assert.Equal("Z2", New cls_CdDes().Save(1, Cs, "tblIMS_PJobTitle", "Manager"))
+        Assert.Contains(iCd & "|Manager~", New cls_CdDes().Load(1, Cs, "tblIMS_PJobTitle"))
+    End Sub
+
+    <Fact>
+    Public Sub Login_ByNickNameAndPassword()
+        Assert.Equal("Z", NewUser(5, "ali", "pw", 1))
+        Assert.Equal("ali", NewUser(9, "ali", "x", 1))
+        Assert.Equal("Z", NewUser(7, "old", "pw", 0))
+        Dim l As New clsLogin
+        Assert.Equal("5", l.Search(0, Cs, "ali", "pw"))
+        Assert.Equal("Z1", l.Search(0, Cs, "ali", "wrong"))
+        Assert.Equal("Z3", l.Search(0, Cs, "old", "pw"))
+    End Sub
+
+    <Fact>
+    Public Sub PersonnelAccess_GrantsSavedRightsAndRefusesOthers()
+        NewUser(6, "reza", "pw", 1)
+        Dim g As New clsGenaral
+        Dim iForm As String = g.GeneralQuery_asM(0, Cs, "select iId M from tblIMS_Tables where chEFormName='frmError'")
+        Dim a As New clsPersonnelAccess
+        Assert.Equal("Z", a.Save_UserAccess(6, Cs, iForm & "|2~"))
+        Dim s As String = a.Search_ENameType(6, Cs)
+        Dim iShown As Integer
+        Assert.True(WithMessages(Function() a.Access(6, Cs, s, "frmError", "errors"), iShown))
+        Assert.Equal("1", g.GeneralQuery_asM(0, Cs, "select count(*) M from tblIMS_Log where iUserId=6 and chFormName='frmError'"))
+        Assert.True(a.AccessType(s, "frmError", 2))
+        Assert.False(WithMessages(Function() a.AccessType(s, "frmError", 3), iShown))
+        Assert.Equal(1, iShown)
+        Assert.False(WithMessages(Function() a.Access(6, Cs, s, "frmOptions", "options"), iShown))
+        Assert.Equal(1, iShown)
+        g.ExecuteQuery(0, Cs, "update tblIMS_Personnel set bFullAccess=1 where iUserId=6")
+        Assert.True(a.AccessType(a.Search_ENameType(6, Cs), "frmOptions", 3))
+    End Sub
+
+    <Fact>
+    Public Sub Work_SaveThenLoadForUser()
+        Call New clsGenaral().ExecuteQuery(0, Cs, "insert into tblIMS_CompanyPerson (iUserId,iId,chName,chPFName) values (0,8,'Sara','Karimi')")
+        Dim r() As String = Split(New clsWork().Save(8, Cs, 0, 8, "call supplier", 8, "1403/06/01", "", "", "", "", "", "SN1", ""), "|")
+        Assert.Equal("Z", r(0))
+        Dim s As String = New clsWork().Load(8, "", Cs, 0, 0, "")
+        Assert.StartsWith(r(1) & "|0|" & Trim(r(3)) & "|1403/06/01|", s)
+        Assert.Contains("|Sara Karimi|Sara Karimi|call supplier|Sara Karimi|", s)
+        Assert.Equal("Z1", New clsWork().Load(99, "", Cs, 0, 0, ""))
+    End Sub
+
+    <Fact>
+    Public Sub Cartabl_TreeShowsAllFoldersOrOnlyGrantedOnesWithStars()
+        Dim c As New clsCartabl
+        Dim iRoot As Integer = c.Save(1, Cs, "Inbox", 0, "", "0", "", "", 14030101, 0, 0, 0, "")
+        Dim iChild As Integer = c.Save(1, Cs, "Urgent", iRoot, "", "255;0;0", "", "", 14030101, 0, 0, 0, "")
+        Dim tv As New TreeView
+        c.Fill_tvCartabl(-1, Cs, tv)
+        Assert.Equal("Inbox", tv.Nodes(0).Text)
+        Assert.Equal(Drawing.Color.FromArgb(255, 0, 0), tv.Nodes(0).Nodes(0).ForeColor)
+        Call New clsGenaral().ExecuteQuery(0, Cs, "insert into tblIMS_PersonnelCartablAccess (iUserId,iCartablId,iAccessType) values (4," & iRoot & ",2)")
+        c.Fill_tvCartabl(4, Cs, tv)
+        Assert.Equal("Inbox  **", tv.Nodes(0).Text)
+        Assert.Equal(0, tv.Nodes(0).Nodes.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Calendar_CopiesFixedHolidaysToNextYear()
+        Dim g As New clsGenaral
+        g.ExecuteQuery(0, Cs, "insert into tblIMS_Calendar (iId,chDate,chMDate,iYear,chDes,chSMS,bHoliday,bFix) values (1,'1402/01/01','2023/03/21',1402,'Nowruz','',1,1)")
+        Assert.Equal("Z", New clsCalendar().CalculateCAlendar(1, Cs, 1402, 1403, 14030101))
+        Assert.Equal("1403/01/01|Nowruz~", g.GeneralQuery_asM(0, Cs, "select chDate M1,chDes M2 from tblIMS_Calendar where iYear=1403", 2))
+        Assert.Equal("Z1", New clsCalendar().CalculateCAlendar(1, Cs, 1390, 1391, 13910101))
+    End Sub
+
+    <Fact>
+    Public Sub Genaral_MaxNoQueriesAndLoggedError()
+        Dim g As New clsGenaral
+        Assert.Equal(1, g.MaxNo(0, Cs, "iId", "tblIMS_Meeting"))
+        Assert.Equal("Z", g.ExecuteQuery(0, Cs, "insert into tblIMS_CityTelCd (iId,iMumCd,chTelCd,chDes) values (41,1,'021','Tehran')"))
+        Assert.Equal(42, g.MaxNo(0, Cs, "iId", "tblIMS_CityTelCd"))
+        Assert.Equal("021|Tehran~", g.GeneralQuery_asM(0, Cs, "select chTelCd M1,chDes M2 from tblIMS_CityTelCd", 2))
+        Assert.Equal("Error", g.ExecuteQuery(3, Cs, "insert into tblNoSuchTable values (1)"))
+        Assert.Equal("insert into tblNoSuchTable values (1)", g.GeneralQuery_asM(0, Cs, "select chSQL M from tblIMS_Error where iUserId=3"))
+    End Sub
+
+    <Fact>
+    Public Sub Options_LoadGivesNewestRowOrEmpty()
+        Dim o As New clsOptions
+        Assert.Equal("", o.Load(0, Cs))
+        Dim g As New clsGenaral
+        g.ExecuteQuery(0, Cs, "insert into tblIMS_Options (iQDateNoCT0,iMaxQNo,sQAdminUserId,iMaxFixQNo) values (1,2,'3,4,',5)")
+        g.ExecuteQuery(0, Cs, "insert into tblIMS_Options (iQDateNoCT0,iMaxQNo,sQAdminUserId,iMaxFixQNo) values (10,20,'30,',50)")
+        Dim s() As String = Split(o.Load(0, Cs), "|")
+        Assert.Equal(20, s.Length)
+        Assert.Equal({"10", "20", "30,", "50"}, {s(0), s(5), s(7), s(19)})
+    End Sub
+
+    <Fact>
+    Public Sub ConvertDate_RoundTrip()
+        Dim c As New clsConvertDate
+        Assert.Equal("1403/1/1", c.civil_persian(2024, 3, 20))
+        Assert.Equal("2024/3/20", c.persian_civil(1403, 1, 1))
+        Assert.Equal("1402/12/29", c.civil_persian(2024, 3, 19))
+    End Sub
+
+    <Fact>
+    Public Sub ConnectDB_ConfigRoundTripAndConnectionTest()
+        Dim c As New clsConnectDB
+        Dim sDir As String = CurDir()
+        ChDir(IO.Path.GetTempPath())
+        Try
+            c.Save("127.0.0.1", "DalteZaTest", "sa")
+            Assert.Equal({"127.0.0.1", "DalteZaTest", "sa"}, {c.ConfigReadLine(3), c.ConfigReadLine(6), c.ConfigReadLine(9)})
+        Finally
+            ChDir(sDir)
+        End Try
+        Assert.Equal("Z", c.TestConnection(Cs))
+        Assert.NotEqual("Z", c.TestConnection(Replace(Cs, "DalteZaTest", "NoSuchDb")))
+    End Sub
+End Class

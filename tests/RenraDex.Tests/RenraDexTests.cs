@@ -1,0 +1,173 @@
+using System;
+using System.Collections.Concurrent;
+using System.Collections.Generic;
+using System.Drawing;
+using System.Linq;
+using System.Net;
+using System.Net.Sockets;
+using System.Threading;
+using System.Windows.Forms;
+using BRIREVEL;
+using LanriLio;
+using RenraDex;
+using Xunit;
+using static LanriLio.CXmlStructure;
+
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+// A recorder service on loopback made of the service's own TCP servers: the information port
+// answers with one card of four read voice channels; message lines are kept and can be sent.
+public class ServiceFixture : IDisposable
+{
+    public readonly clsTcpServer Message, Info;
+    public readonly int MessagePort = FreePort(), InfoPort = FreePort();
+    public readonly SubjectXmlDoc Groups = new SubjectXmlDoc();
+    public readonly Form Form = new Form();
+    public readonly ucServer Server;
+
+    public ServiceFixture()
+    {
+        string log = "";
+        Assert.True(CMsgXmlReader.Read(ref log, ref Groups, "RenraDexTest"), log);
+        frmMain.m_XmlGroupSubjects = Groups;
+        Message = new clsTcpServer(MessagePort, "Test", "pw");
+        Info = new clsTcpServer(InfoPort, "Test", "pw");
+        Info.m_eventReceived += (c, m) => Info.SendMsgToAuthenticationClient(c, "PC>Info>{\"ServerName\":\"PC\",\"DeviceList\":[{\"CardJumper_UInt64\":5,\"ReadVoiceChannelCount\":4," +
+            "\"ReadChannelList\":[{\"ChannelType\":\"A\"},{\"ChannelType\":\"A\"},{\"ChannelType\":\"A\"},{\"ChannelType\":\"A\"}],\"WriteChannelList\":[],\"ReadBuffChList\":[],\"WriteBuffChannelList\":[]}]}");
+        Server = new ucServer(Groups, "127.0.0.1", MessagePort, InfoPort, "pw");
+        Form.Controls.Add(Server);
+        Form.Show();
+        Server.Start();
+        Pump(() => Server.m_listCards.Count > 0);
+    }
+
+    static int FreePort()
+    {
+        var l = new TcpListener(IPAddress.Loopback, 0);
+        l.Start();
+        int port = ((IPEndPoint)l.LocalEndpoint).Port;
+        l.Stop();
+        return port;
+    }
+
+    public static bool Pump(Func<bool> f)
+    {
+        for (int i = 0; i < 200 && !f(); i++) { Application.DoEvents(); Thread.Sleep(25); }
+        return f();
+    }
+
+    public void Dispose()
+    {
+        Server.Stop();
+        Form.Close();
+        Message.CloseTcpConnection();
+        Info.CloseTcpConnection();
+    }
+}
+
+public class RenraDexTests : IClassFixture<ServiceFixture>
+{
+    readonly ServiceFixture s;
+    public RenraDexTests(ServiceFixture fixture) { s = fixture; }
+
+    static Control Find(Control c, string name) => c.Controls.Find(name, true)[0];
+
+    [Fact]
+    public void ServiceCardsAndChannelsAreShown()
+    {
+        ucCard card = Assert.Single(s.Server.m_listCards);
+        Assert.Equal(5ul, card.m_JsonCardModel.CardJumper_UInt64);
+        Assert.Equal(new[] { 0, 1, 2, 3 }, card.m_listReadVoiceChannels.Select(ch => ch.m_iChannelIndex));
+    }
+
+    [Fact]
+    public void ServiceLedPacketColoursItsChannel()
+    {
+        var data = new List<CDataStructure> { new CDataStructure("Value", "4", "") };
+        var packet = new CMsgPacket(null, CMsgPacket.eTypeProject.Service, CMsgPacket.eTypeProject.Service, s.Groups.GroupList, 2, 9, 5, 2, false, data);
+        ucChannel ch = s.Server.m_listCards[0].m_listReadVoiceChannels[2];
+        Assert.True(ServiceFixture.Pump(() => { s.Message.SendMsgToAllAuthenticationClient(packet.m_TextPacket); return Find(ch, "lblIndex").BackColor == Color.Red; }));
+        Assert.NotEqual(Color.Red, Find(s.Server.m_listCards[0].m_listReadVoiceChannels[1], "lblIndex").BackColor);
+    }
+
+    [Fact]
+    public void ReportsOpenOnePopupPerSubjectAndIndex()
+    {
+        Func<int, string, string> report = (index, value) => new CMsgPacket(null, CMsgPacket.eTypeProject.Service, CMsgPacket.eTypeProject.Service, s.Groups.GroupList, 2, 11, 5, index, false,
+            new List<CDataStructure> { new CDataStructure("Value", value, "") }).m_TextPacket;
+        Func<frmReportedWindow[]> popups = () => Application.OpenForms.OfType<frmReportedWindow>().ToArray();
+        Assert.True(ServiceFixture.Pump(() => { s.Message.SendMsgToAllAuthenticationClient(report(1, "7")); return popups().Length == 1; }));
+        s.Message.SendMsgToAllAuthenticationClient(report(1, "8"));
+        Assert.True(ServiceFixture.Pump(() => popups()[0].m_packet.m_listData[0].m_strValue == "8"));
+        s.Message.SendMsgToAllAuthenticationClient(report(3, "9"));
+        Assert.True(ServiceFixture.Pump(() => popups().Length == 2));
+    }
+
+    [Fact]
+    public void CommandForAllChannelsIsSentOncePerChannel()
+    {
+        var data = new List<CDataStructure> { new CDataStructure("Value", "1", "") };
+        var packet = new CMsgPacket(null, CMsgPacket.eTypeProject.HwClient, CMsgPacket.eTypeProject.HwClient, s.Groups.GroupList, 2, 9, 5, 254, false, data);
+        var sent = new ConcurrentQueue<string>();
+        s.Server.m_tcp.m_eventSent += m => sent.Enqueue(m);
+        CPacketFunction.SendToService(s.Server.m_listCards[0], null, s.Server.m_tcp, packet, true, true);
+        Assert.Equal(new[] { 0, 1, 2, 3 }, sent.Where(m => m.Contains("Led"))
+            .Select(m => new CMsgPacket(null, CMsgPacket.eTypeProject.Service, CMsgPacket.eTypeProject.Client, s.Groups.GroupList, m.TrimEnd()).m_iIndexValue).OrderBy(i => i));
+    }
+
+    [Fact]
+    public void DataListGivesEnteredValuesInModelOrder()
+    {
+        SubjectModel volume = s.Groups.GroupList[0].SubjectList.First(x => x.Name == "Volume");
+        var list = new ucDataList(volume.DataList, 0, 0);
+        list.CreateControls(Color.Black);
+        Assert.Equal("Level=5", Assert.Single(list.GetDataList().Select(d => d.m_strName + "=" + d.m_strValue)));
+        list.SetListData(new List<CDataStructure> { new CDataStructure("Mode", "2", "High"), new CDataStructure("Level", "9", "") });
+        Assert.Equal(new[] { "Mode=2", "Level=9" }, list.GetDataList().Select(d => d.m_strName + "=" + d.m_strValue));
+    }
+
+    [Fact]
+    public void SqlLogSearchBuildsTheQueryFromTheChosenFields()
+    {
+        var f = new frmSqlLogSearch(s.Groups, "PC");
+        f.Show();
+        ((ComboBox)Find(f, "cmbBoxSender")).SelectedIndex = 2;
+        ((RadioButton)Find(f, "rbtnSearchByPacket")).Checked = true;
+        Find(f, "txtBoxTextPacket").Text = "Led";
+        ((Button)Find(f, "btnSearch")).PerformClick();
+        Assert.Equal(" SELECT * FROM tblHW64Log  WHERE  ServerName = 'PC'  and  Sender = 'Service'  and  TextPacket like '%Led%'   order by Datetime ", f.m_strSearchQuery);
+    }
+
+    [Fact]
+    public void LogPanelKeepsRowsOnlyWhilePlaying()
+    {
+        var log = new ucLogReport(ucLogReport.enumUCMode.eLog);
+        var lv = (ListView)Find(log, "lvLog");
+        log.AddLog("t", "INFO", "r", "dropped");
+        ((Button)Find(log, "btnPlayPause")).PerformClick();
+        log.AddLog("t", "ERROR", "r", "kept");
+        Assert.Equal("kept", Assert.Single(lv.Items.Cast<ListViewItem>()).SubItems[3].Text);
+    }
+}
+
+public class ShowSignalTests
+{
+    [Fact]
+    public void StreamedBytesAreDumpedSixteenToALine()
+    {
+        var listener = new TcpListener(IPAddress.Loopback, 0);
+        listener.Start();
+        var f = new frmShowSignal("127.0.0.1", ((IPEndPoint)listener.LocalEndpoint).Port, "test", 128);
+        f.Show();
+        using (var c = listener.AcceptTcpClient())
+        {
+            byte[] hex = System.Text.Encoding.UTF8.GetBytes(string.Concat(Enumerable.Repeat("D5", 128)));
+            c.GetStream().Write(hex, 0, hex.Length);
+            var text = f.Controls.Find("txtStreamText", true)[0];
+            Assert.True(ServiceFixture.Pump(() => text.Text.Length > 0));
+            Assert.Equal(9, text.Text.Split(new[] { Environment.NewLine }, StringSplitOptions.RemoveEmptyEntries).Length);
+        }
+        f.Close();
+        listener.Stop();
+    }
+}

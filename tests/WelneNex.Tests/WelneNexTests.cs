@@ -1,0 +1,115 @@
+using System;
+using System.Collections.Concurrent;
+using System.Data;
+using System.Data.SqlClient;
+using System.IO;
+using System.Linq;
+using System.Threading;
+using BRIREVEL;
+using LanriLio;
+using WelneNex;
+using Xunit;
+
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+// The service started once, with no card, as mono-service starts it; clients talk to it on loopback.
+public class ServiceFixture : IDisposable
+{
+    public ServiceFixture()
+    {
+        CMainControl.m_iTcpMessagePort = 37711;
+        CMainControl.m_iTcpClientInfoPort = 37712;
+        File.Delete(CGeneral.GetTarget() + "Config\\THW64\\THW64MessageConfig.xml");
+        new CMainControl().Start();
+        Thread.Sleep(300);
+    }
+
+    public void Dispose() { CMainControl.Mc.Stop(); }
+}
+
+public class ServiceTests : IClassFixture<ServiceFixture>
+{
+    static bool WaitFor(Func<bool> f)
+    {
+        for (int i = 0; i < 100 && !f(); i++) Thread.Sleep(50);
+        return f();
+    }
+
+    static string Ask(int iPort, string strMsg, string strExpected)
+    {
+        var client = new clsTcpClient("127.0.0.1", iPort, "telsa");
+        var rec = new ConcurrentQueue<string>();
+        client.m_eventReceived += m => rec.Enqueue(m);
+        try
+        {
+            Thread.Sleep(500);
+            client.SendMsg(strMsg);
+            WaitFor(() => rec.Any(m => m.Contains(strExpected)));
+            return rec.FirstOrDefault(m => m.Contains(strExpected));
+        }
+        finally { client.Disconnect(); }
+    }
+
+    [Fact]
+    public void AboutAndServerInfoAreAnsweredOnLoopback()
+    {
+        Assert.Equal("Card:- | Service:- | TelsaRecorder | About | Version: 14000505", Ask(37711, "Card:-|Service:-|TelsaRecorder|About|?", "About"));
+        string info = Ask(37712, "all", ">Info>");
+        Assert.StartsWith(Environment.MachineName + ">Info>{\"ServerName\":\"" + Environment.MachineName + "\"", info);
+        Assert.Contains("\"DeviceList\":[]", info);
+    }
+
+    [Fact]
+    public void SettingIsKeptInConfigAndSavedToSql()
+    {
+        string strOld = new ZendeZa.clsXmlSearch().GetLastConnectionString(), log = "";
+        string master = "Data Source=127.0.0.1,Port;Initial Catalog=master;User ID=sa;Password=sa;Encrypt=false".Replace(",Port", "," + (Environment.GetEnvironmentVariable("SQL_PORT") ?? "1433"));
+        string db = "WelneNex" + DateTime.Now.Ticks, cs = master.Replace("master", db);
+        Query(master, "create database " + db);
+        Query(cs, "create table OfflineRecordServers (TF_Id int, ServerName nvarchar(100)); " +
+                  "create table tblHW64Config (TF_Id int identity(1,1) primary key, RecorderServerPointer int, SubjectName nvarchar(100), CardJumper nvarchar(30), " +
+                  "IndexNum nvarchar(10), DataName nvarchar(100), DataValue nvarchar(100), DataValueName nvarchar(100)); " +
+                  "insert into OfflineRecordServers (TF_Id, ServerName) values (7, @Name)", new SqlParameter("@Name", Environment.MachineName));
+        Assert.True(new ZendeZa.clsXmlSearch().SetLastConnectionString(cs, ref log), log);
+        try
+        {
+            string tone = CGeneral.GetTarget() + "Dtmf\\5-40-80-30.raw";
+            File.Delete(tone);
+            Assert.Contains("OnTime: 50 | OffTime: 100", Ask(37711, "Card:-|Service:-|TelsaRecorder|DtmfSetting|?", "DtmfSetting"));
+            Ask(37711, "Card:-|Service:-|TelsaRecorder|DtmfSetting|OnTime: 40|OffTime: 80|High: 30|Low: 200", "none");
+            Assert.Contains("OnTime: 40 | OffTime: 80", Ask(37711, "Card:-|Service:-|TelsaRecorder|DtmfSetting|?", "DtmfSetting"));
+            Assert.Equal((80 + 30) * 8, new FileInfo(tone).Length);
+            Thread.Sleep(1500);
+            Ask(37711, "Card:-|Service:-|TelsaRecorder|SQLConfig|Command: XmlToSql", "none");
+            Assert.Equal("40", Query(cs, "select DataValue from tblHW64Config where SubjectName = 'DtmfSetting' and DataName = 'OnTime'").Rows[0][0]);
+        }
+        finally { new ZendeZa.clsXmlSearch().SetLastConnectionString(strOld, ref log); }
+    }
+
+    static DataTable Query(string cs, string sql, params SqlParameter[] ps)
+    {
+        var dt = new DataTable();
+        var sda = new SqlDataAdapter(sql, cs);
+        sda.SelectCommand.Parameters.AddRange(ps);
+        sda.Fill(dt);
+        return dt;
+    }
+}
+
+public class WriteJobTests
+{
+    [Fact]
+    public void OnceFilePlaysTheFileThenFallsBackToSilence()
+    {
+        string path = Path.GetTempFileName();
+        File.WriteAllBytes(path, Enumerable.Range(0, 300).Select(i => (byte)i).ToArray());
+        var job = new CWrite.CBufferJob();
+        job.Start(0, CWrite.CBufferJob.eMode.Once_File, 0, path);
+        // _Silence_.wav, played first, is not shipped: its turn is one empty frame.
+        var frames = Enumerable.Range(0, 4).Select(i => job.CreateBuff()).ToList();
+        Assert.Equal(Enumerable.Range(0, 300).Select(i => (byte)i), frames.Skip(1).SelectMany(f => f).Take(300));
+        Assert.All(job.CreateBuff(), b => Assert.Equal(0xd5, b));
+        for (int i = 0; i < 14; i++) job.CreateBuff();
+        Assert.False(job.HasJob());
+    }
+}
