@@ -49,7 +49,9 @@ namespace TFDBScriptGenerator
         {
             CreateWithAllColumn,
             CreateWithFirstColumnAlterOtherColumn,
-            CreateWithFirstColumnAlterAllColumn
+            CreateWithFirstColumnAlterAllColumn,
+            // The names the callers use for a table made with all its columns.
+            OnlyTable = CreateWithAllColumn, CreateTables = CreateWithAllColumn, CreateTable = CreateWithAllColumn
         }
         private enum enumLogReport
         {
@@ -61,7 +63,9 @@ namespace TFDBScriptGenerator
         {
             Schema,
             Data,
-            DropSchemaData
+            DropSchemaData,
+            // The names the callers use for the schema script.
+            MsSql2k8Script = Schema, InsertsAll = Schema, CreateTable = Schema
         }
         #endregion enum
 

@@ -302,6 +302,9 @@ namespace ZennoLin
                     case eCommandType.DETAIL_OF_PROPERTYRELATION_OF:
                         listTemp = DetailsOfRelation("NorvivexFrameWork", strID1, strID2);
                         break;
+                    case eCommandType.eGetTableAllRowsByParentRow_Active_OrderBySortDesc_WithoutLinkInfo:
+                        listTemp = m_DBNorvivexFrameWorkMng.QueryToListInNorvivexFrameWork(" select *  from TelsaFrameWork where MasterPointer='" + EscapeSql(strID1) + "' and NoActive=0 order by [Order] desc");
+                        break;
                     default: break;
                 }
                 listReturn = listTemp;

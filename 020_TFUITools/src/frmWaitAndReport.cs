@@ -42,6 +42,11 @@ namespace TFUITools
             Error_Red,
             Ok_Blue,
             Ok_Green,
+            // The names the callers use for the same four kinds.
+            Warnning = Warning_Yellow, ePR_Warn = Warning_Yellow,
+            Error = Error_Red, ePR_Err = Error_Red, eException = Error_Red,
+            Information = Ok_Blue,
+            Success = Ok_Green, ePR_Scu = Ok_Green, eSuccess = Ok_Green,
         }
 
         public void AddItemToListView(eReport e, String text)

@@ -98,6 +98,8 @@ namespace BRIREVEL
                             if (strReceived[i] == '\r' || strReceived[i] == '\n')
                             {
                                 strTotal = strTotal.Replace("\r", "").Replace("\n", "");
+                                if (strTotal == "")
+                                    continue;
                                 if (strTotal == "PACKET_FOR_CHECK_CONNECTION")
                                 {
                                     SendMsg("PACKET_FOR_CHECK_CONNECTION");
@@ -120,7 +122,7 @@ namespace BRIREVEL
                                     }
                                 }
                                 strTotal = "";
-                                break;
+                                continue;
                             }
                             strTotal += strReceived[i];
                         }

@@ -699,7 +699,7 @@ namespace TelsaServer
             {
                 strPath = strPath.Substring(0, strPath.Length - 1);
             }
-            string strDatabasePath = strPath.Substring(0, strPath.LastIndexOf(@"\")) + @"\" + "TelsaDB" + @"\";
+            string strDatabasePath = strPath.Substring(0, strPath.LastIndexOfAny(new[] { '\\', '/' })) + @"\" + "TelsaDB" + @"\";
             if (!Directory.Exists(strDatabasePath))
             {
                 Directory.CreateDirectory(strDatabasePath);

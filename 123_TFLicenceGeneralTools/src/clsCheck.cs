@@ -194,6 +194,8 @@ namespace TFLicenceGeneralTools
             if (licenceCode.Length > 0)
             {
                 ds = TFLicenceDecoder.clsDecoder.Decode(licenceCode, ref strLog);
+                if (ds == null)
+                    return RetutnValue.Error;
                 if (ds.m_strMachineCode == strMachineCode)
                 {
                     for (int i = 0; i < ds.m_arrModule.Count; i++)

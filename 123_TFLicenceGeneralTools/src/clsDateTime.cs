@@ -30,7 +30,7 @@ namespace TFLicenceGeneralTools
                 System.Globalization.PersianCalendar();
             string date = strDt;
             string[] parts = date.Split('/', '-');
-            return p.ToDateTime(Convert.ToInt32(parts[0]), Convert.ToInt32(parts[1]), Convert.ToInt32(parts[2]), 0, 0, 0, 0);
+            return new DateTime(Convert.ToInt32(parts[0]), Convert.ToInt32(parts[1]), Convert.ToInt32(parts[2]));
         }
 
         /// <summary>

@@ -20,7 +20,7 @@ namespace TFLicenceGeneralTools
         {
             public static int ExecuteQuery(string strConnectionString, string strQuery, ref  System.Data.DataTable dt, ref string strLog)
             {
-                if (CheckInternet())
+                if (CheckInternet(GetIp(strConnectionString)))
                 {
                     clsTcpClient tcpClient = new clsTcpClient(GetIp(strConnectionString), c_StaticPort, true);
                     string strMessage = "QUERY>" + strQuery;
@@ -61,7 +61,7 @@ namespace TFLicenceGeneralTools
 
             public static int ExecuteNonQuery(string strConnectionString, string strQuery, ref string strLog)
             {
-                if (CheckInternet())
+                if (CheckInternet(GetIp(strConnectionString)))
                 {
                     string strResponse = "";
 
@@ -121,14 +121,14 @@ namespace TFLicenceGeneralTools
         #region Static functions
         private const int c_StaticPort = 1999;
 
-        public static bool CheckInternet()
+        public static bool CheckInternet(string strHost = "8.8.8.8")
         {
             try
             {
                 Ping myPing = new Ping();
                 byte[] buffer = new byte[32];
                 PingOptions pingOptions = new PingOptions();
-                PingReply reply = myPing.Send("8.8.8.8", 1000, buffer, pingOptions);
+                PingReply reply = myPing.Send(strHost, 1000, buffer, pingOptions);
                 return (reply != null && reply.Status == IPStatus.Success);
                     
             }

@@ -77,6 +77,8 @@ namespace TFLicenceGeneralTools
             string strPrimaryMachineCode = "";
             // The primary machine code filled in by Decode is not used here.
             var li = clsDecoder.Decode(strLicenceCode, ref strPrimaryMachineCode);
+            if (li == null)
+                return false;
             var v = li.m_arrModule.FirstOrDefault(d => d.m_strModuleId == strModulId);
             // A module counts as held only when the decoded licence lists its id.
             if (v == null)
@@ -88,6 +90,8 @@ namespace TFLicenceGeneralTools
         {
             string strPrimaryMachineCode = "";
             var li = clsDecoder.Decode(strLicenceCode, ref strPrimaryMachineCode);
+            if (li == null)
+                return "";
             var v = li.m_arrModule.FirstOrDefault(d => d.m_strModuleId == strModulId);
             // A module missing from the licence has an empty expiry.
             if (v == null)
@@ -99,6 +103,8 @@ namespace TFLicenceGeneralTools
         {
             string strPrimaryMachineCode = "";
             var li = clsDecoder.Decode(strLicenceCode, ref strPrimaryMachineCode);
+            if (li == null)
+                return "";
             return li.m_strMachineCode;
          }
         // ********

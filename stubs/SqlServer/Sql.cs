@@ -502,6 +502,7 @@ namespace SqlServer
         /// <summary>Rewrites one statement (string literals protected) into SQLite's dialect.</summary>
         string Rewrite(string s)
         {
+            s = Regex.Replace(s, @"\[([^\]]*?)\s+\]", "[$1]"); // trailing blanks in a bracketed name don't count
             s = Regex.Replace(s, @"\bWITH\s*\(\s*NOLOCK\s*\)|\(\s*NOLOCK\s*\)|\bCOLLATE\s+\w+", "", I);
             if (Regex.IsMatch(s, @"^CREATE\s+TABLE\b", I)) s = Columns(s);
             s = Regex.Replace(s, @"(?:(?<db>\[[^\]]+\]|[A-Za-z_]\w*)\.(?:\[?dbo\]?)?\.?)?\b(?<v>sysobjects|sysdatabases|sys\.(?:objects|all_objects|tables|views|databases)|INFORMATION_SCHEMA\.(?:TABLES|COLUMNS|TABLE_CONSTRAINTS))\b", SysView, I);

@@ -31,6 +31,9 @@ public class TcpTests
             Assert.True(WaitFor(() => server.GetClientList().Any(c => c.m_State == clsAcceptableClient.eClientState.eOk)));
             client.SendMsg("hello");
             Assert.True(WaitFor(() => got.Contains("hello")));
+            client.SendMsg("one\r\ntwo");
+            Assert.True(WaitFor(() => got.Contains("one") && got.Contains("two")));
+            Assert.DoesNotContain("", got);
             server.SendMsgToAllAuthenticationClient("news");
             Assert.True(WaitFor(() => rec.Contains("news")));
         }
