@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using VelraTor;
+using clsDatabase = VelraTor.clsDatabase;
 using MSILog;
 using BRIREVEL;
 using BRADATEC;

@@ -15,7 +15,7 @@ namespace ValvaFen
     /// </summary>
     class clsDatabaseRecycling
     {
-        bool m_bContinue = false;
+        bool m_bContinue = true;
         string m_strConnectionString;
         public clsDatabaseRecycling(string strConnectionString)
         {

@@ -66,11 +66,11 @@ namespace ValvaFen
                     {
                         try
                         {
-                            // Adding "00" ranks a whole year before any of its months. For
-                            // example, "1402" becomes 140200, which is <= 140211, so the whole
-                            // year folder goes. "1403" becomes 140300, which is above the cut-off,
-                            // so its month folders are checked one by one.
-                            int iDate = Convert.ToInt32(strYearName + "00");
+                            // Adding "12" ranks a whole year by its last month. For example,
+                            // "1401" becomes 140112, which is <= 140211, so the whole year folder
+                            // goes. "1402" becomes 140212, which is above the cut-off, so its
+                            // month folders are checked one by one.
+                            int iDate = Convert.ToInt32(strYearName + "12");
                             if (iDate <= iDateForDelete)
                             {
                                 DeleteDirectories(strYear);

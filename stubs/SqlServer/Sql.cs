@@ -507,7 +507,7 @@ namespace SqlServer
             if (Regex.IsMatch(s, @"^CREATE\s+TABLE\b", I)) s = Columns(s);
             s = Regex.Replace(s, @"(?:(?<db>\[[^\]]+\]|[A-Za-z_]\w*)\.(?:\[?dbo\]?)?\.?)?\b(?<v>sysobjects|sysdatabases|sys\.(?:objects|all_objects|tables|views|databases)|INFORMATION_SCHEMA\.(?:TABLES|COLUMNS|TABLE_CONSTRAINTS))\b", SysView, I);
             s = Regex.Replace(s, @"(?<![\w\]\.])(\[[^\]]+\]|[A-Za-z_]\w*)\s*\.\s*(?:\[dbo\]|dbo)?\s*\.(?=\s*[\[A-Za-z_])", m => Attach(m.Groups[1].Value), I);
-            s = Regex.Replace(s, @"(?<![\w\]\.])(\[dbo\]|dbo)\s*\.", "", I);
+            s = Regex.Replace(s, @"(?<![\]\.])(\[dbo\]|(?<!\w)dbo)\s*\.", "", I);
             s = Regex.Replace(s, @"\{\s*fn\s+NOW\s*\(\s*\)\s*\}|\bGETDATE\s*\(\s*\)|\bCURRENT_TIMESTAMP\b", Now, I);
             s = Regex.Replace(s, @"\bSCOPE_IDENTITY\s*\(\s*\)|@@IDENTITY\b", "last_insert_rowid()", I);
             s = Regex.Replace(s, @"@@ROWCOUNT\b", "changes()", I);
