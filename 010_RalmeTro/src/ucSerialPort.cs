@@ -45,7 +45,7 @@ namespace RalmeTro
             if (this.cmbBoxPortList.InvokeRequired)
             {
                 SetPortListHandler d = new SetPortListHandler(this.OnSetPortList);
-                this.Invoke(d, new object[] { strPortList });
+                this.cmbBoxPortList.Invoke(d, new object[] { strPortList });
             }
             else
             {

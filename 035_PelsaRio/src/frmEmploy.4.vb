@@ -84,7 +84,7 @@ Partial Public Class frmEmploy
         ' Tag 0 tells cmbCompanyUnit to reload its list in the background on the next selection
         ' change, because units may be edited in the form opened here.
         cmbCompanyUnit.Tag = 0
-        Dim frm As New LandaLio.frm2(sConnect, iUserId, sUserAccess, "CompanyUnit")
+        Dim frm As New LandaLio.CdDesForm(sConnect, iUserId, sUserAccess, "CompanyUnit")
         frm.MdiParent = Me.MdiParent
         frm.Text = "معرفي واحدهای شرکت"
         frm.Show()

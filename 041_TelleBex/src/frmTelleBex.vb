@@ -29,8 +29,8 @@ Public Class frmTelleBex
     End Sub
 
     Private Sub OnUDPReceive(strRec As String) Handles m_UdpReceiver.m_eventReceived
-        If strRec.Contains("NorvivexServer:") = True Then
-            Dim arrNorvivexServer() As String = strRec.Replace("NorvivexServer:", "").Split("*")
+        If strRec.Contains("TelsaServer:") = True Then
+            Dim arrNorvivexServer() As String = strRec.Replace("TelsaServer:", "").Split("*")
             Try
                 Dim iConect As Integer = 0
                 Dim arrFields(3) As String
@@ -444,7 +444,7 @@ Public Class frmTelleBex
             m_UdpSender = New clsUDPSender(2050)
             m_UdpReceiver = New clsUDPReceiver(2000)
 
-            m_UdpSender.Send("GetNorvivexServer!")
+            m_UdpSender.Send("GetTelsaServer!")
             Application.DoEvents()
 
             StartUdpToFindNorvivexServer()

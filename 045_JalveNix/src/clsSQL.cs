@@ -35,7 +35,7 @@ namespace JalveNix
             DataSet ds = new DataSet();
             string strErr = "";
             string strCommand = " SELECT p.iUserId , cp.chPFName, cp.chName, u.NickName, p.iKartNo "+
-                                " FROM [ElriRix].[dbo].[tblIMS_Personnel] as p "+
+                                " FROM [dbo].[tblIMS_Personnel] as p "+
                                 "   inner join [dbo].[tblIMS_CompanyPerson] as cp "+
                                 "   on p.iUserId = cp.iId "+
                                 "   inner join [dbo].[User] as u "+
@@ -171,7 +171,7 @@ namespace JalveNix
             DataSet ds = new DataSet();
             string strErr = "";
             string strSql = " SELECT p.iUserId , cp.chPFName, cp.chName, u.NickName, p.iKartNo "+
-                            " FROM [ElriRix].[dbo].[tblIMS_Personnel] as p "+
+                            " FROM [dbo].[tblIMS_Personnel] as p "+
                             "   inner join [dbo].[tblIMS_CompanyPerson] as cp "+
                             "   on p.iUserId = cp.iId "+
                             "   inner join [dbo].[User] as u "+

@@ -325,7 +325,7 @@ Partial Class frmMeeting
         'mskDate
         '
         Me.mskDate.Location = New System.Drawing.Point(16, 104)
-        Me.mskDate.Mask = "13##/##/##"
+        Me.mskDate.Mask = "####/##/##"
         Me.mskDate.Name = "mskDate"
         Me.mskDate.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.mskDate.Size = New System.Drawing.Size(82, 21)

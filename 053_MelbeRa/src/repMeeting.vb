@@ -220,6 +220,10 @@ Public Class repMeeting
         cmbCPNameCd.SelectedIndex = cmbCPName.SelectedIndex
     End Sub
 
+    Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
+        Me.Close()
+    End Sub
+
     Private Sub dgMeeting_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgMeeting.CellClick
         ' A header click gives row index -1.
         If e.RowIndex < 0 Then Exit Sub

@@ -122,8 +122,9 @@ Public Class CdDesForm
         Try
             lblRecNo.Text = ""
             Dim cls As New cls_CdDes
-            ' The filter is appended to the table name, so rows with code -1 are never listed.
-            sResult = cls.Load(iUserId, sConnect, "tblIMS_" & sFormName & " where iCd<>-1 ")
+            ' Load takes a bare table name; the blank row with code -1 sorts first and is not listed.
+            sResult = cls.Load(iUserId, sConnect, "tblIMS_" & sFormName)
+            If sResult.StartsWith("-1|~") Then sResult = Mid(sResult, 5)
             Select Case sResult
                 Case "Z1"
                 Case "Error"

@@ -281,7 +281,7 @@ namespace DraleDor
         /// Raw strValue of the first match. A null column converts to "" through DBNull.ToString. A
         /// miss also returns "".
         /// </summary>
-        public string GetStrValue_WithoutEncription(string strTFPointer, int iSequence)
+        public string GetStrValue_WithoutEncription(string strTFPointer, int iSequence = 1)
         {
             DataSet ds = new DataSet();
             string strOutMsg = "";
@@ -385,7 +385,7 @@ namespace DraleDor
         /// <summary>
         /// Deletes only rows matching all three of pointer, record id and sequence.
         /// </summary>
-        public bool DeleteSetting(string strTFPointer, string strRecordId, int iSequence)
+        public bool DeleteSetting(string strTFPointer, string strRecordId, int iSequence = 1)
         {
             try
             {
@@ -625,7 +625,7 @@ namespace DraleDor
         /// Existence and update are keyed by pointer and record id. The sequence is used only when
         /// a new row is inserted.
         /// </summary>
-        public bool IfExistUpdateElseInsertIntValue(string strTFPointer, int iIntValue, string strRecordId, int iSequence)
+        public bool IfExistUpdateElseInsertIntValue(string strTFPointer, int iIntValue, string strRecordId, int iSequence = 1)
         {
             if (IsExistIntValue(strTFPointer, strRecordId))
             {
@@ -640,7 +640,7 @@ namespace DraleDor
         /// <summary>
         /// Decides by any row with this pointer and sequence, whatever its strValue.
         /// </summary>
-        public bool IfExistUpdateElseInsertStrValue_WithoutEncription(string strTFPointer, string strStrValue, int iSequence)
+        public bool IfExistUpdateElseInsertStrValue_WithoutEncription(string strTFPointer, string strStrValue, int iSequence = 1)
         {
             if (IsExistStrValue(strTFPointer, iSequence))
             {
@@ -652,7 +652,7 @@ namespace DraleDor
             }
         }
 
-        public bool IfExistUpdateElseInsertStrValue_WithoutEncription(string strTFPointer, string strStrValue,string strRecordId, int iSequence)
+        public bool IfExistUpdateElseInsertStrValue_WithoutEncription(string strTFPointer, string strStrValue,string strRecordId, int iSequence = 1)
         {
             if (IsExistStrValue(strTFPointer, strRecordId))
             {

@@ -23,7 +23,7 @@ Public Class clsLanriTro
         Dim ENameTyp As String
         ENameTyp = personnelAccess.Search_ENameType(iUId, ConnectionString)
 
-        If personnelAccess.Access(iUId, ConnectionString, ENameTyp, "frmBuildingDef", "معرفی ساختمان های شرکت") = False Then
+        If personnelAccess.Access(iUId, ConnectionString, ENameTyp, "frmCompanyBuilding", "معرفی ساختمان های شرکت") = False Then
             Return 0
         End If
 

@@ -189,6 +189,7 @@ Partial Public Class frmCartabl
 
     Private Sub btnRe2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         grpSearchHalf.Visible = False
+        grpButton.Visible = True
     End Sub
 
     Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -360,26 +360,26 @@ Partial Public Class frmCompanyPerson
         ' The code window opens only after the access check passes. Each click opens a new window
         ' as a child of this form's MDI parent.
         Dim bAccess As Boolean = clsA.Access(iUserId, sConnect, sUserAccess, "CJobGroup", "معرفي گروه شغلي شرکت ها") : If bAccess = False Then Exit Sub
-        Dim frm2 As New LandaLio.frm2(sConnect, iUserId, sUserAccess, "CJobGroup") : frm2.MdiParent = MdiParent : frm2.Show()
+        Dim frm2 As New LandaLio.CdDesForm(sConnect, iUserId, sUserAccess, "CJobGroup") : frm2.MdiParent = MdiParent : frm2.Show()
     End Sub
     Private Sub btnPJobTitle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPJobTitle.Click 'پست يا سمت 
         Dim clsA As New DalteZa.clsPersonnelAccess
 
         Dim bAccess As Boolean = clsA.Access(iUserId, sConnect, sUserAccess, "PJobTitle", "معرفي سمت ها") : If bAccess = False Then Exit Sub
-        Dim frm2 As New LandaLio.frm2(sConnect, iUserId, sUserAccess, "PJobTitle") : frm2.MdiParent = MdiParent : frm2.Show()
+        Dim frm2 As New LandaLio.CdDesForm(sConnect, iUserId, sUserAccess, "PJobTitle") : frm2.MdiParent = MdiParent : frm2.Show()
     End Sub
     Private Sub btnCity_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCity.Click 'تعريف شهر
         Dim clsA As New DalteZa.clsPersonnelAccess
 
         Dim bAccess As Boolean = clsA.Access(iUserId, sConnect, sUserAccess, "City", "معرفي شهرها") : If bAccess = False Then Exit Sub
-        Dim frm2 As New LandaLio.frm2(sConnect, iUserId, sUserAccess, "City") : frm2.MdiParent = MdiParent : frm2.Show()
+        Dim frm2 As New LandaLio.CdDesForm(sConnect, iUserId, sUserAccess, "City") : frm2.MdiParent = MdiParent : frm2.Show()
 
     End Sub
     Private Sub btnCustLevel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCustLevel.Click 'تعريف سطح مشتريان
         Dim clsA As New DalteZa.clsPersonnelAccess
 
         Dim bAccess As Boolean = clsA.Access(iUserId, sConnect, sUserAccess, "CustLevel", "معرفي سطوح مشتریان") : If bAccess = False Then Exit Sub
-        Dim frm2 As New LandaLio.frm2(sConnect, iUserId, sUserAccess, "CustLevel") : frm2.MdiParent = MdiParent : frm2.Show()
+        Dim frm2 As New LandaLio.CdDesForm(sConnect, iUserId, sUserAccess, "CustLevel") : frm2.MdiParent = MdiParent : frm2.Show()
 
     End Sub
 

@@ -289,6 +289,7 @@ Partial Public Class frmCompanyPerson
     End Sub
 
     Private Sub btnEmploy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEmploy.Click
+#If PelsaRio Then
         Dim frm As PelsaRio.frmEmploy
 
         ' Zero passes through unchanged. Any other id is sent one higher, e.g. 5 opens the
@@ -296,6 +297,7 @@ Partial Public Class frmCompanyPerson
         frm = New PelsaRio.frmEmploy(sConnect, iUserId, sUserAccess, IIf(nEmployId.Value = 0, 0, nEmployId.Value + 1))
         frm.MdiParent = Me.MdiParent
         frm.Show()
+#End If
 
     End Sub
     Private Sub btnCartablVoice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCartablVoice.Click
@@ -381,6 +383,7 @@ Partial Public Class frmCompanyPerson
                 TFPointer = dtCurrDS.Rows(0)(0).ToString
             End If
         End If
+#If TFUITable Then
         Dim insum As New List(Of TFUITable.clsInput)
         ' Without a TF_Id the table opens with an empty filter.
         If TFPointer.Length > 0 Then
@@ -390,6 +393,7 @@ Partial Public Class frmCompanyPerson
         End If
         Dim frm As New TFUITable.frmShowTable(sConnect, insum)
         frm.ShowDialog()
+#End If
 
     End Sub
 
@@ -481,9 +485,11 @@ Partial Public Class frmCompanyPerson
         End If
         ' Passes the finance form an insert statement for an IsDone=0 record of this customer.
         ' CLng(Val()) reduces the id to its leading numeric part.
+#If NorreMex Then
         Dim aFrmFinance = New NorreMex.FormFinance(sConnect, iUserId, sUserPasswordDll, "insert into tblSTORE_FinanceForm (IsDone,CPID)values (0," & CLng(Val(lblId.Text)) & ")", "")
         aFrmFinance.MdiParent = Me.MdiParent
         aFrmFinance.Show()
+#End If
 
     End Sub
 
@@ -492,10 +498,12 @@ Partial Public Class frmCompanyPerson
             Me.msg.ShowMessage(0, ".لطفاً ابتدا شرکت را انتخاب نمائید", "خطا", "تاًييد", "", " ", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign)
             Exit Sub
         End If
+#If ElviZa Then
         Dim objRepFinance As ElviZa.repFinance = New ElviZa.repFinance(sConnect, iUserId, sUserAccess, lblId.Text)
 
         objRepFinance.MdiParent = Me.MdiParent
         objRepFinance.Show()
+#End If
     End Sub
 
     Private Sub dgNo_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgNo.CellContentClick
@@ -523,6 +531,7 @@ Partial Public Class frmCompanyPerson
         If Not objPAccess.Access(iUserId, sConnect, sUserAccess, "SellFacture", "فاکتور فروش") Then
             Exit Sub
         End If
+#If ZalreVan Then
         Dim aFrmFactur = New ZalreVan.FormSellFacture(sConnect, iUserId, sUserPasswordDll, "", Me.txtName.Text, ZalreVan.FormSellFacture.EFactureType.Sell)
         ' The form may already be disposed once constructed. It is then closed instead of shown.
         If aFrmFactur.IsDisposed Then
@@ -531,5 +540,6 @@ Partial Public Class frmCompanyPerson
             aFrmFactur.Show()
         End If
 
+#End If
     End Sub
 End Class

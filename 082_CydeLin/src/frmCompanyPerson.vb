@@ -22,8 +22,6 @@ Partial Public Class frmCompanyPerson
     Private bChange As Boolean
     Private iFormId As Integer
     Private iIndex As Integer
-    Private sGroup As String
-    Private iMaxFixQNo As Integer
     Private sFilePath As String
     Private iUserUnit As Integer
     ''' <summary>

@@ -6,7 +6,6 @@ using FarsiLibrary.Win;
 using System.Data;
 using System.Data.SqlClient;
 using System.Linq;
-using Microsoft.Reporting.WinForms;
 using System.Net.NetworkInformation;
 namespace ZalreVan
 {

@@ -470,7 +470,7 @@ Partial Class frmPersonnel
          '
          Me.mskEndWDate.Enabled = False
          Me.mskEndWDate.Location = New System.Drawing.Point(255, 102)
-         Me.mskEndWDate.Mask = "####/##/##"
+         Me.mskEndWDate.Mask = "13##/##/##"
          Me.mskEndWDate.Name = "mskEndWDate"
          Me.mskEndWDate.RightToLeft = System.Windows.Forms.RightToLeft.No
          Me.mskEndWDate.Size = New System.Drawing.Size(110, 21)
@@ -479,7 +479,7 @@ Partial Class frmPersonnel
          'mskStartWDate
          '
          Me.mskStartWDate.Location = New System.Drawing.Point(255, 80)
-         Me.mskStartWDate.Mask = "####/##/##"
+         Me.mskStartWDate.Mask = "13##/##/##"
          Me.mskStartWDate.Name = "mskStartWDate"
          Me.mskStartWDate.RightToLeft = System.Windows.Forms.RightToLeft.No
          Me.mskStartWDate.Size = New System.Drawing.Size(110, 21)
@@ -920,7 +920,7 @@ Partial Class frmPersonnel
          'mskBirthDate
          '
          Me.mskBirthDate.Location = New System.Drawing.Point(255, 58)
-         Me.mskBirthDate.Mask = "####/##/##"
+         Me.mskBirthDate.Mask = "13##/##/##"
          Me.mskBirthDate.Name = "mskBirthDate"
          Me.mskBirthDate.RightToLeft = System.Windows.Forms.RightToLeft.No
          Me.mskBirthDate.Size = New System.Drawing.Size(110, 21)
@@ -948,7 +948,7 @@ Partial Class frmPersonnel
          'mskBimeDate
          '
          Me.mskBimeDate.Location = New System.Drawing.Point(255, 124)
-         Me.mskBimeDate.Mask = "####/##/##"
+         Me.mskBimeDate.Mask = "13##/##/##"
          Me.mskBimeDate.Name = "mskBimeDate"
          Me.mskBimeDate.RightToLeft = System.Windows.Forms.RightToLeft.No
          Me.mskBimeDate.Size = New System.Drawing.Size(110, 21)

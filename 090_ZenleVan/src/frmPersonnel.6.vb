@@ -217,7 +217,7 @@ Partial Public Class frmPersonnel
     Private Sub btnCompanyUnit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCompanyUnit.Click
         Dim frm As New DalteZa.clsPersonnelAccess
         If frm.Access(iUserId, sConnect, sUserAccess, "CompanyUnit", "معرفي واحدهای شرکت") = False Then Exit Sub
-        Dim frmCompanyUnit As New LandaLio.frm2(sConnect, iUserId, sUserAccess, "CompanyUnit")
+        Dim frmCompanyUnit As New LandaLio.CdDesForm(sConnect, iUserId, sUserAccess, "CompanyUnit")
         frmCompanyUnit.MdiParent = Me.MdiParent
         frmCompanyUnit.Show()
     End Sub

@@ -214,13 +214,13 @@ Partial Public Class frmPersonnelStrap
       End Try
    End Sub
 
-   Private Sub btnMLate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+   Private Sub btnMLate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStrap.Click
       Try
          Dim i As Integer
          Dim r() = Split(txtLate.Text, ":")
          Dim iDirerlast As Integer = Val(r(0)) * 60 + Val(r(1))
 
-         r = Split(txtLateNo.Text, ":")
+         r = Split(txtEnd.Text, ":")
          Dim iDirerTotal As Integer = Val(r(0)) * 60 + Val(r(1))
          Dim iIn, iOut As Integer
          Dim ch As String = ""

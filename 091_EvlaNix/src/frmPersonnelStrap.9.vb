@@ -330,7 +330,7 @@ Partial Public Class frmPersonnelStrap
         End With
     End Sub
 
-    Private Sub txtLateNo_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles h4.TextChanged, txtLateNo.TextChanged, txtDailyWorkNo.TextChanged, txtKartNo.TextChanged, txtParticularDayNo.TextChanged
+    Private Sub txtLateNo_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HoursBox.TextChanged, txtLateNo.TextChanged, txtDailyWorkNo.TextChanged, txtKartNo.TextChanged, txtParticularDayNo.TextChanged
         ' An empty slip grid means the data is still loading. Recalculation runs only when no
         ' saved slip id is shown, so a stored slip is never recomputed.
         If dgStrap.Rows.Count = 0 Then Exit Sub

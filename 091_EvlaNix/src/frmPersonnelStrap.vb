@@ -56,6 +56,7 @@ Partial Public Class frmPersonnelStrap
     Dim sConnect As String
     Dim sUserAccess As String
     Dim bFullaccess As Boolean
+    Dim CalendarUtils As New clsIMS_Module
 
     ''' <summary>
     ''' The "A" entry point is the ANSI version. A VB Declare without an Ansi, Unicode or Auto

@@ -32,6 +32,6 @@ Partial Public Class frmGroupComponentProduct
     ''' Ansi together with the "A" entry point sends the layout identifier as single-byte text. A
     ''' zero result means no layout was loaded.
     ''' </summary>
-    Public Declare Ansi Function LoadKeyboardLayout Lib "user32" Alias "LoadKeyboardLayoutA" (ByRef pwszKLID As String, ByVal Flags As Integer) As Integer
+    Public Declare Ansi Function LoadKeyboardLayout Lib "user32" Alias "LoadKeyboardLayoutA" (ByVal pwszKLID As String, ByVal Flags As Integer) As Integer
 
 End Class

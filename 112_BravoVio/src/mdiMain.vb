@@ -166,7 +166,7 @@ Partial Public Class mdiMain
     ''' holds. Assigning a new form moves those handlers to it, and assigning Nothing detaches them.
     ''' After the form closes, the field still refers to the closed instance until it is reassigned.
     ''' </summary>
-    Friend WithEvents m_frmCompanyPerson As System.Windows.Forms.Form ' CydeLin.frmCompanyPerson once 082 builds
+    Friend WithEvents m_frmCompanyPerson As CydeLin.frmCompanyPerson
 
 
 #End Region

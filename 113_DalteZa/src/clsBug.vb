@@ -6,7 +6,7 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class clsBug
 
-    Public Sub Save(ByVal iUId As Integer, ByVal sConnect As String, ByVal chSystemUserName As String, ByVal chFunctionName As String, ByVal chInputData As String, ByVal chSQL As String, Optional ByVal iMsgBoxStyle As Integer = 7, Optional ByVal iSeverity As Integer = 0, Optional ByVal chError As String = "", Optional ByVal bServer As Boolean = True, Optional ByVal iProjectCd As Integer = 0)
+    Public Sub Save(ByVal iUId As Integer, ByVal sConnect As String, ByVal chSystemUserName As String, ByVal chFunctionName As String, Optional ByVal chInputData As String = "", Optional ByVal chSQL As String = "", Optional ByVal iMsgBoxStyle As Integer = 7, Optional ByVal iSeverity As Integer = 0, Optional ByVal chError As String = "", Optional ByVal bServer As Boolean = True, Optional ByVal iProjectCd As Integer = 0)
         ' Called from a Catch block, so Err holds the exception being handled.
         If chError = "" Then chError = Err.Description
         Try

@@ -665,6 +665,7 @@ Public Class clsCreateTables
                                 "[bDelete] [bit] NULL , " & _
                                 "[iDate] [int] NULL , " & _
                                 "[iCustNo] [int] NULL , " & _
+                                "[chAtachFile] [nvarchar] (255) COLLATE Arabic_CI_AS NULL , [TF_Id] [nvarchar] (50) COLLATE Arabic_CI_AS NULL , " & _
                                 "[iCustLevelCd] [int] NULL " & _
                               ") ON [PRIMARY]"
             cmd.ExecuteNonQuery()
@@ -1442,7 +1443,7 @@ Public Class clsCreateTables
                               "[chPic1] [nvarchar] (100) COLLATE Arabic_CI_AS NULL ," & _
                               "[chPic2] [nvarchar] (100) COLLATE Arabic_CI_AS NULL ," & _
                               "[iTreeId] [int] NULL , " & _
-                              "[ProductPriceInDollar] [int] NULL " & _
+                              "[ProductPriceInDollar] [int] NULL , [DollarPrice] [int] NULL " & _
                               ") " & _
                               "ON [PRIMARY] TEXTIMAGE_ON [PRIMARY] "
             cmd.ExecuteNonQuery()

@@ -11,12 +11,12 @@ Public Class clsStore
             Dim sSqls As String
             Dim dr As SqlDataReader
             Dim fdate, tDate As DateTime
-            Dim fDay As Integer = 32
+            Dim fDay As Integer = 31
             Select Case iMonth
-                Case 6, 7, 8, 9, 10
-                    fDay = 31
-                Case 11
+                Case 7, 8, 9, 10, 11
                     fDay = 30
+                Case 12
+                    fDay = 29
             End Select
             Dim iSell As Integer = 0
             Dim iRemove As Integer = 0

@@ -643,6 +643,7 @@ namespace SqlServer
                     r.Rows.Add(row);
                 }
                 for (int k = 0; k < decl.Length; k++) r.Columns[k] = Column(rd.GetName(k), decl[k], r.Rows.Select(x => x[k]).Where(x => x != null).ToList());
+                if (decl.Length == 1 && sql.Contains("FROM sqlite_sequence")) { r.Columns[0].Kind = 'm'; r.Columns[0].Size = 0; } // IDENT_CURRENT is numeric(38,0)
                 r.Count = r.Rows.Count;
                 if (m_browse)
                     foreach (DataRow info in rd.GetSchemaTable().Rows)

@@ -1,0 +1,28 @@
+Imports System.Data.SqlClient
+''' <summary>
+''' The database calls of this part's forms (g_DatabaseMng), on frmAccountHistory.Con: the user's
+''' password check and a customer's sale factures and finance forms.
+''' </summary>
+Public Class clsDatabaseManager
+    Public Function CheckUser(ByVal iUserID As Integer, ByVal strPassword As String) As Boolean
+        Dim ds As New DataSet
+        Fill(ds, "select Password from [User] where Id=@p", iUserID)
+        Return ds.Tables(0).Rows.Count = 1 AndAlso Trim(ds.Tables(0).Rows(0)("Password")) = strPassword
+    End Function
+
+    Public Sub Get_tblSTORE_SellFacture(ByRef ds As DataSet, ByVal lCPID As Long)
+        Fill(ds, "select FormID,FactureNO,IsPre,IsDone,PurchaserCPID,TotalPrice,IsDeleted,FormDate from tblSTORE_SellFacture where IsDeleted=0 and IsPre=0 and PurchaserCPID=@p", lCPID)
+    End Sub
+
+    Public Sub Get_tblSTORE_FinanceForm(ByRef ds As DataSet, ByVal lCPID As Long)
+        Fill(ds, "select FormID,FactureNO,IsDone,CPID,CallType,TotalCash,TotalCheque,TotalTransfer,IsDeleted,FormDate,RelatedType,RelatedID from tblSTORE_FinanceForm where IsDeleted=0 and CPID=@p", lCPID)
+    End Sub
+
+    Private Sub Fill(ByVal ds As DataSet, ByVal strQuery As String, ByVal p As Object)
+        Using c As New SqlConnection(frmAccountHistory.Con)
+            Dim cmd As New SqlCommand(strQuery, c)
+            cmd.Parameters.AddWithValue("@p", p)
+            Call New SqlDataAdapter(cmd).Fill(ds)
+        End Using
+    End Sub
+End Class

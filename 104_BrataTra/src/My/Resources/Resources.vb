@@ -1,0 +1,14 @@
+Namespace My.Resources
+
+    ''' <summary>The project's images (My\Resources\Resources.resx).</summary>
+    Friend Module Resources
+        Private ReadOnly resourceMan As New Global.System.Resources.ResourceManager("BrataTra.Resources", GetType(Resources).Assembly)
+
+        Friend ReadOnly Property ZoomHS() As System.Drawing.Bitmap
+            Get
+                Return CType(resourceMan.GetObject("ZoomHS"), System.Drawing.Bitmap)
+            End Get
+        End Property
+    End Module
+
+End Namespace

@@ -1,0 +1,4 @@
+-- The sale invoice headers that frmStrapFacture lists (the store program writes them); no code creates
+-- the table. Batches end with GO.
+CREATE TABLE [dbo].[tblSTORE_SellFacture] ([FormID] [int] IDENTITY(1,1) NOT NULL PRIMARY KEY, [FactureNO] [decimal] (18, 0) NOT NULL, [FormDate] [datetime] NULL, [Title] [nvarchar] (50) NULL, [IsPre] [bit] NOT NULL DEFAULT (0), [IsDone] [bit] NOT NULL DEFAULT (0), [IsDeleted] [bit] NOT NULL DEFAULT (0), [PurchaserCPID] [int] NULL, [RequesterID] [int] NULL, [RequesterName] [nvarchar] (100) NULL, [SellerName] [nvarchar] (100) NULL, [SellerTel] [nvarchar] (50) NULL, [TotalPrice] [decimal] (18, 0) NULL, [Discount] [nvarchar] (50) NULL, [DiscountComment] [nvarchar] (200) NULL, [Discount2] [nvarchar] (50) NULL, [DiscountComment2] [nvarchar] (200) NULL, [Discount3] [nvarchar] (50) NULL, [DiscountComment3] [nvarchar] (200) NULL, [Comments] [nvarchar] (4000) NULL)
+GO
