@@ -317,6 +317,12 @@ namespace DataConversion
         NO_CONVERTOR_FOUND = 3,
         ERROR_IN_CONVERSION = 4,
         INVALID_ARG = 5,
+        dllRetVal_Success = CONVERSION_SUCCESSFULL,
+        dllRetVal_ErrInOpenInputFile = ERROR_IN_OPENING_INPUT_FILE,
+        dllRetVal_ErrInOpenOutputFile = ERROR_IN_OPENING_OUTPUT_FILE,
+        dllRetVal_ErrInNoConverter = NO_CONVERTOR_FOUND,
+        dllRetVal_Failed = ERROR_IN_CONVERSION,
+        dllRetVal_InvalidArgs = INVALID_ARG,
     }
 
 }

@@ -26,7 +26,7 @@ namespace NorlaTor
         /// <returns>file server name</returns>
         public string GetFileServer()
         {
-            return "";
+            return new DraleDor.clsGeneralSetting(m_strConnectionString).GetStrValue_WithoutEncription("5c8c059c-b815-4c0b-9fc2-8f2d67289dbb", 1);
         }
 
 
@@ -112,7 +112,23 @@ namespace NorlaTor
         /// <param name="iSaveType">save format</param>
         public bool UpdateCallInfo(string strId, int iIsProcess, int iSaveType)
         {
-            return true;
+            try
+            {
+                using (SqlConnection conn = new SqlConnection(m_strConnectionString))
+                using (SqlCommand cmd = new SqlCommand("update [dbo].[OfflineCallInfo] set IsFax=@IsFax, SaveType=@SaveType where TF_Id=@TF_Id", conn))
+                {
+                    cmd.Parameters.AddWithValue("@IsFax", iIsProcess);
+                    cmd.Parameters.AddWithValue("@SaveType", iSaveType);
+                    cmd.Parameters.AddWithValue("@TF_Id", strId);
+                    conn.Open();
+                    return cmd.ExecuteNonQuery() > 0;
+                }
+            }
+            catch (Exception ex)
+            {
+                clsMain.g_LogMng.AddExceptionLog(ex.Message, 1, 3);
+                return false;
+            }
         }
     }
 }
