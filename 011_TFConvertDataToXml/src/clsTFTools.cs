@@ -82,6 +82,7 @@ namespace TFConvertDataToXml
             clsTelsaFramWork.clsRow row = this.m_DBTF.GetRow("TelsaFrameWork", strNodeId, ref strError);
             switch (this.m_TFMng.GetColor(strTableName, strNodeId))
             {
+                case eColor.eBlack:
                 case eColor.TelsaFrameWorkGreen:
                     returnElement.m_strHeader = this.GetData(row.m_strID);
                     break;

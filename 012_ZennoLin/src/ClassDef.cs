@@ -63,13 +63,14 @@ namespace ZennoLin
         eMasterOfRelation = MASTER_OF_PROPERTYRELATION_OF, eDetailOfRelation = DETAIL_OF_PROPERTYRELATION_OF, DetailOfRelation = DETAIL_OF_PROPERTYRELATION_OF,
         tcGetChildRows = DETAIL_OF_PROPERTYRELATION_OF, ColumnTableId = DETAIL_OF_PROPERTYRELATION_OF, eXMLLanguageGeneratorFunc = DETAIL_OF_PROPERTYRELATION_OF,
         eData_Child_Data_GetSPO_GuidOfData = DETAIL_OF_PROPERTYRELATION_OF, IsTableColumnId = MASTER_OF_PROPERTYRELATION_OF, eRelatedRevFunc = MASTER_OF_PROPERTYRELATION_OF,
-        IdColumnIsPk = WITH_PROPERTY, eRelatedFunc = PROPERTY_OF,
-        // Commands of other callers that this engine does not answer (MainFunc gives them an empty list).
+        IdColumnIsPk = WITH_PROPERTY, eRelatedFunc = PROPERTY_OF, GetHasRight = PROPERTY_OF, GetSingleValue = DETAIL_OF_PROPERTYRELATION_OF,
+        TelsaWork_RelatedProperty = PROPERTY_OF, TelsaWork_RelatedType = RELATION_OF_AS_MASTER, TelsaWork_RelatedChild = DETAIL_OF_PROPERTYRELATION_OF, TelsaWork_IsInRelation = WITH_PROPERTY,
+        // Commands of other callers: MainFunc answers those its switch names and gives the others an empty list.
         GetRow = 18, GET_ROW, GetListOfChilds, GetListOfParents, GetListOfParentsRelation, GetListOfTable, GetListOfTableRelation,
-        GetParent_ByGuid, GetPropertyAfterTag, GetSingleValue, GetHasRight, GetIdsFromCache, GetTablesRowsIdsFromTablesRows,
+        GetParent_ByGuid, GetPropertyAfterTag, GetIdsFromCache, GetTablesRowsIdsFromTablesRows,
         CALL_STORE_PROCEDURE, COMMAND_CELL_IN_RELATION_EQUAL_DETAIL, COMMAND_CELL_IN_RELATION_EQUAL_MASTER, COMMAND_DATA_AS_RELATION_ROWS,
         COMMAND_DATA_AS_VALID, COMMAND_DATA_SHOW_WITH_PROPERTY, InsertInternal_MainOfNode,
-        InternalPointing, PropertyOfNode, TelsaWork_IsInRelation, TelsaWork_RelatedChild, TelsaWork_RelatedProperty, TelsaWork_RelatedType,
+        InternalPointing, PropertyOfNode,
         ValidData, eClassInfoFunc, eData_CallItself_GetHistoryPaint, eData_Parent_GetSPO_GuidOfDators,
         eData_Parent_GetSPO_GuidOfLinkers, eExecuteID, eGetParentRowWithoutLinkInfo, eGetTableAllRowsByParentRow_Active_OrderBySortDesc_WithoutLinkInfo,
         eSelectChildren, eSelectRecord

@@ -220,6 +220,10 @@ namespace ZennoLin
         {
             return GetChildren_Master_RedBlue(strTableName, strId);
         }
+        // Without a table name: the NorvivexFrameWork table, on which ExecuteCommand runs its queries.
+        public List<clsSharedColumnNorvivexFrameWork_CacheRow> GetRedBlueTreeNodeChildren(string strId) { return GetRedBlueTreeNodeChildren("NorvivexFrameWork", strId); }
+        public eColor GetColor(string strId) { return GetColor("NorvivexFrameWork", strId); }
+        public int GetNewChildOrder(string strMasterId) { return GetNewChildOrder("NorvivexFrameWork", strMasterId); }
 
         /// <summary>
         /// Answers one command, going to the TF cache table first. The cache lookup sets eInCache.
@@ -279,6 +283,7 @@ namespace ZennoLin
                         listTemp = MasterOf("NorvivexFrameWork", strID1);
                         break;
                     case eCommandType.PROPERTY_OF:
+                    case eCommandType.eData_CallItself_GetHistoryPaint:
                         listTemp = PropertiesOf("NorvivexFrameWork", strID1);
                         break;
                     case eCommandType.WITH_PROPERTY:
@@ -300,7 +305,19 @@ namespace ZennoLin
                         listTemp = MasterOfRelation("NorvivexFrameWork", strID1, strID2);
                         break;
                     case eCommandType.DETAIL_OF_PROPERTYRELATION_OF:
+                    case eCommandType.GetParent_ByGuid:
                         listTemp = DetailsOfRelation("NorvivexFrameWork", strID1, strID2);
+                        break;
+                    // The owners of the property rows tagged strID1.
+                    case eCommandType.GetPropertyAfterTag:
+                        foreach (clsSharedColumnNorvivexFrameWork_CacheRow r in GetChildren_Property_All("NorvivexFrameWork", strID1))
+                            listTemp = listTemp.Union(GetParent_Master_All("NorvivexFrameWork", r.m_strId), new clsListComparer()).ToList();
+                        break;
+                    // The property through which strID1's master holds it.
+                    case eCommandType.eData_Parent_GetSPO_GuidOfDators:
+                    case eCommandType.eData_Parent_GetSPO_GuidOfLinkers:
+                        foreach (clsSharedColumnNorvivexFrameWork_CacheRow r in GetParent_Master_All("NorvivexFrameWork", strID1))
+                            listTemp = listTemp.Union(GetParent_Property("NorvivexFrameWork", r.m_strId), new clsListComparer()).ToList();
                         break;
                     case eCommandType.eGetTableAllRowsByParentRow_Active_OrderBySortDesc_WithoutLinkInfo:
                         listTemp = m_DBNorvivexFrameWorkMng.QueryToListInNorvivexFrameWork(" select *  from TelsaFrameWork where MasterPointer='" + EscapeSql(strID1) + "' and NoActive=0 order by [Order] desc");
@@ -351,6 +368,7 @@ namespace ZennoLin
                 case eCommandType.MASTER_OF:
                     return "ac64e513-7fc9-4ec4-89d1-eb75e76e0bb1";
                 case eCommandType.PROPERTY_OF:
+                case eCommandType.eData_CallItself_GetHistoryPaint:
                     return "6436fcec-b9b5-4ab1-bc5b-df5401717f64";
                 case eCommandType.WITH_PROPERTY:
                     return "cb219e70-90a6-49bb-9c48-2b282587f700";
@@ -365,7 +383,12 @@ namespace ZennoLin
                 case eCommandType.MASTER_OF_PROPERTYRELATION_OF:
                     return "63cb651c-e665-4801-802a-65f8fd768cb3";
                 case eCommandType.DETAIL_OF_PROPERTYRELATION_OF:
+                case eCommandType.GetParent_ByGuid:
                     return "fcaa0e0f-7af5-4236-b264-ba6a90a602ec";
+                case eCommandType.GetPropertyAfterTag:
+                case eCommandType.eData_Parent_GetSPO_GuidOfDators:
+                case eCommandType.eData_Parent_GetSPO_GuidOfLinkers:
+                    return eCommand.ToString();
                 default: return "";
             }
         }

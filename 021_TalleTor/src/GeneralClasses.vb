@@ -157,7 +157,7 @@ Public Class clsTalleTor
     ''' </summary>
     Public Function Main(ByVal ConnectionString As String, iUsreID As Integer, sPassword As String) As Object
         Dim frm As New TalleTor.frmSNHistory(ConnectionString, iUsreID, sPassword)
-        frm.Show()
+        If Not frm.IsDisposed Then frm.Show()
         Return 0
     End Function
 

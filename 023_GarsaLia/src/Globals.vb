@@ -8,7 +8,19 @@ Imports ZennoLin
 Friend Module Globals
 
     Public g_DBMngNorvivexFrameWork As clsNorvivexFramWork
-    Public g_NorvivexFrameWork As MainClass
+    Public g_NorvivexFrameWork As ZennoLin.MainClass
+
+    Public ReadOnly Property g_DBMngTelsaFrameWork As clsTelsaFramWork
+        Get
+            Return g_DBMngNorvivexFrameWork
+        End Get
+    End Property
+
+    Public ReadOnly Property g_TelsaFrameWork As ZennoLin.MainClass
+        Get
+            Return g_NorvivexFrameWork
+        End Get
+    End Property
 
     Public g_DBMngTFCache As clsTFCache
     Public g_cElriRixDBId = "ae1f027d-915b-4b8e-8697-2c41b9331e27"

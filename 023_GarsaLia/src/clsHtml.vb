@@ -156,20 +156,20 @@ Public Class clsHtml
 
         Try
             Dim bCheck As Boolean = True
-            Dim arrInputs As New System.Collections.ObjectModel.Collection(Of ZennoLin.sNorvivexFrameWorkInputs)
-            arrInputs.Add(New ZennoLin.sNorvivexFrameWorkInputs(ZennoLin.eCommandType.eSelectRecord, "3c729959-0790-4f26-a887-88b26b79ed88", ""))
+            Dim arrInputs As New System.Collections.ObjectModel.Collection(Of ZennoLin.sTelsaFrameWorkInputs)
+            arrInputs.Add(New ZennoLin.sTelsaFrameWorkInputs(ZennoLin.eCommandType.eSelectRecord, "3c729959-0790-4f26-a887-88b26b79ed88", ""))
 
 
-            Dim collectionResults As List(Of DraleDor.clsSharedColumnNorvivexFrameWork_CacheRow) = g_NorvivexFrameWork.MainFunc(arrInputs, Nothing)
+            Dim collectionResults As List(Of DraleDor.clsSharedColumnTelsaFrameWork_CacheRow) = g_NorvivexFrameWork.MainFunc(arrInputs, Nothing)
 
-            Dim arrCollectionResults As List(Of DraleDor.clsSharedColumnNorvivexFrameWork_CacheRow) = collectionResults.ToList
+            Dim arrCollectionResults As List(Of DraleDor.clsSharedColumnTelsaFrameWork_CacheRow) = collectionResults.ToList
 
             ' Only the first child of each selected record is exported.
             For intLoop As Integer = 0 To arrCollectionResults.Count - 1
                 arrInputs.Clear()
-                arrInputs.Add(New ZennoLin.sNorvivexFrameWorkInputs(ZennoLin.eCommandType.eSelectChildren, arrCollectionResults(intLoop).m_strId, "3c729959-0790-4f26-a887-88b26b79ed88"))
-                Dim collectionResultsTemp As List(Of DraleDor.clsSharedColumnNorvivexFrameWork_CacheRow) = g_NorvivexFrameWork.MainFunc(arrInputs, Nothing)
-                Dim arrData As List(Of DraleDor.clsSharedColumnNorvivexFrameWork_CacheRow) = collectionResultsTemp.ToList
+                arrInputs.Add(New ZennoLin.sTelsaFrameWorkInputs(ZennoLin.eCommandType.eSelectChildren, arrCollectionResults(intLoop).m_strId, "3c729959-0790-4f26-a887-88b26b79ed88"))
+                Dim collectionResultsTemp As List(Of DraleDor.clsSharedColumnTelsaFrameWork_CacheRow) = g_NorvivexFrameWork.MainFunc(arrInputs, Nothing)
+                Dim arrData As List(Of DraleDor.clsSharedColumnTelsaFrameWork_CacheRow) = collectionResultsTemp.ToList
                 If arrData.Count <> 0 Then
                     bCheck = Export2Html(arrData(0).m_strId)
                 End If

@@ -37,9 +37,7 @@ Public Class frmCProgramDefine
         ' first : replace tabulations
         ' then : 
         Me.m_listDefine.Clear()
-        ' Lines are split only on Environment.NewLine, so text joined by a bare line feed counts
-        ' as one line.
-        Dim strLines() As String = Me.txtBoxCode.Text.Split(New String() {Environment.NewLine}, System.StringSplitOptions.None)
+        Dim strLines() As String = Me.txtBoxCode.Text.Split(New String() {vbCrLf, vbLf}, System.StringSplitOptions.None)
         For i As Integer = 0 To strLines.Length - 1
             Dim strLine As String = strLines(i)
             ' Remove Tabulation

@@ -5,7 +5,7 @@ Partial Class frmGarsaLia
     Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
     Friend WithEvents TableLayoutPanel36 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel47 As System.Windows.Forms.Panel
-    Friend WithEvents UcDGVVirtualOfGold As TFUIIDEApp.ucDGV
+    Friend WithEvents UcDGVVirtualOfGold As GarsaLia.ucDGV
     Friend WithEvents Panel48 As System.Windows.Forms.Panel
     Friend WithEvents btnVirtualOfGold As System.Windows.Forms.Button
     Friend WithEvents btnRefreshVirtualOfGold As System.Windows.Forms.Button
@@ -30,8 +30,8 @@ Partial Class frmGarsaLia
     Friend WithEvents ShowTableToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CheckPropertyRelationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TableLayoutPanel37 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents UcDGVAllRedNodes As TFUIIDEApp.ucDGV
-    Friend WithEvents UcDGVAllBlueNodes As TFUIIDEApp.ucDGV
+    Friend WithEvents UcDGVAllRedNodes As GarsaLia.ucDGV
+    Friend WithEvents UcDGVAllBlueNodes As GarsaLia.ucDGV
     Friend WithEvents TableLayoutPanel38 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents btnGettAllBlueNodes As System.Windows.Forms.Button
     Friend WithEvents btnGettAllRedNodes As System.Windows.Forms.Button

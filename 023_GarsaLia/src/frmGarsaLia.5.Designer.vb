@@ -50,7 +50,7 @@ Partial Class frmGarsaLia
     Friend WithEvents MakeSetupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ShowHelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RepairToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TelsaFrameWorkConstantToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NorvivexFrameWorkConstantToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents gBoxDetailOfPropertyRelationOf As System.Windows.Forms.GroupBox
 End Class

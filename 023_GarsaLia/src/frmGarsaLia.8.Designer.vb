@@ -7,13 +7,13 @@ Partial Class frmGarsaLia
     Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
     Friend WithEvents TableLayoutPanel16 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel33 As System.Windows.Forms.Panel
-    Friend WithEvents UcDGVRelationOfAsMaster As PELRAVEL.Telsa3.FrameWork.ucDGV
+    Friend WithEvents UcDGVRelationOfAsMaster As GarsaLia.ucDGV
     Friend WithEvents Panel34 As System.Windows.Forms.Panel
     Friend WithEvents btnRefreshRelationOfAsMaster As System.Windows.Forms.Button
     Friend WithEvents btnRelationOfAsMaster As System.Windows.Forms.Button
-    Friend WithEvents UcDGVDetailOfRelationOf As PELRAVEL.Telsa3.FrameWork.ucDGV
-    Friend WithEvents UcDGVMasterOfRelationOf As PELRAVEL.Telsa3.FrameWork.ucDGV
-    Friend WithEvents UcDGVSearch As PELRAVEL.Telsa3.FrameWork.ucDGV
+    Friend WithEvents UcDGVDetailOfRelationOf As GarsaLia.ucDGV
+    Friend WithEvents UcDGVMasterOfRelationOf As GarsaLia.ucDGV
+    Friend WithEvents UcDGVSearch As GarsaLia.ucDGV
     Friend WithEvents txtBoxGetRelation As System.Windows.Forms.TextBox
     Friend WithEvents btnGetRelation As System.Windows.Forms.Button
     Friend WithEvents lblTimeDataOfProperty As System.Windows.Forms.Label
@@ -31,7 +31,7 @@ Partial Class frmGarsaLia
     Friend WithEvents dgvUnlimitedArgumants As System.Windows.Forms.DataGridView
     Friend WithEvents chBoxUnLimitedArgumants As System.Windows.Forms.CheckBox
     Friend WithEvents btnRunAsUnlimitedArgumants As System.Windows.Forms.Button
-    Friend WithEvents UcDGVUnlimitedArguman As PELRAVEL.Telsa3.FrameWork.ucDGV
+    Friend WithEvents UcDGVUnlimitedArguman As GarsaLia.ucDGV
     Friend WithEvents btnClear As System.Windows.Forms.Button
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label

@@ -152,7 +152,7 @@ Public Class frmNodeProperties
     ''' Disable variants put LightGray in the first panel and the colour in the second. Yellow shows
     ''' only in the second panel. Values not listed keep the structure's default colours.
     ''' </summary>
-    Private Function GetColor(ByVal c As ZennoLin.eColor) As Globals.structColor
+    Friend Shared Function GetColor(ByVal c As ZennoLin.eColor) As Globals.structColor
         Dim tmpColor As New Globals.structColor
         Select Case c
             Case ZennoLin.eColor.Black
@@ -246,8 +246,8 @@ Public Class frmNodeProperties
                 End If
             End If
         End If
-        ' Hiding ends ShowDialog, so ShowForm returns while m_row still holds the saved values.
-        Me.Hide()
+        ' Closing a dialog only hides it, so ShowForm returns while m_row still holds the saved values.
+        Me.Close()
     End Sub
     Private Sub txtBoxData_TextChanged(sender As Object, e As EventArgs) Handles txtBoxData.TextChanged
         m_bDataChange = True

@@ -25,7 +25,7 @@ Public Class ucParentChildren
 
 #Region "Parent"
 
-    Private Function GetPathFromMaster2Detail(ByVal strId As String) As String
+    Friend Function GetPathFromMaster2Detail(ByVal strId As String) As String
         ' An empty id gives "-" without any lookup, so a missing pointer still shows as a path
         ' segment.
         If strId.Length = 0 Then
@@ -120,47 +120,37 @@ Public Class ucParentChildren
     End Sub
 
     Private Function LoadChildrenMaster() As List(Of clsSharedColumnTelsaFrameWork_CacheRow)
-        Dim lstParentChildren As New List(Of clsSharedColumnTelsaFrameWork_CacheRow)
-
-        Return lstParentChildren
+        Return Query(eCommandType.DETAIL_OF)
 
     End Function
 
     Private Function LoadChildrenProperty() As List(Of clsSharedColumnTelsaFrameWork_CacheRow)
-        Dim lstParentChildren As New List(Of clsSharedColumnTelsaFrameWork_CacheRow)
-
-        Return lstParentChildren
+        Return Query(eCommandType.WITH_PROPERTY)
 
     End Function
 
     Private Function LoadChildrenMain() As List(Of clsSharedColumnTelsaFrameWork_CacheRow)
-        Dim lstParentChildren As New List(Of clsSharedColumnTelsaFrameWork_CacheRow)
-
-        Return lstParentChildren
+        Return Query(eCommandType.VIRTUALS_OF)
 
     End Function
 
     Private Function LoadParentMaster() As List(Of clsSharedColumnTelsaFrameWork_CacheRow)
-        Dim lstParentChildren As New List(Of clsSharedColumnTelsaFrameWork_CacheRow)
-
-
-        Return lstParentChildren
+        Return Query(eCommandType.MASTER_OF)
 
     End Function
 
     Private Function LoadParentProperty() As List(Of clsSharedColumnTelsaFrameWork_CacheRow)
-        Dim lstParentChildren As New List(Of clsSharedColumnTelsaFrameWork_CacheRow)
-
-
-        Return lstParentChildren
+        Return Query(eCommandType.PROPERTY_OF)
 
     End Function
 
     Private Function LoadParentMain() As List(Of clsSharedColumnTelsaFrameWork_CacheRow)
-        Dim lstParentChildren As New List(Of clsSharedColumnTelsaFrameWork_CacheRow)
+        Return Query(eCommandType.MAIN_OF)
 
-        Return lstParentChildren
+    End Function
 
+    Private Function Query(ByVal c As eCommandType) As List(Of clsSharedColumnTelsaFrameWork_CacheRow)
+        Return g_TelsaFrameWork.MainFunc(New System.Collections.ObjectModel.Collection(Of sTelsaFrameWorkInputs) From {New sTelsaFrameWorkInputs(c, m_strSelectedNodeId, "")}, Nothing)
     End Function
 
     ''' <summary>

@@ -15,6 +15,7 @@ namespace JalvoVex
         public clsWriteToTcp(bool bHasLicnce)
         {
             m_tcpServer = new clsTcpServer(2003);
+            m_bHasLicenc = bHasLicnce;
         }
 
         public void SendData(string strMsg)

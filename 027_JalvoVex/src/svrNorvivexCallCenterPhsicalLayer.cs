@@ -22,7 +22,7 @@ namespace JalvoVex
         private static List<clsDecodedMsgInfo> m_listDecodedMsgs = new List<clsDecodedMsgInfo>();
         private static bool m_bMustDecodedMsgSent = false;
         public static string m_strConnectionString = "";
-        private static clsMain m_PhoneBookFinder = new clsMain();
+        private static RalneTra.clsMain m_PhoneBookFinder = new RalneTra.clsMain();
  
         public static clsTcpServer m_TcpDecodedMessageReporter;
         public static clsTcpServer m_TcpRawMessageReporter;

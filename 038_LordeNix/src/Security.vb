@@ -23,3 +23,6 @@ Public Enum enmSecurityUserLevel
     Administrator = 2
     Custom = 3
 End Enum
+Public Enum enmSecurityObjectType
+    ctList = 1
+End Enum

@@ -103,5 +103,24 @@ Next_Try:
 
     End Function
 
+    Public Shared iUserId As Integer = -1
+
+    Public Function SimpleConnectToDB(ByRef cn As SqlConnection, ByVal sDB As String) As SqlConnection
+        cn = SimpleConnectToDB(cn)
+        If cn IsNot Nothing Then cn.ChangeDatabase(sDB)
+        Return cn
+    End Function
+
+    Public ReadOnly Property bGetAccessToRR() As Boolean
+        Get
+            Return clsSecurityManager.IsAccessed(New clsSecurityObjects().GetAccess(iUserId.ToString, clsSecurityManager.RECORDREPORT))
+        End Get
+    End Property
+
+    Public ReadOnly Property bGetAccessToServiceMonitoring() As Boolean
+        Get
+            Return clsSecurityManager.IsAccessed(New clsSecurityObjects().GetAccess(iUserId.ToString, clsSecurityManager.SERVICEMONITORING))
+        End Get
+    End Property
 
 End Class

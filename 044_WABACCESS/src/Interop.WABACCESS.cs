@@ -26,6 +26,7 @@ namespace WABACCESS
         [MethodImpl(MethodImplOptions.InternalCall), DispId(6)]
         [return: MarshalAs(UnmanagedType.Interface)]
         public virtual extern Property Add([In] int Id, [In, MarshalAs(UnmanagedType.Struct)] object Value);
+        public virtual extern int Count { [MethodImpl(MethodImplOptions.InternalCall)] get; }
     }
 
     [ComImport, Guid("DFCF65A3-8A4B-4C70-BF11-DAA96734342F"), ClassInterface(ClassInterfaceType.None)]
@@ -68,6 +69,8 @@ namespace WABACCESS
         [MethodImpl(MethodImplOptions.InternalCall), DispId(13)]
         [return: MarshalAs(UnmanagedType.Interface)]
         public virtual extern Recipients NewRecipients();
+        public virtual extern Containers Containers { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get; }
+        public virtual extern event _ISessionEvents_OnChangeEventHandler OnChange;
     }
 
     /// <summary>
@@ -348,6 +351,26 @@ namespace WABACCESS
         wabPR_TTYTDD_PHONE_NUMBER = 0x3A4B001F,
         wabPR_USER_CERTIFICATE = 0x3A220102,
         wabPR_USER_X509_CERTIFICATE = 0x3A701102,
-        wabPR_WEDDING_ANNIVERSARY = 0x3A410040
+        wabPR_WEDDING_ANNIVERSARY = 0x3A410040,
+        cAutoDoorServcieme = 0,
+        cDisplayName = 0x3001001F,
+        cWorkAddress = 0x3A29001F,
+        cWorkCity = 0x3A27001F,
+        cWorkEmail = 0x3A51001F,
+        cWorkPostalCode = 0x3A2A001F,
+        cWorkFaxNumber = 0x3A24001F,
+        cWorkTelephoneNumber = 0x3A08001F,
+        cADComment = 0x3004001F,
+        cADCompanyName = 0x3A16001F,
+        cADFirstName = 0x3A06001F,
+        cHomeAddress = 0x3A5D001F,
+        cHomeCity = 0x3A59001F,
+        cHomeFaxNumber = 0x3A25001F,
+        cHomePostalCode = 0x3A5B001F,
+        cHomeTelephoneNumber = 0x3A09001F,
+        cJobTitle = 0x3A17001F,
+        cADLastName = 0x3A11001F,
+        cCellTelephoneNumber = 0x3A1C001F,
+        cPersonnalHomePage = 0x3A50001F
     }
 }

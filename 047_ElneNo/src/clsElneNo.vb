@@ -80,7 +80,7 @@ Public Class clsElneNo
     End Sub
     Public Sub Main(ByVal sConnectionString As String, ByVal iUserId As Integer, ByVal sPassword As String, _
                         ByRef dgv As DataGridView, ByRef ar As Array, ByVal bselected As Boolean)
-        Init(sConnectionString, iUserId, sPassword, dgv, ar, Nothing, bselected)
+        Init(sConnectionString, iUserId, sPassword, dgv, ar, New ArrayList, bselected)
         ArchiveForm.ShowDialog()
     End Sub
     Public Function CheckPassword(ByVal sPassword As String, ByVal sQuery As String) As Boolean

@@ -1,7 +1,8 @@
 Imports System.Data.SqlClient
 ''' <summary>
 ''' The database calls of this part's forms (g_DatabaseMng), on frmAccountHistory.Con: the user's
-''' password check and a customer's sale factures and finance forms.
+''' password check and a customer's sale factures and finance forms; 021 and 089 derive theirs from
+''' it on their own forms' Con.
 ''' </summary>
 Public Class clsDatabaseManager
     Public Function CheckUser(ByVal iUserID As Integer, ByVal strPassword As String) As Boolean
@@ -18,10 +19,15 @@ Public Class clsDatabaseManager
         Fill(ds, "select FormID,FactureNO,IsDone,CPID,CallType,TotalCash,TotalCheque,TotalTransfer,IsDeleted,FormDate,RelatedType,RelatedID from tblSTORE_FinanceForm where IsDeleted=0 and CPID=@p", lCPID)
     End Sub
 
-    Private Sub Fill(ByVal ds As DataSet, ByVal strQuery As String, ByVal p As Object)
-        Using c As New SqlConnection(frmAccountHistory.Con)
+    Protected Overridable Function Con() As String
+        Return frmAccountHistory.Con
+    End Function
+
+    Protected Sub Fill(ByVal ds As DataSet, ByVal strQuery As String, ByVal p As Object, Optional ByVal q As Object = Nothing)
+        Using c As New SqlConnection(Con)
             Dim cmd As New SqlCommand(strQuery, c)
             cmd.Parameters.AddWithValue("@p", p)
+            If q IsNot Nothing Then cmd.Parameters.AddWithValue("@q", q)
             Call New SqlDataAdapter(cmd).Fill(ds)
         End Using
     End Sub

@@ -238,7 +238,7 @@ namespace DraleDor
         /// Int value of the first matching row. A missing row, a null intValue or a failed query
         /// all return 0, which cannot be told apart from a stored 0.
         /// </summary>
-        public int GetIntValue(string strTFPointer, int iSequence)
+        public int GetIntValue(string strTFPointer, int iSequence = 1)
         {
             DataSet ds = new DataSet();
             string strOutMsg = "";
@@ -323,7 +323,7 @@ namespace DraleDor
         /// An empty result skips decryption. This matches the writers, which store an empty string
         /// without encrypting it.
         /// </summary>
-        public string GetStrValue_WithEncription(string strTFPointer, int iSequence)
+        public string GetStrValue_WithEncription(string strTFPointer, int iSequence = 1)
         {
             string strResult = GetStrValue_WithoutEncription(strTFPointer, iSequence);
             return (strResult.Length == 0) ? strResult : clsStringCipher.Decrypt(strResult,m_strKeyString);            

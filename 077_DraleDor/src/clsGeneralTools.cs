@@ -35,10 +35,10 @@ namespace DraleDor
         }
 
         /// <summary>
-        /// Builds one UNION of strQuery per partitioned call-info table, then appends strOrderby
+        /// Builds one UNION ALL of strQuery per partitioned call-info table, then appends strOrderby
         /// once at the end. No tables gives just strOrderby.
         /// </summary>
-        public static string MakeQueryForAllCallInfoTable(string strConnectionString,string strQuery,string strOrderby)
+        public static string MakeQueryForAllCallInfoTable(string strConnectionString,string strQuery,string strOrderby = "")
         {
             string strResult = "";
             List<string> tables = GetAllCallInfoTables(strConnectionString);
@@ -46,7 +46,7 @@ namespace DraleDor
             {
                  string strTable = tables[iLoop];
                  if (strResult.Length > 0)
-                     strResult += " UNION " + System.Environment.NewLine;
+                     strResult += " UNION ALL " + System.Environment.NewLine;
 
                  // The first space-separated word containing "offlinecallinfo" is taken as the
                  // table name to swap; a name joined to other text without a space is swapped as
@@ -82,7 +82,7 @@ namespace DraleDor
             {
                 string strTable = tables[iLoop];
                 if (strResult.Length > 0)
-                    strResult += " UNION " + System.Environment.NewLine;
+                    strResult += " UNION ALL " + System.Environment.NewLine;
 
 
                 var strWords = strQuery.Split(' ');

@@ -12,6 +12,9 @@ namespace DraleDor
 
         public List<clsSharedColumnTelsaFrameWork_CacheRow> QueryToListInNorvivexFrameWork(string strSelect) { return QueryToListInTelsaFrameWork(strSelect); }
         public bool InsertIntoNorvivexFrameWork(string strTableName, clsRow r, ref string strLog) { return InsertIntoTelsaFrameWork(strTableName, r, ref strLog); }
+        // Without a table name: the NorvivexFrameWork table, where MainClass's queries run.
+        public new clsRow GetRow(string strID, ref string strLog) { return GetRow("NorvivexFrameWork", strID, ref strLog); }
+        public bool InsertIntoNorvivexFrameWork(clsRow r, ref string strLog) { return InsertIntoTelsaFrameWork("NorvivexFrameWork", r, ref strLog); }
         public bool UpdateDataNorvivexFrameWork(string strTableName, clsRow r, ref string strLog) { return UpdateDataTelsaFrameWork(strTableName, r, ref strLog); }
     }
 }

@@ -174,6 +174,10 @@ namespace DraleDor
             return "'" + (strValue ?? "").Replace("'", "''") + "'";
         }
 
+        public clsTelsaFramWork.clsRow GetRow(string strID, ref string strLog)
+        {
+            return GetRow(c_TableName, strID, ref strLog);
+        }
         /// <summary>
         /// Returns a blank row (empty ID) when the id matches zero or more than one row, or on
         /// error; callers test m_strID to tell.

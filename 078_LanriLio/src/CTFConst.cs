@@ -14,8 +14,25 @@ namespace LanriLio
 
         public enum eCommand { WRITE_BUFFER = 1, DATA_CHANNEL, WRITE_VOICE_CHANNEL, IVR_PLAY_MODE }
 
-        public enum emIvrHookDataValue { off = 0, on = 1 }
+        public enum emIvrHookDataValue { off = CCodeMessage_TelsaRecorder.HOOKControlCode.OnHook, on = CCodeMessage_TelsaRecorder.HOOKControlCode.OffHook }
 
-        public static class CDataNameOfSubject { }
+        public static class CDataNameOfSubject
+        {
+            /// <summary>The call type and colour data of subject CallWindow, as the call popup shows them.</summary>
+            public static class CCallWindow
+            {
+                public enum CCallType { None, IncomingCall, OutgoingCall, Missed, MissOutgoingCall, MissedByErp, Rejected, Manual, Record }
+
+                public enum CCallColor { None, Red, Green, Blue, Yellow }
+
+                public static class CColor
+                {
+                    public static System.Drawing.Color GetColor(int iColor)
+                    {
+                        return iColor > 0 && iColor <= (int)CCallColor.Yellow ? System.Drawing.Color.FromName(((CCallColor)iColor).ToString()) : System.Drawing.SystemColors.Control;
+                    }
+                }
+            }
+        }
     }
 }

@@ -31,7 +31,9 @@ namespace ZALMERIO
                 UdpClient udpClient = new UdpClient();
 
                 // IPAddress.Broadcast는 255.255.255.255와 같은 IP로 어디에 있던지 브로드캐스팅 받는다.
-                IPEndPoint endpoint = new IPEndPoint(IPAddress.Broadcast, m_nPort);
+                // The program's .config may name another address as the setting UdpBroadcastAddress.
+                string strAddress = System.Configuration.ConfigurationManager.AppSettings["UdpBroadcastAddress"];
+                IPEndPoint endpoint = new IPEndPoint(strAddress == null ? IPAddress.Broadcast : IPAddress.Parse(strAddress), m_nPort);
 
                 // UTF-8 must match the receiver's decoding.
                 Byte[] senddata = Encoding.UTF8.GetBytes(strMsg);

@@ -366,7 +366,7 @@ Partial Public Class frmCompanyPerson
 
     Private Sub btnExort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExort.Click
         Try
-
+            Call New EvmeRix.ExportWizard(Application.StartupPath, WabServer()).Show()
 
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\btnExort_Click", _
@@ -377,6 +377,7 @@ Partial Public Class frmCompanyPerson
 
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
         Try
+            Call New EvmeRix.ImportWizard(Application.StartupPath, WabServer(), iUserId).Show()
 
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\btnImport_Click", _

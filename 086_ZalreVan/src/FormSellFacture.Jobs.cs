@@ -9,7 +9,7 @@ namespace ZalreVan
 {
     public partial class FormSellFacture
     {
-        public enum EFactureType { None, FactureSell, PreFactureSell, FactureBuy, Sell = FactureSell }
+        public enum EFactureType { None, FactureSell, PreFactureSell, FactureBuy, Sell = FactureSell, Facture = None }
 
         /// <summary>The title under which the checked invoice kind is saved.</summary>
         private string CheckedTitle()

@@ -1,5 +1,5 @@
 using DevComponents.DotNetBar;
-using EvrirelSQL;
+using Evrirel;
 
 namespace NordaVex
 {

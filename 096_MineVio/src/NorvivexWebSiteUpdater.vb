@@ -61,7 +61,7 @@ Public Class NorvivexWebSiteUpdater
             ' "D:\Data\NorvivexWebFiles" and dirfile "D:\Data\NorvivexWebFiles\App_Data\Img" give
             ' "App_Data/Img". ftpPath is shared with the file loop above, so a folder's own files
             ' must be uploaded before its subfolders reassign it.
-            ftpPath = dirfile.Replace(rootfld & "\", "")
+            ftpPath = dirfile.Replace(rootfld & Path.DirectorySeparatorChar, "")
             ftpPath = ftpPath.Replace("\", "/")
             ftp.FtpCreateDirectory(ftpPath)
             ' A failure inside one subfolder drops the rest of that subfolder but lets the loop go

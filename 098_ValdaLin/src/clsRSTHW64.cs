@@ -15,8 +15,8 @@ namespace ValdaLin
     class clsRSTHW64
     {
         /// <summary>
-        /// Expects "d/M/yyyy H:m:s". The result is packed as ddMMyyyyHHmmss, for example
-        /// "21/03/2024 14:30:05" gives 21032024143005. Any other shape returns 0.
+        /// Expects "d/M/yyyy H:m:s". The result is packed as yyyyMMddHHmmss, for example
+        /// "21/03/2024 14:30:05" gives 20240321143005. Any other shape returns 0.
         /// </summary>
         static private long ConvertStringDataToLongDate(string strDateTime)
         {
@@ -36,12 +36,9 @@ namespace ValdaLin
                     iMinute = Convert.ToInt32(strTime[1]);
                     iSecond = Convert.ToInt32(strTime[2]);
 
-                    // This order differs from the yyyyMMddHHmmss expected by
-                    // clsRSShare.GetStartSaveDateTime and GetDuration, which read the first four
-                    // digits as the year.
-                    return  iDay * 10000000000 +
+                    return  iYear * 10000000000 +
                             iMonth * 100000000 +
-                            iYear * 1000000 +
+                            iDay * 1000000 +
                             iHour * 10000 +
                             iMinute * 100 +
                             iSecond;

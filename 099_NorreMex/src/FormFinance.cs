@@ -78,7 +78,7 @@ namespace NorreMex
 
         private void FormFinance_Load(object sender, EventArgs e)
         {
-            var v = new TelsaShowVerion.Version();
+            var v = new NorvivexShowVerion.Version();
             var verionCaption = v.VersionCaption("NorreMex");
             this.Text = "  سند مالی  "+   "نسخه :" + verionCaption;
           

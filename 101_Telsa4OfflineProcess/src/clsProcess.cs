@@ -8,13 +8,14 @@ using System.Threading;
 
 namespace Telsa4OfflineProcess
 {
-    class clsProcess
+    partial class clsProcess
     {
         public string m_strTableName;
         clsSqlManager m_SqlMng;
         Thread m_thProcess;
 
         #region External Functions
+#if !STUB_DETECTION
         /// <summary>
         /// Object is marshalled as a VARIANT. The native function fills strDtmf, and the caller
         /// reads it with ToString. The entry name is the stdcall-decorated export, so the signature
@@ -29,6 +30,7 @@ namespace Telsa4OfflineProcess
         /// </summary>
         [DllImport("FSKDetection.dll", EntryPoint = "_FileFSKDetectionV1@20", ExactSpelling = true, CharSet = CharSet.Unicode, SetLastError = true, CallingConvention = CallingConvention.StdCall)]
         public static extern int FileFSKDetectionV1(Object strFilename, ref Object strFSK);
+#endif
 
         #endregion
 
@@ -121,7 +123,7 @@ namespace Telsa4OfflineProcess
                                 else
                                 {
                                     m_SqlMng.UpdateCallInfo(m_strTableName, listCI[i].m_strTF_Id, bIsProcessSuccessfull,
-                                        strOfflineCallerId, strOfflineNumbers, strMdc, bMp3);
+                                        strOfflineNumbers, strOfflineCallerId, strMdc, bMp3);
                                 }
                             }
                             catch (Exception x)
@@ -313,6 +315,11 @@ namespace Telsa4OfflineProcess
                                 if (!ci.m_bHasMdcDetectionSetting)
                                 {
                                     clsMain.m_LogMng.AddReportLog("No Mdc setting", Log.m_iHighDetail, Log.m_iAllLayer);
+                                }
+                                else if (!MdcDetection(strPcmOutPath, ref strMdc))
+                                {
+                                    DeleteFile(strPcmOutPath);
+                                    return false;
                                 }
 
                                 // AGC reads the A-law file and the PCM .out and writes its result
@@ -679,7 +686,7 @@ namespace Telsa4OfflineProcess
             try
             {
                 PelvoLia.MdcDetectionWrapper mdcWrapper = new PelvoLia.MdcDetectionWrapper(m_SqlMng.m_strConnectionString);
-                int iResult = mdcWrapper.GetMdc(strPcmPath, ref strMdc);
+                int iResult = mdcWrapper.GetMdc(strPcmPath, out strMdc);
                 if (iResult == 0)
                 {
                     // "0x" prefixes and '#' characters are removed from the MDC text before it is

@@ -555,7 +555,7 @@ namespace SelleNor
             else
             {
                 query = " select " + strColumnName + ", " + strTOPQuery + " as c " +
-                    " from[dbo].[CallCenterMessage] " +
+                    " from [dbo].[CallCenterMessage] " +
                     " where not " + strColumnName + " is null " + " " + strCallType + " " +
                     " group by " + strColumnName + " ";
 
@@ -652,7 +652,7 @@ namespace SelleNor
             else
             {
                 query = " select " + strStartDate + " as d , " + strTOPQuery + " as c " +
-                    " from[dbo].[CallCenterMessage] " +
+                    " from [dbo].[CallCenterMessage] " +
                     " where not StartDate is null " + " " + strCallType + " " +
                     " group by " + strStartDate + " ";
 
@@ -931,7 +931,7 @@ namespace SelleNor
             else
             {
                 query = " select " + strDate + " as d , " + strTOPQuery + " as c " +
-                    " from[dbo].[OfflineCallInfo] " +
+                    " from [dbo].[OfflineCallInfo] " +
                     " where not StartSaveDatePersian is null " + strCallType + " " +
                     " group by " + strDate + "  ";
 
@@ -1231,7 +1231,7 @@ namespace SelleNor
             else
             {
                 query = " select Duration as d , " + strTOPQuery + " as c " +
-                    " from[dbo].[OfflineCallInfo] " +
+                    " from [dbo].[OfflineCallInfo] " +
                     " where not StartSaveDatePersian is null " + strCallType + " group by Duration ";
 
                 query = DraleDor.clsGeneralTools.MakeQueryForAllCallInfoTable(m_strConnectionString, query, "");
@@ -1406,7 +1406,7 @@ namespace SelleNor
             else
             {
                 query = " select CallerID as d , " + strTOPQuery + " as c " +
-                    " from[dbo].[OfflineCallInfo] " +
+                    " from [dbo].[OfflineCallInfo] " +
                     " where not StartSaveDatePersian is null " + strCallType + " " +
                     " group by CallerID ";
 

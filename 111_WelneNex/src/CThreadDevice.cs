@@ -1,3 +1,4 @@
+using System;
 using System.Linq;
 using System.Threading;
 using WelneNex.Models;
@@ -6,8 +7,9 @@ namespace WelneNex
 {
     /// <summary>
     /// The card's data pipes: reads the Rd IN endpoints (2, 4, 6) into the device's read buffers,
-    /// Rd1 also into DeviceWriteBuffer that the processing and stream threads read, and writes the
-    /// frames CWrite builds to OUT endpoint 2. A failed transfer counts as that pipe's error.
+    /// and the three blocks as one 12 KB frame into DeviceWriteBuffer that the processing and
+    /// stream threads read; writes the frames CWrite builds to OUT endpoint 2 and, with write
+    /// control on, the queued control packets. A failed transfer counts as that pipe's error.
     /// </summary>
     public class CThreadDevice
     {
@@ -42,13 +44,17 @@ namespace WelneNex
         private void ThreadBody()
         {
             UsbEndpointModel rd1 = Endpoint(1, 2), rd2 = Endpoint(1, 4), rd3 = Endpoint(1, 6), wr = Endpoint(2, 2);
-            byte[] buff = new byte[c_iXferSize];
+            byte[] buff = new byte[c_iXferSize], deviceFrame = new byte[3 * c_iXferSize];
             while (_bContinue)
             {
-                if (Read(rd1, buff)) { _device.Rd1WriteBuffer.Push(buff, c_iXferSize); _device.DeviceWriteBuffer.Push(buff, c_iXferSize); }
-                else _device.AddErrRd1();
+                if (Read(rd1, buff)) _device.Rd1WriteBuffer.Push(buff, c_iXferSize); else _device.AddErrRd1();
+                Buffer.BlockCopy(buff, 0, deviceFrame, 0, c_iXferSize);
                 if (Read(rd2, buff)) _device.Rd2WriteBuffer.Push(buff, c_iXferSize); else _device.AddErrRd2();
+                Buffer.BlockCopy(buff, 0, deviceFrame, c_iXferSize, c_iXferSize);
                 if (Read(rd3, buff)) _device.Rd3WriteBuffer.Push(buff, c_iXferSize); else _device.AddErrRd3();
+                Buffer.BlockCopy(buff, 0, deviceFrame, 2 * c_iXferSize, c_iXferSize);
+                _device.DeviceWriteBuffer.Push(deviceFrame, deviceFrame.Length);
+                if (_device.ControlCommandService?.HasWriteControl() == true) _device.ControlCommandService.WriteControlJob();
                 CWrite.CBuffToWrite wrBuff = null;
                 if (_device.DeviceInfo.HasWrite && _device.m_writeJob.Read(ref wrBuff) == CWrite.eReturn.SUCESS && wr != null)
                 {

@@ -4,11 +4,12 @@ Public Class clsConnectDB
     Function ConnectDB(ByVal sConnect As String)
 
         Try
-            cn = New SqlClient.SqlConnection(sConnect)
-            If (cn.State = ConnectionState.Closed) Then
-                cn.Open()
+            Dim c As New SqlClient.SqlConnection(sConnect)
+            If (c.State = ConnectionState.Closed) Then
+                c.Open()
             End If
-            Return cn
+            cn = c
+            Return c
         Catch ex As Exception
             Return "Error"
         End Try

@@ -948,6 +948,7 @@ namespace BrabeZa
             ShowIcon = false;
             ShowInTaskbar = false;
             Load += clsMng_Load;
+            FormClosing += clsMng_FormClosing;
             ResumeLayout(false);
         }
 

@@ -5,7 +5,7 @@ using System.IO;
 using System.Linq;
 using System.Windows.Forms;
 using CydeLin;
-using LanriLio.CTFConst.CDataNameOfSubject;
+using static LanriLio.CTFConst.CDataNameOfSubject;
 
 
 namespace BrabeZa

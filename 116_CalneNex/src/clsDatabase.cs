@@ -98,7 +98,7 @@ namespace CalneNex
                          m_strMachineName = dr["ServerName"].ToString(),
                          m_strPath = dr["Path"].ToString(),
                          m_strUserName = dr["UserName"].ToString(),
-                         m_strPassword = clsStringCipher.Decrypt("DECRYPTION_KEY_PLACEHOLDER", dr["Password"].ToString())
+                         m_strPassword = clsStringCipher.Decrypt(dr["Password"].ToString(), "DECRYPTION_KEY_PLACEHOLDER")
                      }).ToList<clsRecorderServer>();
             else
                 return new List<clsRecorderServer>();

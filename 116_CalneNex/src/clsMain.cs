@@ -16,6 +16,11 @@ namespace CalneNex
         private Thread m_thMain;
         private bool m_bContinue = true;
 
+        static void Main(string[] args)
+        {
+            new clsMain(args[0]).Start();
+        }
+
         public clsMain(string strConnectionString)
         {
             m_Db = new clsDatabase(strConnectionString);

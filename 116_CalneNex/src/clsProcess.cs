@@ -275,7 +275,7 @@ namespace CalneNex
                 {
                     // The destination keeps the source file's base name inside the dated
                     // Card/Channel folder.
-                    string strDestinationPath = strDestinationDirectory + ci.m_strFileName + "." + strExtention;
+                    string strDestinationPath = strDestinationDirectory + ci.m_strFileName + strExtention;
                     if (MoveFile(strPath, strDestinationPath))
                     {
                         // This is set only after the move worked, so a database row is written
@@ -308,7 +308,7 @@ namespace CalneNex
                     // ci.m_strFileName is filled at the very start of DecodeFile, before any
                     // header is read. It is therefore available here even when decoding failed.
                     string strDestinationDirectoryBadFormat = GetBadFormatDirectoryPath();
-                    string strDestinationPathBadFormat = strDestinationDirectoryBadFormat + ci.m_strFileName + "." + strExtention;
+                    string strDestinationPathBadFormat = strDestinationDirectoryBadFormat + ci.m_strFileName + strExtention;
 
                     // If this move fails too, the file stays where it was and is tried again on a
                     // later pass.
@@ -360,13 +360,14 @@ namespace CalneNex
 
         #region Copy And Decode Methods
         /// <summary>
-        /// Any failure, such as an existing destination, a missing folder or a locked file, becomes
-        /// false. The file then stays at the source.
+        /// The destination folder is created first. Any failure, such as an existing destination or
+        /// a locked file, becomes false. The file then stays at the source.
         /// </summary>
         bool MoveFile(string strSourcPath, string strDestinationPath)
         {
             try
             {
+                Directory.CreateDirectory(strDestinationPath.Substring(0, strDestinationPath.LastIndexOf('\\')));
                 File.Move(strSourcPath, strDestinationPath);
                 return true;
             }

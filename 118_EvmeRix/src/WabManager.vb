@@ -830,6 +830,13 @@ bayad:
 
     End Sub
 
+    ''' <summary>
+    ''' The login part of the connection string: Windows authentication unless the host names a SQL login
+    ''' (e.g. "User ID=sa;Password=sa;Encrypt=false"), as under Mono, which has no Windows authentication.
+    ''' </summary>
+    Public Shared Login As String = "Integrated Security=True"
+    Friend ConnectionString As String
+
     Public Sub closeSqlConnection()
         If Not (con Is Nothing) Then
             ' A State of 0 is ConnectionState.Closed, so only an open or otherwise non-closed
@@ -848,7 +855,7 @@ bayad:
 
     ''' <summary>
     ''' An open connection is closed first because SqlConnection does not allow changing
-    ''' ConnectionString while open. Windows integrated security is used. The connection stays
+    ''' ConnectionString while open. Windows integrated security is used unless Login names a SQL login. The connection stays
     ''' closed and False is returned if opening fails.
     ''' </summary>
     Public Function ConnectToSqlServer(Optional ByVal ServerName As String = "(local)") As Boolean
@@ -858,8 +865,9 @@ bayad:
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
-            Dim s As String = "Data Source=" & ServerName & ";Initial Catalog=ElriRix;Connect Timeout=30;User Instance=False;Integrated Security=True;"
+            Dim s As String = "Data Source=" & ServerName & ";Initial Catalog=ElriRix;Connect Timeout=30;User Instance=False;" & Login & ";"
             con.ConnectionString = s
+            ConnectionString = s
 
             Try
                 con.Open()

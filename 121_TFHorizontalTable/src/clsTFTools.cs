@@ -571,7 +571,7 @@ namespace TFHorizontalTable
         }
 
         /// <summary>
-        /// Adds the columns after the key: NorvivexFrameWorkId at fixed order 2, then Data and
+        /// Adds the columns after the key: TelsaFrameWorkId at fixed order 2, then Data and
         /// Order. The last two take their order from GetNewChildOrder, so they follow whatever is
         /// already under the column relation.
         /// </summary>
@@ -582,11 +582,11 @@ namespace TFHorizontalTable
 
             string strColumn1Relation = clsGeneralTools.CreateGuid();
             b &= m_DB.InsertIntoNorvivexFrameWork(new clsNorvivexFramWork.clsRow(strColumn1Relation,
-                                                                           "NorvivexFrameWorkId",
+                                                                           clsMain.m_cColName1,
                                                                            strColumnRelationId, "", "", 2, false, true,
                                                                            DateTime.Now.ToString()), ref strError);
 
-            // Marks the NorvivexFrameWorkId column with the same fixed property that
+            // Marks the TelsaFrameWorkId column with the same fixed property that
             // InsertFKColumn uses for foreign keys.
             b &= m_DB.InsertIntoNorvivexFrameWork(new clsNorvivexFramWork.clsRow(clsGeneralTools.CreateGuid(),
                                                                            "",

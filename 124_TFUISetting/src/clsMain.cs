@@ -18,11 +18,13 @@ namespace TFUISetting
         }
 
         /// <summary>
-        /// Always returns null; the id and size arguments are not used.
+        /// The general-setting table, limited to the rows of this setting, at the given size.
         /// </summary>
         public ucTable CreateSetting(string strSettingTF_Id, int iWidth ,int iHeight)
         {
-            return null;
+            ucTable c = new ucTable(m_strConnectionString, new clsInput(c_GeneralSettingTableId, m_TF.GetConditionOnSetting(strSettingTF_Id)));
+            c.Size = new System.Drawing.Size(iWidth, iHeight);
+            return c;
         }
     }
 }

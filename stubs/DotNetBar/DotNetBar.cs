@@ -82,6 +82,15 @@ namespace DevComponents.DotNetBar.Controls
     public class CheckBoxX : CheckBox
     {
         public eCheckBoxStyle CheckBoxStyle { get; set; }
+
+        // A radio-button style box unchecks the other radio-button style boxes of its container.
+        protected override void OnCheckedChanged(System.EventArgs e)
+        {
+            if (Checked && CheckBoxStyle == eCheckBoxStyle.RadioButton && Parent != null)
+                foreach (Control c in Parent.Controls)
+                    if (c != this && c is CheckBoxX x && x.CheckBoxStyle == eCheckBoxStyle.RadioButton) x.Checked = false;
+            base.OnCheckedChanged(e);
+        }
     }
 
     public class DataGridViewX : DataGridView { }

@@ -405,7 +405,7 @@ namespace SqlServer
                     int[] bits = decimal.GetBits(Math.Truncate(m));
                     U8(17); U8(m < 0 ? 0 : 1); I32(bits[0]); I32(bits[1]); I32(bits[2]); I32(0); break;
                 case 'd':
-                    DateTime t = v is DateTime dt ? dt : DateTime.Parse(Convert.ToString(v, inv).Replace('/', '-'), inv);
+                    DateTime t = v is DateTime dt ? dt : v as string == "" ? new DateTime(1900, 1, 1) : DateTime.Parse(Convert.ToString(v, inv).Replace('/', '-'), inv); // '' in a datetime column is 1900-01-01
                     U8(8); I32((t.Date - new DateTime(1900, 1, 1)).Days); Write(BitConverter.GetBytes((uint)Math.Round(t.TimeOfDay.TotalMilliseconds * 0.3))); break;
                 case 'g':
                     U8(16); Bytes(v is byte[] gb ? gb : Guid.Parse(Convert.ToString(v, inv)).ToByteArray()); break;

@@ -92,7 +92,7 @@ namespace SqlServer
             cmd.ExecuteNonQuery();
         }
 
-        public void Begin() { m_tx ??= m_conn.BeginTransaction(); }
+        public void Begin() { m_tx ??= m_conn.BeginTransaction(deferred: true); } // like SQL Server, no lock until the transaction writes
         public void Commit() { m_tx?.Commit(); m_tx = null; }
         public void Rollback() { m_tx?.Rollback(); m_tx = null; }
         public void Dispose() { m_tx?.Dispose(); m_conn?.Dispose(); }
@@ -434,7 +434,7 @@ namespace SqlServer
             s = Regex.Replace(s, @"\b(ROWGUIDCOL|NOT\s+FOR\s+REPLICATION|(NON)?CLUSTERED|TEXTIMAGE_ON\s+\[?PRIMARY\]?|ON\s+\[?PRIMARY\]?|WITH\s+FILLFACTOR\s*=\s*\d+)", "", I);
             s = Regex.Replace(s, @"\bWITH\s*\([^()]*\)", "", I);
             s = Regex.Replace(s, @",\s*\)", ")");
-            s = Regex.Replace(s, @"\b\w+(\s*\(\s*\d+\s*(,\s*\d+\s*)?\))?\s+IDENTITY\b(\s*\(\s*-?\d+\s*,\s*-?\d+\s*\))?", "INTEGER PRIMARY KEY AUTOINCREMENT", I);
+            s = Regex.Replace(s, @"\b\w+(\s*\(\s*\d+\s*(,\s*\d+\s*)?\))?\s+IDENTITY\b(\s*\(\s*-?\d+\s*,\s*-?\d+\s*\))?", m => Regex.IsMatch(m.Value, "^(decimal|numeric)", I) ? "INTEGER /*numeric*/ PRIMARY KEY AUTOINCREMENT" : "INTEGER PRIMARY KEY AUTOINCREMENT", I);
             if (Regex.IsMatch(s, "AUTOINCREMENT", I))
             {
                 s = Regex.Replace(s, @",?\s*(CONSTRAINT\s+" + Id + @"\s+)?PRIMARY\s+KEY\s*\([^()]*\)", "", I);
@@ -644,6 +644,19 @@ namespace SqlServer
                 }
                 for (int k = 0; k < decl.Length; k++) r.Columns[k] = Column(rd.GetName(k), decl[k], r.Rows.Select(x => x[k]).Where(x => x != null).ToList());
                 if (decl.Length == 1 && sql.Contains("FROM sqlite_sequence")) { r.Columns[0].Kind = 'm'; r.Columns[0].Size = 0; } // IDENT_CURRENT is numeric(38,0)
+                if (r.Columns.Any(c => c.Kind == 'i')) // a numeric IDENTITY column (and its MAX/MIN) answers numeric, as SQL Server's does
+                {
+                    var numeric = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
+                    using (var q = m_conn.CreateCommand())
+                    {
+                        q.CommandText = "SELECT sql FROM sqlite_master WHERE sql LIKE '%/*numeric*/%'";
+                        q.Transaction = m_tx;
+                        using var qr = q.ExecuteReader();
+                        while (qr.Read()) foreach (Match m in Regex.Matches(qr.GetString(0), @"(\w+)\W*\s+INTEGER /\*numeric\*/")) numeric.Add(m.Groups[1].Value);
+                    }
+                    for (int k = 0; k < decl.Length; k++)
+                        if (r.Columns[k].Kind == 'i' && numeric.Contains(Regex.Replace(rd.GetName(k), @"^(?:max|min)\s*\(\s*\[?(\w+)\]?\s*\)$", "$1", I))) { r.Columns[k].Kind = 'm'; r.Columns[k].Size = 0; }
+                }
                 r.Count = r.Rows.Count;
                 if (m_browse)
                     foreach (DataRow info in rd.GetSchemaTable().Rows)

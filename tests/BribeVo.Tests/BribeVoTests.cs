@@ -36,4 +36,26 @@ public class BribeVoTests
         Assert.False(CXmlStruct.Read(file + ".missing", ref config));
         Assert.Equal("X", config.ConnectionString.ListAdd[0].Name);
     }
+
+    [Fact]
+    public void TheStoreConfigFormSavesTheEditedConnectionString()
+    {
+        string file = Path.GetTempFileName();
+        var config = new CXmlStruct.XmlConfigurationStruct();
+        config.ConnectionString.ListAdd.Add(new CXmlStruct.XmlAddStruct { Name = "Store", ConncetionString = "Data Source=old" });
+        CXmlStruct.Write(file, config);
+
+        var f = new frmStoreNorvivexFrameConfig();
+        f.LoadFile(file);
+        f.dgConnections.Rows[0].Cells[1].Value = "Data Source=127.0.0.1";
+        var t = new System.Windows.Forms.Timer { Interval = 200 };
+        t.Tick += (s, e) => { foreach (System.Windows.Forms.Form m in System.Windows.Forms.Application.OpenForms) if (m.Modal) { m.Close(); break; } };
+        t.Start();
+        f.btnSave_Click(null, System.EventArgs.Empty);
+        t.Stop();
+
+        CXmlStruct.Read(file, ref config);
+        Assert.Equal("Data Source=127.0.0.1", config.ConnectionString.ListAdd[0].ConncetionString);
+        Assert.Equal("Store", config.ConnectionString.ListAdd[0].Name);
+    }
 }

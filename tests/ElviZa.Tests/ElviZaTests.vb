@@ -30,7 +30,7 @@ Public Class ElviZaTests
     End Sub
 
     ' Behind the licence check: an invoice by its number with its payments; a number that is not one is refused; the finance and invoice totals.
-    <Fact(Skip:="Flaky: repFinance's background workers share DalteZa's module connection (mdlBravoVio.cn) and race on it")>
+    <Fact>
     Public Sub Search_InvoiceWithPayments_BadNumberRefused_CustomerSums()
         Dim f As New repFinance(OfficeDb.Cs, 1, "~bFullAccess|3", "10")
         Dim dgSell = OfficeDb.Ctl(f, "dgSellFactor"), dgFin = OfficeDb.Ctl(f, "dgFinancial")

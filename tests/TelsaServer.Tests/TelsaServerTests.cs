@@ -84,7 +84,7 @@ public class TelsaServerTests : IClassFixture<ServiceFixture>
         Assert.Empty((IList)m_s.Get("m_qProjects"));
         // What StartProject would start: the active rows under the sub-service node, by their order, highest first.
         var rows = (List<DraleDor.clsSharedColumnTelsaFrameWork_CacheRow>)m_s.Call("GetSubserviceExe");
-        Assert.Equal(10, rows.Count);
+        Assert.Equal(11, rows.Count);
         Assert.Equal("Telsa4CallCenterDecoder.exe", rows[0].m_strData);
         Assert.Equal("ValdaLin.exe", rows[9].m_strData);
     }

@@ -8,6 +8,7 @@ using System.Threading;
 using BRIREVEL;
 using LanriLio;
 using WelneNex;
+using Generals;
 using Xunit;
 
 [assembly: CollectionBehavior(DisableTestParallelization = true)]
@@ -29,9 +30,9 @@ public class ServiceFixture : IDisposable
 
 public class ServiceTests : IClassFixture<ServiceFixture>
 {
-    static bool WaitFor(Func<bool> f)
+    internal static bool WaitFor(Func<bool> f, int iTries = 100)
     {
-        for (int i = 0; i < 100 && !f(); i++) Thread.Sleep(50);
+        for (int i = 0; i < iTries && !f(); i++) Thread.Sleep(50);
         return f();
     }
 
@@ -111,5 +112,43 @@ public class WriteJobTests
         Assert.All(job.CreateBuff(), b => Assert.Equal(0xd5, b));
         for (int i = 0; i < 14; i++) job.CreateBuff();
         Assert.False(job.HasJob());
+    }
+}
+
+public class SimulatedCardTests
+{
+    // The CyUSB stand-in's card: found, loaded with firmware, numbered, its structure applied, and
+    // once a client turns Rd1 on, each 12 KB frame holds Rd1, Rd2 and Rd3 in turn.
+    [Fact]
+    public void SimulatedCardIsNumberedAndItsVoiceChannelsReachTheDeviceFrames()
+    {
+        Environment.SetEnvironmentVariable("CYUSB_SIMULATED_CARDS", "1");
+        CMainControl.m_iTcpMessagePort = 37713;
+        CMainControl.m_iTcpClientInfoPort = 37714;
+        var mc = new CMainControl();
+        mc.Start();
+        var client = new clsTcpClient("127.0.0.1", 37713, "telsa");
+        try
+        {
+            Assert.True(ServiceTests.WaitFor(() => mc.GetDeviceList().Any(d => d.DeviceInfo.ReadBuffChList.Count == 4), 400));
+            CDevice card = Assert.Single(mc.GetDeviceList());
+            Assert.Equal(1, card.DeviceInfo.CardJumper_Int);
+            Assert.Equal(new[] { 0, 1, 2, 3 }, card.DeviceInfo.ReadVoiceChannelList.Select(ch => ch.ChannelIndex));
+            client.SendMsg("Card:1|Service:-|TelsaRecorder|CardIO|IO: RdVoice|Status: On");
+            Assert.True(ServiceTests.WaitFor(() => card.DeviceInfo.HasRead1));
+            CReadBuffer reader = card.DeviceWriteBuffer.CreateReader();
+            reader.Init();
+            byte[] frame = new byte[3 * 4096];
+            Assert.True(ServiceTests.WaitFor(() => reader.Pop(ref frame, frame.Length) == CWriteBuffer.QUEUE_NOERROR));
+            int iLeft = card.DeviceInfo.ReadVoiceChannelList[0].LeftBufferIndex * 128;
+            Assert.Contains(frame.Skip(iLeft).Take(128), b => b != 0xd5);
+            Assert.All(frame.Skip(4096).Take(128), b => Assert.Equal(0xd5, b));
+        }
+        finally
+        {
+            client.Disconnect();
+            mc.Stop();
+            Environment.SetEnvironmentVariable("CYUSB_SIMULATED_CARDS", null);
+        }
     }
 }

@@ -128,7 +128,7 @@ Public Class cls_iCdDes
     End If
     cm = New SqlCommand("Select * From " & tblIMS_Name & " where iCd =" & iCd.ToString)
     ' CloseConnection closes this connection with the reader, leaving cn untouched.
-    cm.Connection = cnn.ConnectDB
+    cm.Connection = cnn.ConnectDB(main.ConnectionString)
     Try
       dr = cm.ExecuteReader(CommandBehavior.CloseConnection)
       If dr.HasRows Then

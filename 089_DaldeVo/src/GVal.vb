@@ -1,0 +1,3 @@
+Module GVal
+    Public g_DatabaseMng As New clsDatabaseManager
+End Module
