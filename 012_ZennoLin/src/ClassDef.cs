@@ -64,14 +64,14 @@ namespace ZennoLin
         tcGetChildRows = DETAIL_OF_PROPERTYRELATION_OF, ColumnTableId = DETAIL_OF_PROPERTYRELATION_OF, eXMLLanguageGeneratorFunc = DETAIL_OF_PROPERTYRELATION_OF,
         eData_Child_Data_GetSPO_GuidOfData = DETAIL_OF_PROPERTYRELATION_OF, IsTableColumnId = MASTER_OF_PROPERTYRELATION_OF, eRelatedRevFunc = MASTER_OF_PROPERTYRELATION_OF,
         IdColumnIsPk = WITH_PROPERTY, eRelatedFunc = PROPERTY_OF, GetHasRight = PROPERTY_OF, GetSingleValue = DETAIL_OF_PROPERTYRELATION_OF,
-        TelsaWork_RelatedProperty = PROPERTY_OF, TelsaWork_RelatedType = RELATION_OF_AS_MASTER, TelsaWork_RelatedChild = DETAIL_OF_PROPERTYRELATION_OF, TelsaWork_IsInRelation = WITH_PROPERTY,
+        TelsaWork_RelatedProperty = PROPERTY_OF, TelsaWork_RelatedType = RELATION_OF_AS_MASTER, TelsaWork_RelatedChild = DETAIL_OF_PROPERTYRELATION_OF, TelsaWork_IsInRelation = WITH_PROPERTY, eClassInfoFunc = WITH_PROPERTY,
         // Commands of other callers: MainFunc answers those its switch names and gives the others an empty list.
         GetRow = 18, GET_ROW, GetListOfChilds, GetListOfParents, GetListOfParentsRelation, GetListOfTable, GetListOfTableRelation,
         GetParent_ByGuid, GetPropertyAfterTag, GetIdsFromCache, GetTablesRowsIdsFromTablesRows,
         CALL_STORE_PROCEDURE, COMMAND_CELL_IN_RELATION_EQUAL_DETAIL, COMMAND_CELL_IN_RELATION_EQUAL_MASTER, COMMAND_DATA_AS_RELATION_ROWS,
         COMMAND_DATA_AS_VALID, COMMAND_DATA_SHOW_WITH_PROPERTY, InsertInternal_MainOfNode,
         InternalPointing, PropertyOfNode,
-        ValidData, eClassInfoFunc, eData_CallItself_GetHistoryPaint, eData_Parent_GetSPO_GuidOfDators,
+        ValidData, eData_CallItself_GetHistoryPaint, eData_Parent_GetSPO_GuidOfDators,
         eData_Parent_GetSPO_GuidOfLinkers, eExecuteID, eGetParentRowWithoutLinkInfo, eGetTableAllRowsByParentRow_Active_OrderBySortDesc_WithoutLinkInfo,
         eSelectChildren, eSelectRecord
     }

@@ -286,7 +286,7 @@ namespace TFUIIDEApp
 
         Control DoTable(string strTFId)
         {
-            return null;
+            return new ucTable(m_strConnectionString, new clsInput(strTFId));
         }
         Control DoSetting(string strTFId)
         {

@@ -59,10 +59,10 @@ Partial Public Class frmCompanyPerson
     End Sub
 
     ''' <summary>
-    ''' Loads the card of the row chosen in dgNo (not while a search fills it, under the wait
-    ''' cursor); the search result tree is built again from dgNo first.
+    ''' Loads the card of the row chosen or clicked in dgNo (not while a search fills it, under the
+    ''' wait cursor); the search result tree is built again from dgNo first.
     ''' </summary>
-    Private Sub dgNo_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgNo.SelectionChanged
+    Private Sub dgNo_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgNo.SelectionChanged, dgNo.CellClick
         If Me.Cursor Is Cursors.WaitCursor OrElse dgNo.CurrentRow Is Nothing OrElse dgNo.Columns("شماره") Is Nothing Then Exit Sub
         If cmbTBase.SelectedIndex = 5 Then cmbTBase_SelectedIndexChanged(sender, e)
         If CStr(dgNo.CurrentRow.Cells("شماره").Value) = lblId.Text Then Exit Sub

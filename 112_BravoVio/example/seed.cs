@@ -8,5 +8,5 @@ new DalteZa.clsCreateTables().Create_Tables(0, s);
 foreach (var f in new[] { "BravoVio", "DalteZa", "BrataTra", "NorreMex", "ZalreVan", "ObraRix", "TelteZo", "GarveRen", "NordaVex", "DalvaZa", "DaldeVo", "JalveNix", "TeltaRo", "DraleDor" })
     foreach (var b in System.IO.File.ReadAllText("bin/" + f + ".sql").Split(new[] { "\nGO" }, 0)) if (b.Contains("CREATE")) try { run(s, b.Substring(b.IndexOf("CREATE"))); } catch (System.Data.SqlClient.SqlException e) { System.Console.WriteLine(f + ": " + e.Message); } // a store table that two parts' files hold is made once
 run(s, "insert into [User] (Id,NickName,Password) values (1,'admin','admin1')");
-run(s, "insert into tblIMS_Personnel (iUserId,bActive) values (1,1)");
+run(s, "insert into tblIMS_Personnel (iUserId,bActive,bFullAccess) values (1,1,1)");
 run(s, "insert into tblIMS_CompanyPerson (iId,iUserId,chName,chPFName) values (1,1,'Ali','Ahmadi')");

@@ -725,9 +725,11 @@ namespace BrabeZa
             try
             {
                 clsGeneralSetting genSetting = new clsGeneralSetting(m_strConnectionString);
-                int iBufInt = 1;
-                // Defaults to 1, so a missing setting shows popups; any read failure hides them.
-                return (genSetting.GetIntValue("6ed8463f-73e3-4807-a738-c786ef1bee27", m_User.m_strUserTF_Id, ref iBufInt) == 1 ? true : false);
+                int iBufInt = -1;
+                // A user without the setting (its sequence stays -1) sees popups; 1 shows them and
+                // any other value hides them.
+                int iShow = genSetting.GetIntValue("6ed8463f-73e3-4807-a738-c786ef1bee27", m_User.m_strUserTF_Id, ref iBufInt);
+                return (iShow == 1 || iBufInt == -1 ? true : false);
             }
             catch
             {

@@ -444,9 +444,8 @@ namespace BrabeZa
 
         private void btnInformation_Click(object sender, EventArgs e)
         {
-            // The raw label texts are passed, including the "type : " prefix, or the designer text
-            // if SetNumber never filled that label.
-            frmInformation f = new frmInformation(m_bHasPhoneBook, lblNumber1.Text, lblNumber2.Text, m_iPhoneBookId);
+            // The numbers of the first two labels are passed without their "type : " prefix.
+            frmInformation f = new frmInformation(m_bHasPhoneBook, GetNumber(lblNumber1).Trim(), GetNumber(lblNumber2).Trim(), m_iPhoneBookId);
             f.m_evtShowFacturs += new frmInformation.delShowFactors(F_m_evtShowFacturs);
             f.m_evtShowFinancialDocuments += new frmInformation.delShowFinancialDocuments(F_m_evtShowFinancialDocuments);
             f.m_evtShowRecord += new frmInformation.delShowRecords(F_m_evtShowRecord);

@@ -37,6 +37,7 @@ namespace TFUITable
         public string m_strTableUIName = "";
         public List<clsColumn> m_listColumn = new List<clsColumn>();
         public DataTable m_dt = new DataTable();
+        private clsExportToExcel m_Export;
 
         /// <summary>The input's condition may name @p0, which then takes objWhereValue.</summary>
         public ucTable(string strConnectionString, clsInput input, object objWhereValue = null)
@@ -149,7 +150,8 @@ namespace TFUITable
 
         public void ExportToExcel(string strExcelPath)
         {
-            new clsExportToExcel().ExportDataTable(m_listColumn, m_dt, strExcelPath, 0, m_dt.Rows.Count);
+            m_Export = new clsExportToExcel();
+            m_Export.ExportDataTable(m_listColumn, m_dt, strExcelPath, 0, m_dt.Rows.Count);
         }
 
         private void tsbExcel_Click(object sender, EventArgs e)

@@ -163,9 +163,11 @@ namespace CyUSB
             {
                 len = Math.Min(len, buf.Length);
                 if (!bIn) return true;
-                // The card sends a block every 16 ms: 128 samples at 8 kHz in each 128-byte slot.
+                // The card sends a block every 16 ms: 128 samples at 8 kHz in each 128-byte slot;
+                // what was not read for over a second is lost, as in a full FIFO.
                 long lWait = ++_lBlocks * 16 - _clock.ElapsedMilliseconds;
                 if (lWait > 0) Thread.Sleep((int)lWait);
+                else if (lWait < -1000) _lBlocks = _clock.ElapsedMilliseconds / 16;
                 if (Address == 0x81)
                 {
                     byte[] block;

@@ -19,9 +19,13 @@ public class BrabeZaTests
         clsGeneralSetting s = new clsGeneralSetting(strConn);
         Assert.True(s.NewStrSetting_WithoutEncription("4a07c1b0-e6f4-4223-9212-528896c228b8", "127.0.0.1", 1));
         Assert.True(s.NewIntSetting("b075e31c-51b2-4278-b71f-0718e062d116", iMode, 1));
-        Assert.True(s.NewIntSetting("6ed8463f-73e3-4807-a738-c786ef1bee27", 1, User, 1));
-        string err = "";
+        string err = "", strColumns = "CallNumbers, CallerID, OfflineTone, OfflineCid, CallCenterTone, CallCenterCid, PRINumber, PRICallerID, PRISubscriber";
         Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(strConn, "create table tblIMS_PersonnelInternalTel (iUserId int, chTel nvarchar(20)); insert into tblIMS_PersonnelInternalTel values (1, '101')", ref err), err);
+        // The number's calls: one in the current month's table (the plain name) and one in each month's table; and another number's call.
+        foreach (string strTable in new[] { "", "_140308", "_140309" })
+            Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(strConn, "create table OfflineCallInfo" + strTable + " (Duration int, " + strColumns.Replace(",", " nvarchar(20),") + " nvarchar(20)); "
+                + "insert into OfflineCallInfo" + strTable + " (Duration, " + (strTable == "_140309" ? "PRICallerID" : "CallerID") + ") values (" + (strTable.Length + 40) + ", '02188776655'); "
+                + "insert into OfflineCallInfo" + strTable + " (Duration, CallerID) values (5, '0912')", ref err), err);
         server = new BRIREVEL.clsTcpServer(iMode == 1 ? 3022 : 4023);
         clsMng mng = new clsMng(strConn, User, 1, "");
         mng.Show();
@@ -44,6 +48,12 @@ public class BrabeZaTests
             Assert.Equal("Reception", Ui.Get<Label>(f, "lblChannelName1").Text);
             relay.SendMsgToAllAuthenticationClient(Header + "Number | Type: DTMF_CID | Digit: 02188776655");
             Assert.True(Ui.WaitFor(() => Ui.Get<Label>(f, "lblNumber1").Text == "DTMF_CID : 02188776655"));
+            // Its information window counts the number's calls of every month.
+            Ui.Run(Ui.Get<Button>(f, "btnInformation").PerformClick);
+            frmInformation info = Application.OpenForms.OfType<frmInformation>().Single();
+            Assert.True(Ui.WaitFor(() => Ui.Get<Label>(info, "lblSumOfNumberInAllMonth").Text == "00:01:34"));
+            Assert.Equal("1 2", Ui.Get<Label>(info, "lblNumberOFNumberInCurrentMonth").Text + " " + Ui.Get<Label>(info, "lblNumberOfNumberInAllMonths").Text);
+            info.Close();
             relay.SendMsgToAllAuthenticationClient(Header + "CallWindow | Status: Close");
             Assert.True(Ui.WaitFor(() => Popups().Length == 0));
         }
@@ -72,6 +82,10 @@ public class BrabeZaTests
             link.SendMsgToAllAuthenticationClient(line("101", "Yes", "No"));
             link.SendMsgToAllAuthenticationClient(line("101", "No", "No"));
             Assert.True(Ui.WaitFor(() => Popups().Length == 0));
+            // The user's switch turns the popups off.
+            Assert.True(new clsGeneralSetting(clsMng.m_strConnectionString).NewIntSetting("6ed8463f-73e3-4807-a738-c786ef1bee27", 0, User, 1));
+            link.SendMsgToAllAuthenticationClient(line("101", "No", "Yes"));
+            Assert.False(Ui.WaitFor(() => Popups().Length > 0));
         }
         finally
         {

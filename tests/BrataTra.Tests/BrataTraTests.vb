@@ -2,31 +2,17 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports DalteZa
+Imports BrataTra.Tests.OfficeDb
 Imports Xunit
 
 ' Needs the SQL Server stand-in (127.0.0.1, port SQLSERVER_PORT or 1433) and a display (xvfb-run).
 Public Class BrataTraDb
-    Public Shared ReadOnly Cs As String = "Data Source=127.0.0.1," & If(Environment.GetEnvironmentVariable("SQLSERVER_PORT"), "1433") & ";Initial Catalog=BrataTraTest;User ID=sa;Password=sa;Encrypt=false"
+    Public Shared ReadOnly Cs As String = OfficeDb.Create("BrataTraTest", "BrataTra.sql")
     Public iUnit As Integer
 
     ' The program's tables, [User], DalteZa.sql and BrataTra.sql; users 1 (admin) and 2 (reza) in one company unit.
     Public Sub New()
-        Using c As New SqlConnection(Replace(Cs, "BrataTraTest", "master"))
-            c.Open()
-            Try
-                Call New SqlCommand("DROP DATABASE BrataTraTest", c).ExecuteNonQuery()
-            Catch ex As SqlException
-            End Try
-            Call New SqlCommand("CREATE DATABASE BrataTraTest", c).ExecuteNonQuery()
-        End Using
-        Call New clsCreateTables().Create_Tables(0, Cs)
         Dim g As New clsGenaral
-        g.ExecuteQuery(0, Cs, "CREATE TABLE [dbo].[User] ([Id] [int] NOT NULL PRIMARY KEY, [NickName] [nvarchar] (50) NOT NULL, [Password] [nvarchar] (50) NOT NULL)")
-        For Each f As String In {"DalteZa.sql", "BrataTra.sql"}
-            For Each sBatch As String In Split(IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(BrataTraDb).Assembly.Location), f)), vbLf & "GO")
-                If InStr(sBatch, "CREATE") > 0 Then g.ExecuteQuery(0, Cs, Mid(sBatch, InStr(sBatch, "CREATE")))
-            Next
-        Next
         iUnit = New cls_CdDes().Save(1, Cs, "tblIMS_CompanyUnit", "Sales")
         For Each p In {New With {.Id = 1, .N = "admin", .F = "Ali"}, New With {.Id = 2, .N = "reza", .F = "Reza"}}
             g.ExecuteQuery(0, Cs, "insert into tblIMS_CompanyPerson (iUserId,iId,chName,chPFName,bDelete) values (0," & p.Id & ",'" & p.F & "','Karimi',0)")
@@ -45,36 +31,6 @@ Public Class BrataTraTests
     End Sub
 
 
-    ' Runs job while a timer closes (and counts) the forms it opens: message boxes and shown windows.
-    Shared Function WithForms(ByVal job As Func(Of Object), ByRef sShown As String) As Object
-        Dim seen As New List(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim s As String = ""
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                   If Not seen.Contains(f) Then seen.Add(f) : s &= f.GetType().Name & ";" : f.Close()
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            Return job()
-        Finally
-            t.Dispose()
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                If Not seen.Contains(f) Then s &= f.GetType().Name & ";" : f.Close()
-            Next
-            sShown = s
-        End Try
-    End Function
-
-    Shared Function Ctl(ByVal f As Form, ByVal sName As String) As Object
-        Return f.Controls.Find(sName, True)(0)
-    End Function
-
-    Shared Function Run(ByVal f As Object, ByVal sMethod As String, ParamArray a() As Object) As Object
-        Return f.GetType().GetMethod(sMethod, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, a)
-    End Function
-
     ' The daily-work form as frmCompanyPerson opens it, with the caller's work grid (Form1's).
     Shared Function NewWork(ByVal sName As String, ByRef dg As DataGridView) As BrataTra.frmDailyWork
         Dim host As New BrataTra.Form1
@@ -85,7 +41,7 @@ Public Class BrataTraTests
         Next
         Dim f As New BrataTra.frmDailyWork(Cs, 1, New clsPersonnelAccess().Search_ENameType(1, Cs), dg, il)
         f.Name = sName
-        Run(f, "OnLoad", EventArgs.Empty)
+        Fire(f, "OnLoad", EventArgs.Empty)
         Return f
     End Function
 
@@ -97,13 +53,13 @@ Public Class BrataTraTests
     Public Sub Main_RefusesWrongPasswordAndMissingRightThenOpensForm()
         Dim s As String = ""
         Dim m As New BrataTra.clsBrataTra
-        WithForms(Function() m.Main(Cs, 2, "bad", New DataGridView, New ImageList), s)
+        WithForms(Function() m.Main(Cs, 2, "bad", New DataGridView, New ImageList), s, True)
         Assert.DoesNotContain("frmDailyWork", s)
-        WithForms(Function() m.Main(Cs, 2, "pw2", New DataGridView, New ImageList), s)
+        WithForms(Function() m.Main(Cs, 2, "pw2", New DataGridView, New ImageList), s, True)
         Assert.DoesNotContain("frmDailyWork", s)
         ' No registered form is named frmCityTelCd, so only full access passes the check.
         Call New clsGenaral().ExecuteQuery(0, Cs, "update tblIMS_Personnel set bFullAccess=1 where iUserId=2")
-        WithForms(Function() m.Main(Cs, 2, "pw2", New DataGridView, New ImageList), s)
+        WithForms(Function() m.Main(Cs, 2, "pw2", New DataGridView, New ImageList), s, True)
         Assert.Contains("frmDailyWork", s)
     End Sub
 
@@ -119,13 +75,13 @@ Public Class BrataTraTests
         Dim h As New Norvivex5WeekHour.frmHour(Cs, 1, "", Ctl(f, "mskAlarmDate"), Ctl(f, "nHour"))
         h.Show()
         Dim dgH As DataGridView = h.Controls.OfType(Of DataGridView).First()
-        Run(h, "dgHour_CellDoubleClick", h, New DataGridViewCellEventArgs(3, 0))
+        Fire(h, "dgHour_CellDoubleClick", h, New DataGridViewCellEventArgs(3, 0))
         Dim sDate As String = dgH.Rows(0).Cells("chDate").Value
         h.Close()
         Assert.Equal(8, CInt(Ctl(f, "nHour").Value))
         Assert.Equal(sDate, Ctl(f, "mskAlarmDate").Text)
         Dim s As String = ""
-        WithForms(Function() Run(f, "btnSave_Click_1", f, EventArgs.Empty), s)
+        WithForms(Function() Fire(f, "btnSave_Click_1", f, EventArgs.Empty), s, True)
         Assert.Equal("", s)
         Dim iW As String = Q("select iId M from tblIMS_Work where iPId=2 and chDes='visit Pars Co'")
         Assert.Equal("1", Q("select iUserId M from tblIMS_Work where iId=" & iW))
@@ -143,11 +99,11 @@ Public Class BrataTraTests
         Dim dg As DataGridView = Nothing
         Dim f = NewWork("WDailywork", dg)
         Dim s As String = ""
-        WithForms(Function() Run(f, "btnSave_Click_1", f, EventArgs.Empty), s)
+        WithForms(Function() Fire(f, "btnSave_Click_1", f, EventArgs.Empty), s, True)
         Assert.Equal("Form;", s)
         Ctl(f, "tDes").Text = "no date"
         Ctl(f, "nHour").Value = 9
-        WithForms(Function() Run(f, "btnSave_Click_1", f, EventArgs.Empty), s)
+        WithForms(Function() Fire(f, "btnSave_Click_1", f, EventArgs.Empty), s, True)
         Assert.Equal("Form;", s)
         Assert.Equal("Z1", Q("select count(*) M from tblIMS_Work where chDes='no date' having count(*)>0"))
         Assert.False(f.IsDisposed)
@@ -165,14 +121,14 @@ Public Class BrataTraTests
         Dim dgCP As DataGridView = Ctl(f, "dgCP")
         f.Show()
         dgCP.Rows(0).Selected = True
-        Run(f, "dgCP_DoubleClick", f, EventArgs.Empty)
+        Fire(f, "dgCP_DoubleClick", f, EventArgs.Empty)
         Assert.Equal("30", Ctl(f, "lblCPId").Text)
         Dim s As String = ""
         Dim sCalls As String = WithForms(Function()
-                                             Run(f, "btnVoice_Click", f, EventArgs.Empty)
+                                             Fire(f, "btnVoice_Click", f, EventArgs.Empty)
                                              Dim dgCall As DataGridView = Application.OpenForms.OfType(Of Norvivex3CallInfo.frmCallInfo).First().Controls(0)
                                              Return dgCall.Rows.Count & "|" & dgCall.Rows(0).Cells("CallNumber").Value
-                                         End Function, s)
+                                         End Function, s, True)
         Assert.Equal("1|0211", sCalls)
         f.Close()
     End Sub

@@ -1,58 +1,24 @@
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports DalteZa
+Imports DalteZa.Tests.OfficeDb
 Imports Xunit
 
-' Needs the SQL Server stand-in on 127.0.0.1:1433 and a display (xvfb-run).
+' Needs the SQL Server stand-in (127.0.0.1, port SQLSERVER_PORT or 1433) and a display (xvfb-run).
+' An empty database, the program's own tables (clsCreateTables), [User] as BravoVio.sql has it and DalteZa.sql.
 Public Class DalteZaDb
-    Public Const Cs As String = "Data Source=127.0.0.1;Initial Catalog=DalteZaTest;User ID=sa;Password=sa;Encrypt=false"
-    Public ReadOnly Created As String
-
-    ' An empty database, the program's own tables (clsCreateTables), [User] as BravoVio.sql has it and DalteZa.sql.
-    Public Sub New()
-        Using c As New SqlConnection(Replace(Cs, "DalteZaTest", "master"))
-            c.Open()
-            Try
-                Call New SqlCommand("DROP DATABASE DalteZaTest", c).ExecuteNonQuery()
-            Catch ex As SqlException
-            End Try
-            Call New SqlCommand("CREATE DATABASE DalteZaTest", c).ExecuteNonQuery()
-        End Using
-        Created = New clsCreateTables().Create_Tables(0, Cs)
-        Call New clsGenaral().ExecuteQuery(0, Cs, "CREATE TABLE [dbo].[User] ([Id] [int] NOT NULL PRIMARY KEY, [NickName] [nvarchar] (50) NOT NULL, [Password] [nvarchar] (50) NOT NULL)")
-        For Each sBatch As String In Split(IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(DalteZaDb).Assembly.Location), "DalteZa.sql")), vbLf & "GO")
-            If InStr(sBatch, "CREATE") > 0 Then Call New clsGenaral().ExecuteQuery(0, Cs, Mid(sBatch, InStr(sBatch, "CREATE")))
-        Next
-    End Sub
+    Public Shared ReadOnly Cs As String = OfficeDb.Create("DalteZaTest")
+    Public ReadOnly Created As String = OfficeDb.Created
 End Class
 
 Public Class DalteZaTests
     Implements IClassFixture(Of DalteZaDb)
-    Const Cs As String = DalteZaDb.Cs
+    Shared ReadOnly Cs As String = DalteZaDb.Cs
     ReadOnly db As DalteZaDb
 
     Public Sub New(ByVal d As DalteZaDb)
         db = d
     End Sub
-
-    ' Runs job while a timer closes (and counts) the message boxes it shows.
-    Shared Function WithMessages(ByVal job As Func(Of Object), ByRef iShown As Integer) As Object
-        Dim seen As New List(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim n As Integer = 0
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                   If Not seen.Contains(f) Then seen.Add(f) : f.Close() : n += 1
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            Return job()
-        Finally
-            t.Dispose()
-            iShown = n
-        End Try
-    End Function
 
     Shared Function NewUser(ByVal iId As Integer, ByVal sNick As String, ByVal sPass As String, ByVal bActive As Integer) As String
         Return New clsPersonnel().Save(iId, Cs, "dad", "1", "2", 13500101, sNick, sPass, 0, bActive, "", iId, 0, 0)

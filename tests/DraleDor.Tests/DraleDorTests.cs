@@ -9,18 +9,12 @@ using Xunit;
 /// <summary>DraleDor and ZennoLin (one assembly) against the SQL Server stand-in, on a database made from DraleDor.sql.</summary>
 public class DraleDorTests
 {
-    static readonly string Server = "Data Source=127.0.0.1," + (Environment.GetEnvironmentVariable("SQLSERVER_PORT") ?? "1433")
-        + ";Initial Catalog=master;User ID=sa;Password=sa;Encrypt=false;";
     const string Pointer = "e082801a-4104-47f4-aeec-9110f7a6848d";
     readonly string m_strConn;
 
     public DraleDorTests()
     {
-        string err = "", db = "Dra" + Guid.NewGuid().ToString("N").Substring(0, 8);
-        Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(Server, "CREATE DATABASE " + db, ref err, "master"), err);
-        m_strConn = Server.Replace("master", db);
-        string strSchema = File.ReadAllText(Path.Combine(Path.GetDirectoryName(typeof(clsGeneralSetting).Assembly.Location), "DraleDor.sql"));
-        Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(m_strConn, strSchema, ref err), err);
+        m_strConn = SettingDb.Create("Dra");
     }
 
     [Fact]

@@ -22,7 +22,7 @@ Public Class ElvaLioTests
         Assert.Equal(2, dg.DataSource.Rows.Count)
         Assert.Equal("Version 2.0", dg.Rows(0).Cells(0).Value)
         Assert.Equal("grid fix", dg.Rows(0).Cells(1).Value)
-        OfficeDb.Handler(f, "btnExit_Click")
+        OfficeDb.Fire(f, "btnExit_Click")
         Assert.True(f.IsDisposed)
     End Sub
 End Class

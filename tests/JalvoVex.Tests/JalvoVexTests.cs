@@ -19,7 +19,7 @@ public class JalvoVexTests
 {
     const string Line = "03/15/24 10:28:30AM 101 6 02188776655 00:01:30";
     readonly RecorderDb m_Db = new RecorderDb("Jal");
-    readonly string m_strTable;
+    readonly string m_strTable, m_strArchive = Path.Combine(Path.GetTempPath(), "Jal" + Guid.NewGuid().ToString("N"));
 
     public JalvoVexTests()
     {
@@ -29,7 +29,7 @@ public class JalvoVexTests
         m_Db.Exec("ALTER TABLE CallCenterPhysicalLayer ADD ComputerName nvarchar(100)");
         clsGeneralSetting s = new clsGeneralSetting(m_Db.m_strConn);
         Assert.True(s.NewStrSetting_WithoutEncription("5c8c059c-b815-4c0b-9fc2-8f2d67289dbb", "localhost", 1));
-        Assert.True(s.NewStrSetting_WithoutEncription("2b2a0262-6173-498d-aa83-bdc6980d12bd", Path.Combine(Path.GetTempPath(), "Jal" + Guid.NewGuid().ToString("N")), 1));
+        Assert.True(s.NewStrSetting_WithoutEncription("2b2a0262-6173-498d-aa83-bdc6980d12bd", m_strArchive, 1));
     }
 
     string Link(string strType, string strPort, params int[] arrSettings)
@@ -45,7 +45,7 @@ public class JalvoVexTests
         return strId;
     }
 
-    bool Landed(string strId) => RecorderDb.WaitFor(() => m_Db.Fill("select * from " + m_strTable + " where RawMessage = '" + Line + "' and Ext = '101' and PhysicalLayerId = '" + strId + "'").Rows.Count == 1);
+    bool Landed(string strId, string strLine = Line) => RecorderDb.WaitFor(() => m_Db.Fill("select * from " + m_strTable + " where RawMessage = '" + strLine + "' and Ext = '101' and PhysicalLayerId = '" + strId + "'").Rows.Count == 1);
 
     static Process Start(string strFile, string strArgs)
     {
@@ -126,6 +126,13 @@ public class JalvoVexTests
                 Assert.Equal("PCCSMDR", r.ReadLine());
                 w.Write(Line + "\r\n");
                 Assert.True(Landed(strId));
+                // Each link also reads the day files dropped in its folder of the archive, as year\month\day\file of "<link>>><line>" lines.
+                PersianCalendar pc = new PersianCalendar();
+                string strDay = Path.Combine(m_strArchive, "CallCenterRecord", "ReadFromFile", "TcpIp_127.0.0.1", pc.GetYear(DateTime.Now).ToString(), pc.GetMonth(DateTime.Now).ToString("00"), pc.GetDayOfMonth(DateTime.Now).ToString("00"));
+                Directory.CreateDirectory(strDay);
+                File.WriteAllText(Path.Combine(strDay, "a.txt"), "no link\n" + strId + ">>" + Line.Replace("101 6", "101 7") + "\n");
+                Assert.True(Landed(strId, Line.Replace("101 6", "101 7")));
+                Assert.True(RecorderDb.WaitFor(() => !File.Exists(Path.Combine(strDay, "a.txt"))));
             }
         }
         finally
@@ -137,6 +144,29 @@ public class JalvoVexTests
             l.Stop();
             pbx.Stop();
         }
+    }
+
+    [Fact]
+    public void ACoIsLearntOnlyFromTheOneRecordedCallOfItsNumberWithinHalfAnHour()
+    {
+        PersianCalendar pc = new PersianCalendar();
+        string strTable = "OfflineCallInfo_" + pc.GetYear(DateTime.Now).ToString("0000") + pc.GetMonth(DateTime.Now).ToString("00"), strToday = DateTime.Now.ToString("yyyyMMdd");
+        m_Db.Exec("CREATE TABLE " + strTable + " (RecordServerID int, CardID int, ChannelID int, GregorianStartSaveDateTime bigint, CallType nvarchar(50), CallerID nvarchar(50), PRICallerID nvarchar(50), OfflineCid nvarchar(50), "
+            + "PalsNumber nvarchar(50), CallNumbers nvarchar(50), PRINumber nvarchar(50), OfflineTone nvarchar(50))");
+        m_Db.Exec("insert into " + strTable + " (RecordServerID, CardID, ChannelID, GregorianStartSaveDateTime, CallType, CallerID) values (1, 2, 3, " + strToday + "121000, 'Incoming_Call', '02188776655')");
+        JalvoVex.clsDatabase db = new JalvoVex.clsDatabase(m_Db.m_strConn);
+        int iServer = 0, iCard = 0, iChannel = 0;
+        Assert.True(db.SearchInCallInfo(ref iServer, ref iCard, ref iChannel, "88776655", true, "", "130000"));
+        Assert.Equal(0, iChannel);
+        Assert.True(db.SearchInCallInfo(ref iServer, ref iCard, ref iChannel, "88776655", false, "", "120000"));
+        Assert.Equal(0, iChannel);
+        Assert.True(db.SearchInCallInfo(ref iServer, ref iCard, ref iChannel, "88776655", true, "", "120000"));
+        Assert.Equal("1 2 3", iServer + " " + iCard + " " + iChannel);
+        // A second call of the number in the window leaves it open which channel the Co is on.
+        m_Db.Exec("insert into " + strTable + " (RecordServerID, CardID, ChannelID, GregorianStartSaveDateTime, CallType, CallerID) values (1, 2, 4, " + strToday + "115000, 'Incoming_Call', '02188776655')");
+        iChannel = 0;
+        Assert.True(db.SearchInCallInfo(ref iServer, ref iCard, ref iChannel, "88776655", true, "", "120000"));
+        Assert.Equal(0, iChannel);
     }
 
     static int FreePort()

@@ -18,7 +18,7 @@ Public Class MelbeRaTests
     End Sub
 
     Function Refresh(ByVal f As repMeeting) As Object
-        OfficeDb.Handler(f, "btnRefresh_Click")
+        OfficeDb.Fire(f, "btnRefresh_Click")
         Assert.True(OfficeDb.WaitFor(Function() Not OfficeDb.Ctl(f, "grpWait").Visible))
         Return OfficeDb.Ctl(f, "dgMeeting")
     End Function
@@ -39,7 +39,7 @@ Public Class MelbeRaTests
         dg = Refresh(f)
         Assert.Equal(1, dg.Rows.Count - 1)
         Assert.Equal("Omid", dg.Rows(0).Cells(7).Value)
-        OfficeDb.Handler(f, "btnExit_Click")
+        OfficeDb.Fire(f, "btnExit_Click")
         Assert.True(f.IsDisposed)
     End Sub
 
@@ -49,7 +49,7 @@ Public Class MelbeRaTests
         f.Show()
         OfficeDb.Ctl(f, "cmbTerm").SelectedIndex = 1
         Dim iShown As Integer
-        OfficeDb.WithMessages(Function() OfficeDb.Handler(f, "btnRefresh_Click"), iShown)
+        OfficeDb.WithMessages(Function() OfficeDb.Fire(f, "btnRefresh_Click"), iShown)
         Assert.Equal(1, iShown)
         Assert.False(OfficeDb.Ctl(f, "bwRefresh").IsBusy)
         OfficeDb.Ctl(f, "fdpAz").Text = Left(New DalteZa.clsSQL().SQLDateP(1, OfficeDb.Cs), 4) & "/03/01"

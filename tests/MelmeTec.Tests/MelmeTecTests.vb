@@ -15,11 +15,7 @@ Public Class MelmeTecTests
     <Fact>
     Public Sub Open_Unlicensed_ClosesAfterMessage()
         Dim f As New repFinanceContrast(OfficeDb.Cs, 1, "")
-        Dim iShown As Integer
-        OfficeDb.WithMessages(Function()
-                                  f.Show()
-                                  Return OfficeDb.WaitFor(Function() f.IsDisposed)
-                              End Function, iShown)
+        Dim iShown As Integer = OfficeDb.ShowUntilClosed(f)
         Assert.True(f.IsDisposed)
         Assert.True(iShown >= 1)
     End Sub

@@ -5,18 +5,10 @@ using System.Threading;
 using Generals;
 using Network;
 using Xunit;
+using static Ports;
 
 public class NetworkTests
 {
-    static int FreePort()
-    {
-        var l = new TcpListener(IPAddress.Loopback, 0);
-        l.Start();
-        int port = ((IPEndPoint)l.LocalEndpoint).Port;
-        l.Stop();
-        return port;
-    }
-
     static CPacket Decode(byte[] buf, int size)
     {
         var p = new CPacket();

@@ -27,7 +27,7 @@ Public Class ObreNoTests
         OfficeDb.Ctl(f, "txtName").Text = "Sara"
         OfficeDb.Ctl(f, "txtSubject").Text = "budget"
         Dim iShown As Integer
-        OfficeDb.WithMessages(Function() OfficeDb.Handler(f, "btnSave_Click"), iShown)
+        OfficeDb.WithMessages(Function() OfficeDb.Fire(f, "btnSave_Click"), iShown)
         Assert.Equal(1, iShown)
         Assert.Equal("1|Sara|budget|1:59|" & t.Hour & ":" & t.Minute & "|" & New DalteZa.clsSQL().SQLDateP(1, OfficeDb.Cs), OfficeDb.Run("select cast(iPId as varchar) + '|' + chName + '|' + chSubject + '|' + chDef + '|' + chIn + '|' + chDate from tblIMS_Meeting"))
         Assert.Equal("", OfficeDb.Ctl(f, "txtName").Text)
@@ -40,10 +40,10 @@ Public Class ObreNoTests
         Dim f As frmMeeting = Open()
         OfficeDb.Ctl(f, "h2").Text = Now.Hour
         OfficeDb.Ctl(f, "m2").Text = Now.Minute
-        OfficeDb.Handler(f, "Timer1_Tick")
+        OfficeDb.Fire(f, "Timer1_Tick")
         Assert.True(OfficeDb.Ctl(f, "grpFinish").Visible)
         Assert.False(OfficeDb.Ctl(f, "Timer1").Enabled)
-        OfficeDb.Handler(f, "btnReturn_Click")
+        OfficeDb.Fire(f, "btnReturn_Click")
         Assert.False(OfficeDb.Ctl(f, "grpFinish").Visible)
         f.Close()
     End Sub

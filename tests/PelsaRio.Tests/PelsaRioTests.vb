@@ -2,25 +2,16 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports DalteZa
+Imports PelsaRio.Tests.OfficeDb
 Imports Xunit
 
 ' Needs the SQL Server stand-in (127.0.0.1, port SQLSERVER_PORT or 1433) and a display (xvfb-run).
 Public Class PelsaRioDb
-    Public Shared ReadOnly Cs As String = "Data Source=127.0.0.1," & If(Environment.GetEnvironmentVariable("SQLSERVER_PORT"), "1433") & ";Initial Catalog=PelsaRioTest;User ID=sa;Password=sa;Encrypt=false"
+    Public Shared ReadOnly Cs As String = OfficeDb.Create("PelsaRioTest")
 
     ' The program's tables and [User]; user 1 (full access) and user 3 (no rights).
     Public Sub New()
-        Using c As New SqlConnection(Replace(Cs, "PelsaRioTest", "master"))
-            c.Open()
-            Try
-                Call New SqlCommand("DROP DATABASE PelsaRioTest", c).ExecuteNonQuery()
-            Catch ex As SqlException
-            End Try
-            Call New SqlCommand("CREATE DATABASE PelsaRioTest", c).ExecuteNonQuery()
-        End Using
-        Call New clsCreateTables().Create_Tables(0, Cs)
         Dim g As New clsGenaral
-        g.ExecuteQuery(0, Cs, "CREATE TABLE [dbo].[User] ([Id] [int] NOT NULL PRIMARY KEY, [NickName] [nvarchar] (50) NOT NULL, [Password] [nvarchar] (50) NOT NULL)")
         For Each p In {New With {.Id = 1, .N = "admin"}, New With {.Id = 3, .N = "guest"}}
             g.ExecuteQuery(0, Cs, "insert into tblIMS_CompanyPerson (iUserId,iId,chName,chPFName,bDelete) values (0," & p.Id & ",'" & p.N & "','Karimi',0)")
             Call New clsPersonnel().Save(p.Id, Cs, "", "", "", 13500101, p.N, "pw", 1, 1, "", p.Id, 0, 0)
@@ -36,29 +27,6 @@ Public Class PelsaRioTests
 
     Public Sub New(ByVal d As PelsaRioDb)
     End Sub
-
-    ' Runs job while a timer closes (and names) the forms it opens: message boxes and shown windows.
-    Shared Function WithForms(ByVal job As Func(Of Object), ByRef sShown As String) As Object
-        Dim seen As New List(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim s As String = ""
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                   If Not seen.Contains(f) Then seen.Add(f) : s &= f.GetType().Name & ";" : f.Close()
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            Return job()
-        Finally
-            t.Dispose()
-            sShown = s
-        End Try
-    End Function
-
-    Shared Function Ctl(ByVal f As Form, ByVal sName As String) As Object
-        Return f.Controls.Find(sName, True)(0)
-    End Function
 
     Shared Function Q(ByVal sSql As String) As String
         Return New clsGenaral().GeneralQuery_asM(0, Cs, sSql)

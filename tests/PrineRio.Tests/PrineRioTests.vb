@@ -37,7 +37,7 @@ Public Class PrineRioTests
         OfficeDb.Ctl(f, "chkAll").Checked = True
         Assert.False(dg.Rows(0).Cells("colCheckBox").Value)
         OfficeDb.Ctl(f, "cmbUser").SelectedIndex = 0
-        OfficeDb.Handler(f, "btnUpdate_Click")
+        OfficeDb.Fire(f, "btnUpdate_Click")
         Dim dg1 = OfficeDb.Ctl(f, "dg1")
         Assert.True(OfficeDb.WaitFor(Function() Not OfficeDb.Ctl(f, "grpWait").Visible))
         Assert.Equal({"10", "Acme", "Ali Ahmadi"}, {dg1.Rows(0).Cells(0).Value, dg1.Rows(0).Cells(1).Value, dg1.Rows(0).Cells(5).Value})
@@ -50,7 +50,7 @@ Public Class PrineRioTests
         Dim f As frmGroupQuarantine = Open()
         Dim dg = OfficeDb.Ctl(f, "dg")
         Dim iShown As Integer
-        OfficeDb.WithMessages(Function() OfficeDb.Handler(f, "btnUpdate_Click"), iShown)
+        OfficeDb.WithMessages(Function() OfficeDb.Fire(f, "btnUpdate_Click"), iShown)
         Assert.Equal(1, iShown)
         Assert.False(OfficeDb.Ctl(f, "bw1").IsBusy)
         Dim iBeta As Integer = If(dg.Rows(0).Cells("colchName").Value = "Beta", 0, 1)

@@ -12,6 +12,7 @@ using LanriLio;
 using RenraDex;
 using Xunit;
 using static LanriLio.CXmlStructure;
+using static Ports;
 
 [assembly: CollectionBehavior(DisableTestParallelization = true)]
 
@@ -39,15 +40,6 @@ public class ServiceFixture : IDisposable
         Form.Show();
         Server.Start();
         Pump(() => Server.m_listCards.Count > 0);
-    }
-
-    static int FreePort()
-    {
-        var l = new TcpListener(IPAddress.Loopback, 0);
-        l.Start();
-        int port = ((IPEndPoint)l.LocalEndpoint).Port;
-        l.Stop();
-        return port;
     }
 
     public static bool Pump(Func<bool> f)

@@ -2,7 +2,6 @@ using System;
 using System.IO;
 using System.Linq;
 using System.Xml.Linq;
-using DraleDor;
 using TFConvertDataToXml;
 using Xunit;
 
@@ -14,11 +13,7 @@ public class TFConvertDataToXmlTests
 
     static string Node(string strData, string strMaster, string strProperty = "", string strId = null)
     {
-        string strLog = "";
-        strId = strId ?? Guid.NewGuid().ToString();
-        foreach (string t in new[] { "TelsaFrameWork", "NorvivexFrameWork" })
-            Assert.True(new clsTelsaFramWork(s_Db.m_strConn).InsertIntoTelsaFrameWork(t, new clsTelsaFramWork.clsRow(strId, strData, strMaster, strProperty, "", 1, false, true, ""), ref strLog), strLog);
-        return strId;
+        return s_Db.Node(strData, strMaster, 1, strProperty, strId);
     }
 
     /// <summary>Book, with the property Hardcover, the relation Written By holding two writers, and the single relation Title holding one.</summary>

@@ -3,7 +3,6 @@ using System.IO;
 using System.Linq;
 using System.Threading;
 using System.Windows.Forms;
-using DraleDor;
 using TFExcelTools;
 using Xunit;
 
@@ -17,15 +16,10 @@ public class TFExcelToolsTests
     static FrameWorkDb MakeDb()
     {
         FrameWorkDb db = new FrameWorkDb("TFExcelTools");
-        string strDbId, strLog = "";
+        string strDbId;
         s_strItem = db.DescribeTable("Item", out strDbId, "Id", "Qty", "Secret");
         // Secret carries the property that hides a column.
-        clsTelsaFramWork tf = new clsTelsaFramWork(db.m_strConn);
-        foreach (string t in new[] { "TelsaFrameWork", "NorvivexFrameWork" })
-        {
-            tf.InsertIntoTelsaFrameWork(t, new clsTelsaFramWork.clsRow("b3c6cc3b-fb57-4999-a06d-d1bb3454857e", "Hidden", "", "", "", 3, false, true, ""), ref strLog);
-            tf.InsertIntoTelsaFrameWork(t, new clsTelsaFramWork.clsRow(Guid.NewGuid().ToString(), "", db.m_dicColumnId["Item.Secret"], "b3c6cc3b-fb57-4999-a06d-d1bb3454857e", "", 3, false, true, ""), ref strLog);
-        }
+        db.Node("", db.m_dicColumnId["Item.Secret"], 3, db.Node("Hidden", "", 3, "", "b3c6cc3b-fb57-4999-a06d-d1bb3454857e"));
         db.Execute("CREATE TABLE [Item] ([Id] [int] NOT NULL PRIMARY KEY, [Qty] [int] NULL, [Secret] [int] NULL)");
         db.Execute("insert into Item (Id, Qty, Secret) values (1, 5, 99)");
         db.Execute("insert into Item (Id, Qty, Secret) values (2, NULL, 98)");

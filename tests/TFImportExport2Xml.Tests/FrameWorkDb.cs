@@ -29,7 +29,7 @@ public class FrameWorkDb
     }
 
     // One node in both framework tables: rows are read from TelsaFrameWork, queries run on NorvivexFrameWork.
-    string Node(string strData, string strMaster, int iOrder, string strProperty = "", string strId = null, string strMain = "")
+    public string Node(string strData, string strMaster, int iOrder, string strProperty = "", string strId = null, string strMain = "")
     {
         string strLog = "";
         strId = strId ?? Guid.NewGuid().ToString();

@@ -7,8 +7,6 @@ using Xunit;
 /// <summary>The licence check (with 122's decoder) against the SQL Server stand-in; the licence server is the refusing stand-in.</summary>
 public class TFLicenceGeneralToolsTests
 {
-    static readonly string Server = "Data Source=127.0.0.1," + (Environment.GetEnvironmentVariable("SQLSERVER_PORT") ?? "1433")
-        + ";Initial Catalog=master;User ID=sa;Password=sa;Encrypt=false;";
     const string ServerName = "4a07c1b0-e6f4-4223-9212-528896c228b8", MachineCode = "da4824c3-96e3-4889-984a-8a8110f46dc1",
         Licence = "77fdfb09-adf3-4d3e-a6f1-d660f86030fa", LicenceServerIp = "09763f8f-f4fa-4026-8eb4-bf2659613db5";
     readonly string m_strConn;
@@ -16,11 +14,7 @@ public class TFLicenceGeneralToolsTests
 
     public TFLicenceGeneralToolsTests()
     {
-        string err = "", db = "Lic" + Guid.NewGuid().ToString("N").Substring(0, 8);
-        Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(Server, "CREATE DATABASE " + db, ref err, "master"), err);
-        m_strConn = Server.Replace("master", db);
-        string strSchema = File.ReadAllText(Path.Combine(Path.GetDirectoryName(typeof(clsGeneralSetting).Assembly.Location), "DraleDor.sql"));
-        Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(m_strConn, strSchema, ref err), err);
+        m_strConn = SettingDb.Create("Lic");
         m_setting = new clsGeneralSetting(m_strConn);
         m_setting.NewStrSetting_WithoutEncription(ServerName, "localhost", 1);
         m_setting.NewStrSetting_WithoutEncription(MachineCode, "", 1);

@@ -20,6 +20,7 @@ public class TFUITableTests
         s_strPerson = db.DescribeTable("Person", out strDbId, "Id", "Age");
         db.DescribeTable("Phone", out strDbId, "Id", "PersonId");
         db.DescribeForeignKey("Phone.PersonId", "Person.Id");
+        db.Node("", s_strPerson, 3, db.Node("AddableByUser", "", 1, "", "9a8fe25a-edd4-4033-8095-da781bb69cf3"));
         db.Execute("CREATE TABLE [Person] ([Id] [int] NOT NULL PRIMARY KEY, [Age] [int] NULL)");
         db.Execute("CREATE TABLE [Phone] ([Id] [int] NOT NULL PRIMARY KEY, [PersonId] [int] NULL)");
         db.Execute("insert into Person (Id, Age) values (1, 30)");
@@ -55,13 +56,27 @@ public class TFUITableTests
     }
 
     [Fact]
+    public void ARowAddedThroughTheEditorsIsSavedAndShown()
+    {
+        ucTable uc = new ucTable(s_Db.m_strConn, new clsInput(s_strPerson, "Id = 3"));
+        ToolStrip ts = uc.Controls.OfType<ToolStrip>().Single();
+        Assert.True(ts.Items["tsbAdd"].Available);
+        ts.Items["tsbAdd"].PerformClick();
+        foreach (ucItem item in uc.Controls.Find("flpItems", true)[0].Controls)
+            item.Controls.Find("txtBoxValue", false)[0].Text = item.m_Column.m_strName == "Id" ? "3" : "20";
+        ts.Items["tsbSave"].PerformClick();
+        Assert.Equal(20, (int)uc.m_dt.Rows.Cast<System.Data.DataRow>().Single()["Age"]);
+    }
+
+    [Fact]
     public void ExportToExcelWritesTheShownColumnsOfEveryRow()
     {
-        ucTable uc = new ucTable(s_Db.m_strConn, new clsInput(s_strPerson));
+        ucTable uc = new ucTable(s_Db.m_strConn, new clsInput(s_strPerson, "Id < 3"));
         uc.m_listColumn.Single(c => c.m_strName == "Age").m_bShowInTableByUser = false;
         string strPath = Path.Combine(Path.GetTempPath(), "tfuitable" + Guid.NewGuid().ToString("N") + ".xlsx");
         uc.ExportToExcel(strPath);
-        for (int i = 0; i < 300 && !File.Exists(strPath); i++)
+        Form frmWait = Application.OpenForms.Cast<Form>().Last(f => f is TFUITools.frmWaitAndReport);
+        for (int i = 0; i < 300 && (!File.Exists(strPath) || !frmWait.Controls.Find("btnOK", true)[0].Visible); i++)
         {
             Application.DoEvents();
             Thread.Sleep(50);

@@ -69,7 +69,7 @@ public class TelsaServerTests : IClassFixture<ServiceFixture>
     public void DatabaseTaskCreatesElriRixFromItsScriptAndData()
     {
         Assert.Equal("Admin", Query("select NickName from [dbo].[User]").Rows[0][0]);
-        Assert.Equal(10, Convert.ToInt32(Query("select count(*) from TelsaFrameWork where MasterPointer='" + SubServiceExe + "'").Rows[0][0]));
+        Assert.Equal(11, Convert.ToInt32(Query("select count(*) from TelsaFrameWork where MasterPointer='" + SubServiceExe + "'").Rows[0][0]));
         // The server's own name is recorded for the suite's clients.
         Assert.Equal(Environment.MachineName, new DraleDor.clsGeneralSetting(m_s.ConnectionString).GetStrValue_WithoutEncription("4a07c1b0-e6f4-4223-9212-528896c228b8", 1));
         Assert.Equal(0, Convert.ToInt32(Query("select count(*) from TF_StatisticalData").Rows[0][0]));

@@ -2,28 +2,16 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports DalteZa
+Imports ZenleVan.Tests.OfficeDb
 Imports Xunit
 
 ' Needs the SQL Server stand-in (127.0.0.1, port SQLSERVER_PORT or 1433) and a display (xvfb-run).
 Public Class ZenleVanDb
-    Public Shared ReadOnly Cs As String = "Data Source=127.0.0.1," & If(Environment.GetEnvironmentVariable("SQLSERVER_PORT"), "1433") & ";Initial Catalog=ZenleVanTest;User ID=sa;Password=sa;Encrypt=false"
+    Public Shared ReadOnly Cs As String = OfficeDb.Create("ZenleVanTest")
 
     ' The program's tables, [User] and DalteZa.sql; user 1 (full access), a customer with a phone, a unit "Sales".
     Public Sub New()
-        Using c As New SqlConnection(Replace(Cs, "ZenleVanTest", "master"))
-            c.Open()
-            Try
-                Call New SqlCommand("DROP DATABASE ZenleVanTest", c).ExecuteNonQuery()
-            Catch ex As SqlException
-            End Try
-            Call New SqlCommand("CREATE DATABASE ZenleVanTest", c).ExecuteNonQuery()
-        End Using
-        Call New clsCreateTables().Create_Tables(0, Cs)
         Dim g As New clsGenaral
-        g.ExecuteQuery(0, Cs, "CREATE TABLE [dbo].[User] ([Id] [int] NOT NULL PRIMARY KEY, [NickName] [nvarchar] (50) NOT NULL, [Password] [nvarchar] (50) NOT NULL)")
-        For Each sBatch As String In Split(IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(ZenleVanDb).Assembly.Location), "DalteZa.sql")), vbLf & "GO")
-            If InStr(sBatch, "CREATE") > 0 Then g.ExecuteQuery(0, Cs, Mid(sBatch, InStr(sBatch, "CREATE")))
-        Next
         g.ExecuteQuery(0, Cs, "insert into tblIMS_CompanyPerson (iUserId,iId,chName,chPFName,bDelete,chTel1) values (0,1,'admin','Karimi',0,'')")
         Call New clsPersonnel().Save(1, Cs, "", "", "", 13500101, "admin", "pw", 1, 1, "", 1, 0, 0)
         g.ExecuteQuery(0, Cs, "update tblIMS_Personnel set bFullAccess=1 where iUserId=1")
@@ -39,29 +27,6 @@ Public Class ZenleVanTests
 
     Public Sub New(ByVal d As ZenleVanDb)
     End Sub
-
-    ' Runs job while a timer closes (and names) the forms it opens: message boxes and shown windows.
-    Shared Function WithForms(ByVal job As Func(Of Object), ByRef sShown As String) As Object
-        Dim seen As New List(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim s As String = ""
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                   If Not seen.Contains(f) Then seen.Add(f) : s &= f.GetType().Name & ";" : f.Close()
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            Return job()
-        Finally
-            t.Dispose()
-            sShown = s
-        End Try
-    End Function
-
-    Shared Function Ctl(ByVal f As Form, ByVal sName As String) As Object
-        Return f.Controls.Find(sName, True)(0)
-    End Function
 
     Shared Function Q(ByVal sSql As String) As String
         Return New clsGenaral().GeneralQuery_asM(0, Cs, sSql)
