@@ -30,6 +30,7 @@ namespace BRIREVEL
 
         public void SetProperty(string strProgramName, string strServer, int iPortNo, string strPassword, eType t)
         {
+            CreateHandle(); // lines that arrive before the window is shown are then handed to this thread
             if (t == eType.eServer)
             {
                 m_TcpServer = new clsTcpServer(iPortNo, strProgramName, strPassword);
