@@ -102,7 +102,7 @@ public class JalvoVexTests
         svrNorvivexCallCenterPhsicalLayer.m_strConnectionString = m_Db.m_strConn;
         svrNorvivexCallCenterPhsicalLayer.m_Log = new PELRAVELLog.clsLog("JalvoVexTests", false, 0);
         svrNorvivexCallCenterPhsicalLayer.m_Database = new JalvoVex.clsDatabase(m_Db.m_strConn);
-        svrNorvivexCallCenterPhsicalLayer.m_TcpRawMessageReporter = new BRIREVEL.clsTcpServer(FreePort(), "raw", "norvivex");
+        svrNorvivexCallCenterPhsicalLayer.m_TcpRawMessageReporter = new BRIREVEL.clsTcpServer(Ports.FreePort(), "raw", "norvivex");
         svrNorvivexCallCenterPhsicalLayer.m_WriteToTcp = new clsWriteToTcp(false);
         TcpListener pbx = new TcpListener(IPAddress.Loopback, 0);
         pbx.Start();
@@ -167,14 +167,5 @@ public class JalvoVexTests
         iChannel = 0;
         Assert.True(db.SearchInCallInfo(ref iServer, ref iCard, ref iChannel, "88776655", true, "", "120000"));
         Assert.Equal(0, iChannel);
-    }
-
-    static int FreePort()
-    {
-        TcpListener l = new TcpListener(IPAddress.Loopback, 0);
-        l.Start();
-        int iPort = ((IPEndPoint)l.LocalEndpoint).Port;
-        l.Stop();
-        return iPort;
     }
 }
