@@ -28,12 +28,17 @@ public class FrameWorkDb
         Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(m_strConn, strSql, ref err), err);
     }
 
-    // One node in both framework tables: rows are read from TelsaFrameWork, queries run on NorvivexFrameWork.
     public string Node(string strData, string strMaster, int iOrder, string strProperty = "", string strId = null, string strMain = "")
+    {
+        return Node(m_strConn, strData, strMaster, iOrder, strProperty, strId, strMain);
+    }
+
+    // One node in both framework tables: rows are read from TelsaFrameWork, queries run on NorvivexFrameWork.
+    public static string Node(string strConn, string strData, string strMaster, int iOrder = 1, string strProperty = "", string strId = null, string strMain = "")
     {
         string strLog = "";
         strId = strId ?? Guid.NewGuid().ToString();
-        clsTelsaFramWork tf = new clsTelsaFramWork(m_strConn);
+        clsTelsaFramWork tf = new clsTelsaFramWork(strConn);
         foreach (string t in new[] { "TelsaFrameWork", "NorvivexFrameWork" })
             Assert.True(tf.InsertIntoTelsaFrameWork(t, new clsTelsaFramWork.clsRow(strId, strData, strMaster, strProperty, strMain, iOrder, false, strMain.Length == 0, ""), ref strLog), strLog);
         return strId;

@@ -23,10 +23,10 @@ public class TFUIIDEAppTests
 
     public TFUIIDEAppTests()
     {
-        Tf.Node(m_strConn, "DLL", "", 1, "", Dll);
-        Tf.Node(m_strConn, "DLL user control", "", 2, "", DllControl);
-        Tf.Node(m_strConn, "Setting", "", 3, "", Setting);
-        m_strRoot = Tf.Node(m_strConn, "IDE", "");
+        FrameWorkDb.Node(m_strConn, "DLL", "", 1, "", Dll);
+        FrameWorkDb.Node(m_strConn, "DLL user control", "", 2, "", DllControl);
+        FrameWorkDb.Node(m_strConn, "Setting", "", 3, "", Setting);
+        m_strRoot = FrameWorkDb.Node(m_strConn, "IDE", "");
         Tf.Property(m_strConn, m_strRoot, English, "Manager");
         Tf.Property(m_strConn, m_strRoot, Height, "420");
         Tf.Property(m_strConn, m_strRoot, Width, "abc");
@@ -73,8 +73,8 @@ public class TFUIIDEAppTests
         File(strBox, "TFUIIDEApp.Tests.dll", DllControl);
         string strTab = Tf.Property(m_strConn, m_strRoot, Tab, "tabs")[0];
         string strPage = Tf.Property(m_strConn, strTab, TabPage, "first page", "second page")[1];
-        string strSetting = Tf.Property(m_strConn, Tf.Node(m_strConn, "settings", ""), Setting, "backup")[0];
-        Tf.Node(m_strConn, "", Tf.Node(m_strConn, "", strPage, 1, Content), 1, "", null, strSetting);
+        string strSetting = Tf.Property(m_strConn, FrameWorkDb.Node(m_strConn, "settings", ""), Setting, "backup")[0];
+        FrameWorkDb.Node(m_strConn, "", FrameWorkDb.Node(m_strConn, "", strPage, 1, Content), 1, "", null, strSetting);
         Tf.Property(m_strConn, m_strRoot, ToolStripButton, "empty");
 
         Ui.Run(() => new TFUIIDEApp.clsMain(m_strConn, m_strRoot));

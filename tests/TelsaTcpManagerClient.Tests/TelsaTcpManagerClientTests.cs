@@ -20,7 +20,7 @@ public class TelsaTcpManagerClientTests
     public void PortsOfTheProjectsAreListedAndOneOpensItsConsole()
     {
         Assert.True(new DraleDor.clsGeneralSetting(m_strConn).NewStrSetting_WithoutEncription("4a07c1b0-e6f4-4223-9212-528896c228b8", "127.0.0.1", 1));
-        Tf.Property(m_strConn, Tf.Node(m_strConn, "TelsaServer", ""), TcpSenderPort, "37632");
+        Tf.Property(m_strConn, FrameWorkDb.Node(m_strConn, "TelsaServer", ""), TcpSenderPort, "37632");
         BRIREVEL.clsTcpServer server;
         Ui.Listen(37632, "<tcp-password>", out server);
         try
@@ -50,7 +50,7 @@ public class TelsaTcpManagerClientTests
             "INSERT INTO OfflineRecordServerPath (TF_Id, IsActive, RecorderServerPointer) VALUES (newid(), 1, '" + a + "')\n" +
             "INSERT INTO OfflineRecordServerPath (TF_Id, IsActive, RecorderServerPointer) VALUES (newid(), 1, '" + b + "')\n" +
             "INSERT INTO OfflineRecordServerPath (TF_Id, IsActive, RecorderServerPointer) VALUES (newid(), 0, '" + c + "')", ref err), err);
-        Tf.Property(m_strConn, Tf.Node(m_strConn, "TelsaHW", ""), TcpSenderPort, "3001", "3002");
+        Tf.Property(m_strConn, FrameWorkDb.Node(m_strConn, "TelsaHW", ""), TcpSenderPort, "3001", "3002");
 
         List<string[]> rows = Open();
         Application.OpenForms.Cast<Form>().Last(x => x.GetType().Name == "FMain").Close();
