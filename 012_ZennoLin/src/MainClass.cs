@@ -220,10 +220,10 @@ namespace ZennoLin
         {
             return GetChildren_Master_RedBlue(strTableName, strId);
         }
-        // Without a table name: the NorvivexFrameWork table, on which ExecuteCommand runs its queries.
-        public List<clsSharedColumnNorvivexFrameWork_CacheRow> GetRedBlueTreeNodeChildren(string strId) { return GetRedBlueTreeNodeChildren("NorvivexFrameWork", strId); }
-        public eColor GetColor(string strId) { return GetColor("NorvivexFrameWork", strId); }
-        public int GetNewChildOrder(string strMasterId) { return GetNewChildOrder("NorvivexFrameWork", strMasterId); }
+        // Without a table name: the TelsaFrameWork table, on which ExecuteCommand runs its queries.
+        public List<clsSharedColumnNorvivexFrameWork_CacheRow> GetRedBlueTreeNodeChildren(string strId) { return GetRedBlueTreeNodeChildren("TelsaFrameWork", strId); }
+        public eColor GetColor(string strId) { return GetColor("TelsaFrameWork", strId); }
+        public int GetNewChildOrder(string strMasterId) { return GetNewChildOrder("TelsaFrameWork", strMasterId); }
 
         /// <summary>
         /// Answers one command, going to the TF cache table first. The cache lookup sets eInCache.
@@ -247,77 +247,77 @@ namespace ZennoLin
             {
                 List<clsSharedColumnNorvivexFrameWork_CacheRow> listTemp = new List<clsSharedColumnNorvivexFrameWork_CacheRow>();
 
-                // The query methods are always run against the NorvivexFrameWork table, whatever
+                // The query methods are always run against the TelsaFrameWork table (NorvivexFrameWork is its other name), whatever
                 // table the caller works with elsewhere. A command with no case leaves listTemp as
                 // an empty list.
                 switch (sInput.m_eCommand)
                 {
                     case eCommandType.MAIN_OF:
-                        listTemp = MainOf("NorvivexFrameWork", strID1);
+                        listTemp = MainOf("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.VIRTUAL_OF:
-                        listTemp = VirtualOf("NorvivexFrameWork", strID1);
+                        listTemp = VirtualOf("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.VIRTUAL_OF_GREEN:
-                        listTemp = VirtualOf_Green("NorvivexFrameWork", strID1);
+                        listTemp = VirtualOf_Green("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.VIRTUAL_OF_GOLD:
-                        listTemp = VirtualOf_Gold("NorvivexFrameWork", strID1);
+                        listTemp = VirtualOf_Gold("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.MAINS_OF:
-                        listTemp = MainsOf("NorvivexFrameWork", strID1);
+                        listTemp = MainsOf("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.VIRTUALS_OF:
-                        listTemp = VirtualsOf("NorvivexFrameWork", strID1);
+                        listTemp = VirtualsOf("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.VIRTUALS_OF_GREEN:
-                        listTemp = VirtualsOf_Green("NorvivexFrameWork", strID1);
+                        listTemp = VirtualsOf_Green("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.VIRTUALS_OF_GOLD:
-                        listTemp = VirtualsOf_Gold("NorvivexFrameWork", strID1);
+                        listTemp = VirtualsOf_Gold("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.DETAIL_OF:
-                        listTemp = DetailsOf("NorvivexFrameWork", strID1);
+                        listTemp = DetailsOf("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.MASTER_OF:
-                        listTemp = MasterOf("NorvivexFrameWork", strID1);
+                        listTemp = MasterOf("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.PROPERTY_OF:
                     case eCommandType.eData_CallItself_GetHistoryPaint:
-                        listTemp = PropertiesOf("NorvivexFrameWork", strID1);
+                        listTemp = PropertiesOf("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.WITH_PROPERTY:
-                        listTemp = WithProperty("NorvivexFrameWork", strID1, strID2);
+                        listTemp = WithProperty("TelsaFrameWork", strID1, strID2);
                         break;
                     case eCommandType.IN_RELATION_AS_MASTER:
-                        listTemp = InRelationAsMaster("NorvivexFrameWork", strID1, strID2);
+                        listTemp = InRelationAsMaster("TelsaFrameWork", strID1, strID2);
                         break;
                     case eCommandType.IN_RELATION_AS_DETAIL:
-                        listTemp = InRelationAsDetail("NorvivexFrameWork", strID1, strID2);
+                        listTemp = InRelationAsDetail("TelsaFrameWork", strID1, strID2);
                         break;
                     case eCommandType.RELATION_OF_AS_MASTER:
-                        listTemp = RelationsOfAsMaster("NorvivexFrameWork", strID1);
+                        listTemp = RelationsOfAsMaster("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.RELATION_OF_AS_DETAIL:
-                        listTemp = RelationsOfAsDetail("NorvivexFrameWork", strID1);
+                        listTemp = RelationsOfAsDetail("TelsaFrameWork", strID1);
                         break;
                     case eCommandType.MASTER_OF_PROPERTYRELATION_OF:
-                        listTemp = MasterOfRelation("NorvivexFrameWork", strID1, strID2);
+                        listTemp = MasterOfRelation("TelsaFrameWork", strID1, strID2);
                         break;
                     case eCommandType.DETAIL_OF_PROPERTYRELATION_OF:
                     case eCommandType.GetParent_ByGuid:
-                        listTemp = DetailsOfRelation("NorvivexFrameWork", strID1, strID2);
+                        listTemp = DetailsOfRelation("TelsaFrameWork", strID1, strID2);
                         break;
                     // The owners of the property rows tagged strID1.
                     case eCommandType.GetPropertyAfterTag:
-                        foreach (clsSharedColumnNorvivexFrameWork_CacheRow r in GetChildren_Property_All("NorvivexFrameWork", strID1))
-                            listTemp = listTemp.Union(GetParent_Master_All("NorvivexFrameWork", r.m_strId), new clsListComparer()).ToList();
+                        foreach (clsSharedColumnNorvivexFrameWork_CacheRow r in GetChildren_Property_All("TelsaFrameWork", strID1))
+                            listTemp = listTemp.Union(GetParent_Master_All("TelsaFrameWork", r.m_strId), new clsListComparer()).ToList();
                         break;
                     // The property through which strID1's master holds it.
                     case eCommandType.eData_Parent_GetSPO_GuidOfDators:
                     case eCommandType.eData_Parent_GetSPO_GuidOfLinkers:
-                        foreach (clsSharedColumnNorvivexFrameWork_CacheRow r in GetParent_Master_All("NorvivexFrameWork", strID1))
-                            listTemp = listTemp.Union(GetParent_Property("NorvivexFrameWork", r.m_strId), new clsListComparer()).ToList();
+                        foreach (clsSharedColumnNorvivexFrameWork_CacheRow r in GetParent_Master_All("TelsaFrameWork", strID1))
+                            listTemp = listTemp.Union(GetParent_Property("TelsaFrameWork", r.m_strId), new clsListComparer()).ToList();
                         break;
                     case eCommandType.eGetTableAllRowsByParentRow_Active_OrderBySortDesc_WithoutLinkInfo:
                         listTemp = m_DBNorvivexFrameWorkMng.QueryToListInNorvivexFrameWork(" select *  from TelsaFrameWork where MasterPointer='" + EscapeSql(strID1) + "' and NoActive=0 order by [Order] desc");

@@ -4,7 +4,7 @@ using System.Windows.Forms;
 namespace CyneRel
 {
     /// <summary>
-    /// The framework table NorvivexFrameWork: its rows in a grid, read again with Refresh.
+    /// The framework table NorvivexFrameWork (TelsaFrameWork in the database): its rows in a grid, read again with Refresh.
     /// </summary>
     public class ucNorvivexFrameWork : UserControl
     {
@@ -26,7 +26,7 @@ namespace CyneRel
 
         private void btnRefresh_Click(object sender, EventArgs e)
         {
-            ucCallCenterMsg.ShowQuery(m_strConnectionString, "select * from [dbo].[NorvivexFrameWork] order by MasterPointer, [Order]", dgvResult, lblResult);
+            ucCallCenterMsg.ShowQuery(m_strConnectionString, "select * from [dbo].[TelsaFrameWork] order by MasterPointer, [Order]", dgvResult, lblResult);
         }
     }
 }

@@ -7,7 +7,7 @@ Imports TFExcelTools.clsExcel2Table
 Imports System.IO
 ''' <summary>
 ''' Copies a file, a folder, or a folder's contents into Setup\&lt;data root&gt;\ beside the running
-''' assembly, and records each copied folder and file as rows in the NorvivexFrameWork table.
+''' assembly, and records each copied folder and file as rows in the framework table TelsaFrameWork.
 ''' </summary>
 Public Class clsReadFiles
     Private m_strElriRixnnection As String
@@ -100,7 +100,7 @@ Public Class clsReadFiles
         r.m_strMainPointer = ""
         r.m_iOrder = iOrder
         r.m_bNoActive = False
-        m_NorvivexDBMng.InsertIntoNorvivexFrameWork("NorvivexFrameWork", r, strError)
+        m_NorvivexDBMng.InsertIntoNorvivexFrameWork("TelsaFrameWork", r, strError)
         Dim f As clsRow = New clsRow
         f.m_strID = CreateGuid()
         f.m_strData = ""
@@ -109,7 +109,7 @@ Public Class clsReadFiles
         f.m_strMainPointer = ""
         f.m_iOrder = 0
         f.m_bNoActive = False
-        m_NorvivexDBMng.InsertIntoNorvivexFrameWork("NorvivexFrameWork", f, strError)
+        m_NorvivexDBMng.InsertIntoNorvivexFrameWork("TelsaFrameWork", f, strError)
     End Sub
     ''' <summary>
     ''' Writes three rows: the node, holding the file name, a child row at order 0 tagging it as a
@@ -126,7 +126,7 @@ Public Class clsReadFiles
         f.m_strMainPointer = ""
         f.m_iOrder = iOrder
         f.m_bNoActive = False
-        m_NorvivexDBMng.InsertIntoNorvivexFrameWork("NorvivexFrameWork", f, strError)
+        m_NorvivexDBMng.InsertIntoNorvivexFrameWork("TelsaFrameWork", f, strError)
         Dim fs As clsRow = New clsRow
         fs.m_strID = CreateGuid()
         fs.m_strData = ""
@@ -135,7 +135,7 @@ Public Class clsReadFiles
         fs.m_strMainPointer = ""
         fs.m_iOrder = 0
         fs.m_bNoActive = False
-        m_NorvivexDBMng.InsertIntoNorvivexFrameWork("NorvivexFrameWork", fs, strError)
+        m_NorvivexDBMng.InsertIntoNorvivexFrameWork("TelsaFrameWork", fs, strError)
         Dim rtype As clsRow = New clsRow
         rtype.m_strID = CreateGuid()
         rtype.m_strData = ""
@@ -165,7 +165,7 @@ Public Class clsReadFiles
         rtype.m_strMainPointer = ""
         rtype.m_iOrder = 1
         rtype.m_bNoActive = False
-        m_NorvivexDBMng.InsertIntoNorvivexFrameWork("NorvivexFrameWork", rtype, strError)
+        m_NorvivexDBMng.InsertIntoNorvivexFrameWork("TelsaFrameWork", rtype, strError)
     End Sub
     Private Sub CreateFolder(ByVal strRoot As String, ByVal strFolderName As String)
         If My.Computer.FileSystem.DirectoryExists(strRoot & strFolderName) Then

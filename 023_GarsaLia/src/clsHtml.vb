@@ -100,7 +100,7 @@ Public Class clsHtml
         Try
             Dim row As DraleDor.clsNorvivexFramWork.clsRow = New DraleDor.clsNorvivexFramWork.clsRow
             Dim strMsg As String = ""
-            row = g_DBMngNorvivexFrameWork.GetRow("NorvivexFrameWork", strId, strMsg)
+            row = g_DBMngNorvivexFrameWork.GetRow("TelsaFrameWork", strId, strMsg)
             Dim strPath As String = m_strDirectory & strId & ".html"
             ' FileMode.Open throws when the page was never exported; that lands in the Catch and
             ' returns False.
@@ -110,7 +110,7 @@ Public Class clsHtml
             ' The whole file replaces the stored data, so an empty file clears the page.
             row.m_strData = sr.ReadToEnd()
             sr.Close()
-            If g_DBMngNorvivexFrameWork.UpdateDataNorvivexFrameWork("NorvivexFrameWork", row, strMsg) Then
+            If g_DBMngNorvivexFrameWork.UpdateDataNorvivexFrameWork("TelsaFrameWork", row, strMsg) Then
 
                 MsgBox("TF is updated successfully.")
                 Return True
@@ -129,7 +129,7 @@ Public Class clsHtml
 
             Dim row As DraleDor.clsNorvivexFramWork.clsRow = New DraleDor.clsNorvivexFramWork.clsRow
             Dim strMsg As String = ""
-            row = g_DBMngNorvivexFrameWork.GetRow("NorvivexFrameWork", strId, strMsg)
+            row = g_DBMngNorvivexFrameWork.GetRow("TelsaFrameWork", strId, strMsg)
 
             ' The writer below appends, so the old file must go first or the content would be
             ' doubled.

@@ -18,7 +18,7 @@ Partial Friend Class frmGarsaLia
     ''' <summary>
     ''' The framework table that the queries of ZennoLin, clsHtml and clsReadFiles work on.
     ''' </summary>
-    Private Const c_strTableName As String = "NorvivexFrameWork"
+    Private Const c_strTableName As String = "TelsaFrameWork"
 
     Public Sub New(ByVal strConnection As String, ByVal iUserId As Integer, ByVal strPassword As String)
         InitializeComponent()
@@ -341,6 +341,28 @@ Partial Friend Class frmGarsaLia
         Dim f As New frmCountTableRows(m_strConnection, list)
         f.ShowDialog()
         f.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' The selected node's sub-tree as XML: as framework data (TFData) or as the plain tree (RawData).
+    ''' </summary>
+    Private Sub ConvertDataToXml_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TFDataToolStripMenuItem.Click, RawDataToolStripMenuItem.Click
+        If m_SelectedTreeNode Is Nothing OrElse SaveFileDialogCreateScriptTable.ShowDialog() <> DialogResult.OK Then Return
+        Dim strLog As String = ""
+        If sender Is TFDataToolStripMenuItem Then
+            TFConvertDataToXml.clsMain.ConvertTFDataToXml(m_strConnection, SelectedId, SaveFileDialogCreateScriptTable.FileName, strLog)
+        Else
+            TFConvertDataToXml.clsMain.ConvertRawDataToXml(m_strConnection, SelectedId, SaveFileDialogCreateScriptTable.FileName, strLog)
+        End If
+        Log(strLog)
+    End Sub
+
+    ''' <summary>
+    ''' The rows of the selected table node, as a CSV file named after it in the chosen folder.
+    ''' </summary>
+    Private Sub btnExportTable2Excel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExportTable2Excel.Click
+        If m_SelectedTreeNode Is Nothing OrElse FolderBrowserDialogXmlDirectory.ShowDialog() <> DialogResult.OK Then Return
+        Call New TFExcelTools.clsExport(True).ExportTFTable(m_strConnection, SelectedId, FolderBrowserDialogXmlDirectory.SelectedPath, m_SelectedTreeNode.Text)
     End Sub
 
     Private Sub ShowTableToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowTableToolStripMenuItem1.Click

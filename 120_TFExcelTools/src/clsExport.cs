@@ -318,7 +318,7 @@ namespace TFExcelTools
                 // GET TABLE NAME
                 clsNorvivexFramWork clstf = new clsNorvivexFramWork(strConnectionString);
                 string strRes = "";
-                clsNorvivexFramWork.clsRow r = clstf.GetRow("NorvivexFrameWork", strTableTF_Id, ref strRes);
+                clsNorvivexFramWork.clsRow r = clstf.GetRow("TelsaFrameWork", strTableTF_Id, ref strRes);
                 strTbl = r.m_strData;
             }
             // COLUMN
@@ -413,7 +413,7 @@ namespace TFExcelTools
             m_LogMng = log;
             clsNorvivexFramWork clstf = new clsNorvivexFramWork(strConnectionString);
             string strRes = "";
-            clsNorvivexFramWork.clsRow r = clstf.GetRow("NorvivexFrameWork", strTableTF_Id, ref strRes);
+            clsNorvivexFramWork.clsRow r = clstf.GetRow("TelsaFrameWork", strTableTF_Id, ref strRes);
             List<clsColumn> lstCol = ReadColumns(strConnectionString,r.m_strID,r.m_strData);
             // The report window is hidden while the modal settings dialog is open, then shown
             // again.

@@ -119,7 +119,7 @@ namespace TFHorizontalTable
             string strError = "";
 
             // Check the Table node is already exist or not
-            string strQuery = "select TF_Id from NorvivexFrameWork where Data='" + (strTabelName ?? "").Replace("'", "''") + "'";
+            string strQuery = "select TF_Id from TelsaFrameWork where Data='" + (strTabelName ?? "").Replace("'", "''") + "'";
 
             var dt = new DataTable();
             clsGeneralTools.FillDataTable(m_strConnectionString, strQuery, ref dt, ref strError);
@@ -1052,7 +1052,7 @@ namespace TFHorizontalTable
         {
             // The command id is quoted by doubling single quotes before it is placed into the SQL
             // text. The property id is a fixed literal, so it is not escaped.
-            string sSelect = "select * from [dbo].[NorvivexFrameWork] where MasterPointer='" +
+            string sSelect = "select * from [dbo].[TelsaFrameWork] where MasterPointer='" +
                                    (strUnlimitedCommandId ?? "").Replace("'", "''") + "' and PropertyPointer='" +
                                    "f86f84ff-9ced-4658-b31c-24a8aea11b65" + "'";
 

@@ -20,7 +20,7 @@ public class CyneRelTests
             "CREATE TABLE CallCenterMessage_202401 (TF_Id uniqueidentifier, RawMessage nvarchar(400), Ext nvarchar(10))\n" +
             "INSERT INTO CallCenterMessage_202401 VALUES (newid(), 'IN 12 0912', '12')\n" +
             "INSERT INTO CallCenterMessage_202401 VALUES (newid(), 'IN 13 0913', '13')\n" +
-            "INSERT INTO NorvivexFrameWork (TF_Id, Data, [Order], NoActive, IsRealObject) VALUES (newid(), 'root', 1, 0, 1)", ref err), err);
+            "INSERT INTO TelsaFrameWork (TF_Id, Data, [Order], NoActive, IsRealObject) VALUES (newid(), 'root', 1, 0, 1)", ref err), err);
     }
 
     static DataTable Grid(Control uc)

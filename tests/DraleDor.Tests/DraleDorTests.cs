@@ -71,19 +71,19 @@ public class DraleDorTests
     public void MainFuncAnswersIntersectsAndCachesCommands()
     {
         clsNorvivexFramWork tf = new clsNorvivexFramWork(m_strConn);
-        string strRoot = NewNode(tf, "NorvivexFrameWork", "root", "", 1);
-        string strA = NewNode(tf, "NorvivexFrameWork", "a", strRoot, 2);
-        string strB = NewNode(tf, "NorvivexFrameWork", "b", strRoot, 1);
-        string strX = NewNode(tf, "NorvivexFrameWork", "x", strA, 1);
+        string strRoot = NewNode(tf, "TelsaFrameWork", "root", "", 1);
+        string strA = NewNode(tf, "TelsaFrameWork", "a", strRoot, 2);
+        string strB = NewNode(tf, "TelsaFrameWork", "b", strRoot, 1);
+        string strX = NewNode(tf, "TelsaFrameWork", "x", strA, 1);
 
         MainClass mc = new MainClass(m_strConn);
         Collection<sTelsaFrameWorkInputs> inputs = new Collection<sTelsaFrameWorkInputs> { new sTelsaFrameWorkInputs(eCommandType.DETAIL_OF, strRoot, "") };
         List<clsSharedColumnTelsaFrameWork_CacheRow> list = mc.MainFunc(inputs);
         Assert.Equal(new[] { "b", "a" }, list.ConvertAll(x => x.m_strData).ToArray());
-        Assert.Equal(3, mc.GetNewChildOrder("NorvivexFrameWork", strRoot));
+        Assert.Equal(3, mc.GetNewChildOrder("TelsaFrameWork", strRoot));
 
         // The second answer comes from TF_TFCache, so a row added since is not in it.
-        NewNode(tf, "NorvivexFrameWork", "c", strRoot, 3);
+        NewNode(tf, "TelsaFrameWork", "c", strRoot, 3);
         Assert.Equal(2, mc.MainFunc(inputs).Count);
         string strLog = "";
         Assert.True(new clsTFCache(m_strConn).DeletAllInTF_TFCache(ref strLog), strLog);
@@ -97,7 +97,7 @@ public class DraleDorTests
     [Fact]
     public void DatabaseConceptReadsADatabaseDesignFromTheGraph()
     {
-        const string T = "NorvivexFrameWork";
+        const string T = "TelsaFrameWork";
         clsNorvivexFramWork tf = new clsNorvivexFramWork(m_strConn);
         string strPk = NewNode(tf, T, "PK", "", 1, "", "F0D888A4-968B-4027-BF47-8C28A93B1ABD");
         string strInt = NewNode(tf, T, "int", "", 2, "", "544F23DA-ACD9-4819-9FAF-7791360A2209");

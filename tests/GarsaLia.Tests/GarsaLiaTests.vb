@@ -8,7 +8,7 @@ Imports Xunit
 Public Class GarsaLiaTests
     Shared ReadOnly Bin As String = Path.GetDirectoryName(GetType(clsTelsaFramWork).Assembly.Location)
     Shared ReadOnly Cs As String = MakeDb()
-    Const T As String = "NorvivexFrameWork"
+    Const T As String = "TelsaFrameWork"
 
     ' A fresh database holding the framework tables of TelsaServer's setup (ElriRix.sql's User table and DraleDor.sql).
     Shared Function MakeDb() As String
@@ -193,8 +193,10 @@ Public Class GarsaLiaTests
         Dim f As New GarsaLia.frmCountTableRows(Cs, list)
         f.Show()
         Dim t As DateTime = Now
+        ' The counting thread sets the dialog's controls itself; the test waits without pumping
+        ' messages, as Mono's controls are not safe to repaint from two threads at once.
         Do Until CType(Ctl(f, "btnOk"), Button).Enabled OrElse (Now - t).TotalSeconds > 20
-            Application.DoEvents()
+            Threading.Thread.Sleep(50)
         Loop
         Assert.Equal({"NoSuchTable", "TF_Alarm(0)"}, list.Select(Function(r) r.m_strData).ToArray())
         Assert.Equal("0", CType(Ctl(f, "dgvList"), DataGridView).Rows(1).Cells(1).Value)
@@ -245,7 +247,7 @@ Public Class GarsaLiaTests
         Try
             Assert.True(File.Exists(Path.Combine(sDir, "notes.txt")))
             Dim dt As New DataTable
-            BRADATEC.clsGeneralTools.FillDataTable(Cs, "select f.Data, f.[Order], t.PropertyPointer from NorvivexFrameWork f join NorvivexFrameWork t on t.MasterPointer = f.TF_Id where f.MasterPointer = '" & sRoot & "' order by t.[Order]", dt, "")
+            BRADATEC.clsGeneralTools.FillDataTable(Cs, "select f.Data, f.[Order], t.PropertyPointer from TelsaFrameWork f join TelsaFrameWork t on t.MasterPointer = f.TF_Id where f.MasterPointer = '" & sRoot & "' order by t.[Order]", dt, "")
             Assert.Equal({"notes.txt|3|42ec3720-2008-4d55-ad2e-f08459b792e9", "notes.txt|3|5d837299-911b-42a1-bc6b-03fd34a521d6"}, dt.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1) & "|" & r(2).ToString.ToLower).ToArray())
         Finally
             Directory.Delete(sDir, True)

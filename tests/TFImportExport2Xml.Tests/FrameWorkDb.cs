@@ -33,14 +33,13 @@ public class FrameWorkDb
         return Node(m_strConn, strData, strMaster, iOrder, strProperty, strId, strMain);
     }
 
-    // One node in both framework tables: rows are read from TelsaFrameWork, queries run on NorvivexFrameWork.
+    // One node in the framework table.
     public static string Node(string strConn, string strData, string strMaster, int iOrder = 1, string strProperty = "", string strId = null, string strMain = "")
     {
         string strLog = "";
         strId = strId ?? Guid.NewGuid().ToString();
         clsTelsaFramWork tf = new clsTelsaFramWork(strConn);
-        foreach (string t in new[] { "TelsaFrameWork", "NorvivexFrameWork" })
-            Assert.True(tf.InsertIntoTelsaFrameWork(t, new clsTelsaFramWork.clsRow(strId, strData, strMaster, strProperty, strMain, iOrder, false, strMain.Length == 0, ""), ref strLog), strLog);
+        Assert.True(tf.InsertIntoTelsaFrameWork("TelsaFrameWork", new clsTelsaFramWork.clsRow(strId, strData, strMaster, strProperty, strMain, iOrder, false, strMain.Length == 0, ""), ref strLog), strLog);
         return strId;
     }
 

@@ -10,9 +10,8 @@ public class TFUISettingTests
     {
         FrameWorkDb db = new FrameWorkDb("TFUISetting");
         string strDbId, strId = db.DescribeTable("TF_GeneralSetting", out strDbId, "TF_Id", "strValue");
-        foreach (string t in new[] { "TelsaFrameWork", "NorvivexFrameWork" })
-            db.Execute("update " + t + " set TF_Id='67f03aee-d8a3-40f1-917d-7109442e69d3' where TF_Id='" + strId + "';"
-                + "update " + t + " set MasterPointer='67f03aee-d8a3-40f1-917d-7109442e69d3' where MasterPointer='" + strId + "'");
+        db.Execute("update TelsaFrameWork set TF_Id='67f03aee-d8a3-40f1-917d-7109442e69d3' where TF_Id='" + strId + "';"
+                + "update TelsaFrameWork set MasterPointer='67f03aee-d8a3-40f1-917d-7109442e69d3' where MasterPointer='" + strId + "'");
         db.Execute("insert into TF_GeneralSetting (TF_Id, strValue, TFPointer, Sequence) values ('" + Guid.NewGuid() + "', 'COM3', '" + Guid.NewGuid() + "', 1)");
 
         TFUITable.ucTable uc = new TFUISetting.clsMain(db.m_strConn).CreateSetting(Guid.NewGuid().ToString(), 300, 200);
