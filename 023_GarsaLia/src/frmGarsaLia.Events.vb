@@ -18,7 +18,7 @@ Partial Friend Class frmGarsaLia
     ''' <summary>
     ''' The framework table that the queries of ZennoLin, clsHtml and clsReadFiles work on.
     ''' </summary>
-    Private Const c_strTableName As String = "TelsaFrameWork"
+    Private Const c_strTableName As String = clsTelsaFramWork.c_TableName
 
     Public Sub New(ByVal strConnection As String, ByVal iUserId As Integer, ByVal strPassword As String)
         InitializeComponent()

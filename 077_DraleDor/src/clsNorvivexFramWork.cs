@@ -13,7 +13,6 @@ namespace DraleDor
         public List<clsSharedColumnTelsaFrameWork_CacheRow> QueryToListInNorvivexFrameWork(string strSelect) { return QueryToListInTelsaFrameWork(strSelect); }
         public bool InsertIntoNorvivexFrameWork(string strTableName, clsRow r, ref string strLog) { return InsertIntoTelsaFrameWork(strTableName, r, ref strLog); }
         // Without a table name: the object table TelsaFrameWork, NorvivexFrameWork being its other name.
-        public new clsRow GetRow(string strID, ref string strLog) { return GetRow(c_TableName, strID, ref strLog); }
         public bool InsertIntoNorvivexFrameWork(clsRow r, ref string strLog) { return InsertIntoTelsaFrameWork(c_TableName, r, ref strLog); }
         public bool UpdateDataNorvivexFrameWork(string strTableName, clsRow r, ref string strLog) { return UpdateDataTelsaFrameWork(strTableName, r, ref strLog); }
     }
