@@ -1183,20 +1183,9 @@ namespace CyneRel
                 if (txtBoxQuery.Text.Trim().ToLower().StartsWith("select"))
                 {
                     dgvResult.Visible = true;
-                    DataTable dtResult = new DataTable();
-                    if (clsGeneralTools.FillDataTable(m_strConnectionString, txtBoxQuery.Text, ref dtResult, ref strError))
-                    {
-                        lblResult.ForeColor = Color.Green;
-                        lblResult.Text = "Is done Successfully. Count : " + dtResult.Rows.Count.ToString();
-                        // The grid is rebound only on success. After a failed select the previous
-                        // result stays on screen under the red error text.
-                        dgvResult.DataSource = dtResult;
-                    }
-                    else
-                    {
-                        lblResult.ForeColor = Color.Red;
-                        lblResult.Text = "Error, " + strError;
-                    }
+                    // The grid is rebound only on success. After a failed select the previous
+                    // result stays on screen under the red error text.
+                    ucCallCenterMsg.ShowQuery(m_strConnectionString, txtBoxQuery.Text, dgvResult, lblResult);
                 }
                 else
                 {
