@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 ''' <summary>
 ''' The database calls of this part's forms (g_DatabaseMng), on frmAccountHistory.Con: the user's
-''' password check and a customer's sale factures and finance forms; 021 and 089 derive theirs from
+''' password check, a customer's sale factures and finance forms and the customers that have any; 021 and 089 derive theirs from
 ''' it on their own forms' Con.
 ''' </summary>
 Public Class clsDatabaseManager
@@ -17,6 +17,10 @@ Public Class clsDatabaseManager
 
     Public Sub Get_tblSTORE_FinanceForm(ByRef ds As DataSet, ByVal lCPID As Long)
         Fill(ds, "select FormID,FactureNO,IsDone,CPID,CallType,TotalCash,TotalCheque,TotalTransfer,IsDeleted,FormDate,RelatedType,RelatedID from tblSTORE_FinanceForm where IsDeleted=0 and CPID=@p", lCPID)
+    End Sub
+
+    Public Sub Get_tblSTORE_TotalAcount(ByRef ds As DataSet)
+        Fill(ds, "select a.CPID, c.chName + ' ' + c.chPFName as Name from (select PurchaserCPID as CPID from tblSTORE_SellFacture where IsDeleted=0 and IsPre=0 union select CPID from tblSTORE_FinanceForm where IsDeleted=0) a left join tblIMS_CompanyPerson c on c.iId=a.CPID where a.CPID is not null and a.CPID<>@p order by a.CPID", 0)
     End Sub
 
     Protected Overridable Function Con() As String

@@ -34,6 +34,19 @@ Public Class frmAccountHistory
     End Sub
 
     Private Sub Fill_History(ByVal lCPID As Long)
+        Dim dBalance As Decimal = 0
+        For Each a As Object() In History(lCPID)
+            dgHistory.Rows.Add(a)
+            dBalance = a(5)
+        Next
+        lblTotal.Text = "مانده حساب : " & dBalance
+    End Sub
+
+    ''' <summary>
+    ''' The customer's lines by date (date, description, number, debit, credit, balance after it);
+    ''' frmTotalAccount takes each customer's last balance from it.
+    ''' </summary>
+    Friend Shared Function History(ByVal lCPID As Long) As List(Of Object())
         Dim ds As New DataSet
         Dim aRows As New List(Of Object())
         g_DatabaseMng.Get_tblSTORE_SellFacture(ds, lCPID)
@@ -55,10 +68,11 @@ Public Class frmAccountHistory
             End If
         Next
         Dim dBalance As Decimal = 0
+        Dim aLines As New List(Of Object())
         For Each a As Object() In aRows.OrderBy(Function(x) CStr(x(0)))
             dBalance += a(4) - a(3)
-            dgHistory.Rows.Add(a(0), a(1), a(2), a(3), a(4), dBalance)
+            aLines.Add({a(0), a(1), a(2), a(3), a(4), dBalance})
         Next
-        lblTotal.Text = "مانده حساب : " & dBalance
-    End Sub
+        Return aLines
+    End Function
 End Class

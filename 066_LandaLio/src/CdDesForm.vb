@@ -218,6 +218,13 @@ Public Class CdDesForm
             bug.Save(iUserId, sConnect, My.User.Name, Text & "\ResultGrid_CellValueChanged", "Sender:" & sender.ToString, "", 7, 0, "", True, 0)
         End Try
     End Sub
+    ' Mono stores a value typed into the new row only after CellValueChanged, when it adds the next new row;
+    ' the row above, still without a code, is saved then.
+    Private Sub ResultGrid_UserAddedRow(ByVal sender As Object, ByVal e As DataGridViewRowEventArgs) Handles ResultGrid.UserAddedRow
+        If e.Row.Index > 0 AndAlso ResultGrid.Rows(e.Row.Index - 1).Cells("CodeColumn").Value & "" = "" Then
+            ResultGrid_CellValueChanged(sender, New DataGridViewCellEventArgs(ResultGrid.Columns("DescriptionColumn").Index, e.Row.Index - 1))
+        End If
+    End Sub
     Private Sub ResultGrid_DataError(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles ResultGrid.DataError
         ' Only commit errors are handled. Cancelling keeps the cell in edit, and the row shows the
         ' error.

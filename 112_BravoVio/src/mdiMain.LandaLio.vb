@@ -1,7 +1,7 @@
-' mdiMain's items for 066_LandaLio: the code/description tables and the city telephone codes.
+' mdiMain's items for 066_LandaLio: the code/description tables (the projects through CdDesForm's Case Else) and the city telephone codes.
 Partial Public Class mdiMain
 
-    Private Sub toolCodeTable_Click(ByVal sender As Object, ByVal e As EventArgs) Handles toolCity.Click, toolCJobGroup.Click, toolPJobTitle.Click, toolCompanyUnit.Click, toolProvince.Click, toolDocType.Click, toolCustLevel.Click
+    Private Sub toolCodeTable_Click(ByVal sender As Object, ByVal e As EventArgs) Handles toolCity.Click, toolCJobGroup.Click, toolPJobTitle.Click, toolCompanyUnit.Click, toolProvince.Click, toolDocType.Click, toolCustLevel.Click, toolProject.Click
         Call New LandaLio.clsLandaLio().Main(sConnect, iUserId, sUserPasswordDll, Mid(sender.Name, 5))
     End Sub
 

@@ -9,3 +9,10 @@ Partial Class mdiMain
         rep.Show()
     End Sub
 End Class
+
+Partial Class mdiMain
+    ' The parent of the finance reports 1-3 opens no window of its own: a click (or PerformClick) opens its list of reports.
+    Private Sub toolRepFinance_Click(ByVal sender As Object, ByVal e As EventArgs) Handles toolRepFinance.Click
+        toolRepFinance.ShowDropDown()
+    End Sub
+End Class
