@@ -34,7 +34,8 @@ namespace NAudio.Lame
                 if (id3.Comment != null) args.AddRange(new[] { "--tc", id3.Comment });
                 if (id3.Genre != null) args.AddRange(new[] { "--tg", id3.Genre });
             }
-            args.AddRange(new[] { "-", outFileName });
+            // lame is no Mono program, so MONO_IOMAP does not map the callers' backslash paths for it.
+            args.AddRange(new[] { "-", outFileName.Replace('\\', Path.DirectorySeparatorChar) });
             m_Lame = Process.Start(new ProcessStartInfo("lame", string.Join(" ", args.ConvertAll(Quote)))
                 { UseShellExecute = false, RedirectStandardInput = true });
         }

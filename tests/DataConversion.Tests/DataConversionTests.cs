@@ -82,7 +82,7 @@ public class DataConversionTests
     public void Pcm16IsEncodedToTaggedMp3()
     {
         Assert.Equal(TDataConversionDLLRetVal.CONVERSION_SUCCESSFULL,
-            WaveConverter.ConvertPcm16ToMp3(Wav(new WaveFormat(8000, 16, 1), 32000), m_strBase + ".mp3", "", "Caller 21"));
+            WaveConverter.ConvertPcm16ToMp3(Wav(new WaveFormat(8000, 16, 1), 32000), Path.GetDirectoryName(m_strBase) + "\\" + Path.GetFileName(m_strBase) + ".mp3", "", "Caller 21"));
         byte[] mp3 = File.ReadAllBytes(m_strBase + ".mp3");
         Assert.Equal("ID3", Encoding.ASCII.GetString(mp3, 0, 3));
         Assert.Contains("Caller 21", Encoding.ASCII.GetString(mp3));
