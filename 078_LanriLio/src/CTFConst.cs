@@ -12,7 +12,7 @@ namespace LanriLio
 
         public enum LOG_TYPE : byte { LOG_SERVICE = 1 }
 
-        public enum eCommand { WRITE_BUFFER = 1, DATA_CHANNEL, WRITE_VOICE_CHANNEL, IVR_PLAY_MODE }
+        public enum eCommand { WRITE_BUFFER = 43, DATA_CHANNEL = 44, WRITE_VOICE_CHANNEL = 42, IVR_PLAY_MODE = 45 }
 
         public enum emIvrHookDataValue { off = CCodeMessage_TelsaRecorder.HOOKControlCode.OnHook, on = CCodeMessage_TelsaRecorder.HOOKControlCode.OffHook }
 

@@ -152,3 +152,52 @@ public class SimulatedCardTests
         }
     }
 }
+
+// A simulated card's channel recorded through the service's own packet router, as a client's
+// text lines reach it: Save Start answers with the recording's file name and the file grows
+// from the card's tone; Save Stop keeps it; a Save value the schema doesn't list is refused.
+public class RecordingTests
+{
+    static void Send(CDevice card, string strLine)
+    {
+        CPacketFunction.ReceiveFromClient(card, null, new CMsgPacket(null, CMsgPacket.eTypeProject.Service, CMsgPacket.eTypeProject.Client, CMainControl.Mc._XmlGroupSubject.GroupList, strLine));
+    }
+
+    [Fact]
+    public void SaveRecordsAChannelToAFileUntilStopped()
+    {
+        Environment.SetEnvironmentVariable("CYUSB_SIMULATED_CARDS", "1");
+        CMainControl.m_iTcpMessagePort = 37715;
+        CMainControl.m_iTcpClientInfoPort = 37716;
+        var mc = new CMainControl();
+        mc.Start();
+        var client = new clsTcpClient("127.0.0.1", 37715, "telsa");
+        var rec = new ConcurrentQueue<string>();
+        client.m_eventReceived += m => rec.Enqueue(m);
+        try
+        {
+            Assert.True(ServiceTests.WaitFor(() => mc.GetDeviceList().Any(d => d.DeviceInfo.ReadVoiceChannelList.Count == 4), 400));
+            CDevice card = mc.GetDeviceList()[0];
+            Send(card, "Card:1|Channel:2|TelsaRecorder|Save|Status: 5");
+            Assert.Empty(mc.m_listFileRecording);
+            Send(card, "Card:1|Service:-|TelsaRecorder|CardIO|IO: RdVoice|Status: On");
+            Send(card, "Card:1|Channel:2|TelsaRecorder|Save|Status: Start");
+            string strName = Assert.Single(mc.m_listFileRecording).m_strFileName;
+            Assert.True(ServiceTests.WaitFor(() => rec.Any(m => m.Contains("Card:0x1 | Channel:2 | TelsaRecorder | RecordingFileName | FileName: " + strName))));
+            string strFile = CGeneral.GetTarget() + "Dump/" + strName + ".wav";
+            Assert.True(ServiceTests.WaitFor(() => File.Exists(strFile) && new FileInfo(strFile).Length > 8000));
+            Send(card, "Card:1|Channel:2|TelsaRecorder|Save|Status: Stop");
+            Assert.Empty(mc.m_listFileRecording);
+            long lLength = new FileInfo(strFile).Length;
+            Thread.Sleep(500);
+            Assert.Equal(lLength, new FileInfo(strFile).Length);
+            Assert.Contains(File.ReadAllBytes(strFile), b => b != 0xd5);
+        }
+        finally
+        {
+            client.Disconnect();
+            mc.Stop();
+            Environment.SetEnvironmentVariable("CYUSB_SIMULATED_CARDS", null);
+        }
+    }
+}
