@@ -63,6 +63,7 @@ namespace LanriLio
             {
                 if (log != null) log.AddReportLog(((eCreator == eTypeProject.eNotImportant) ? "" : GetProjectString(eCreator)) + " create__ TextPacket: " + packet.m_TextPacket + ", It is sent by " + GetProjectString(eRefrence), 1, 3);
 
+                m_Group = packet.m_Group;
                 m_Subject = packet.m_Subject;
                 m_iCardJumper = packet.m_iCardJumper;
                 m_iIndexValue = packet.m_iIndexValue;

@@ -10,7 +10,8 @@ namespace RenraDex
 {
     /// <summary>
     /// Shows one stream of the service (a channel, a buffer or a card's read I/O): the service
-    /// sends the A-law bytes as hex text on its dump port; each frame is plotted, dumped as text
+    /// sends the A-law bytes as hex text on its dump port, each byte as two hex digits padded with
+    /// spaces (Generals' ToHexStr); each frame is plotted, dumped as text
     /// and written to ShowSignal\&lt;time&gt;_&lt;name&gt;.txt.
     /// </summary>
     public class frmShowSignal : Form
@@ -58,7 +59,7 @@ namespace RenraDex
                 int iCount = 0, iRead;
                 while (m_bRun && (iRead = stream.Read(buf, 0, buf.Length)) > 0)
                 {
-                    strHex += Encoding.UTF8.GetString(buf, 0, iRead);
+                    strHex += Encoding.UTF8.GetString(buf, 0, iRead).Replace(" ", "");
                     int i = 0;
                     for (; i + 1 < strHex.Length; i += 2)
                     {
