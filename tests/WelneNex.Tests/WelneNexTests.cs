@@ -115,22 +115,41 @@ public class WriteJobTests
     }
 }
 
-public class SimulatedCardTests
+// The service started once with one CyUSB stand-in card (its pipes report the card's structure
+// once), found, loaded with firmware, numbered and its structure applied.
+public class SimulatedCardFixture : IDisposable
 {
-    // The CyUSB stand-in's card: found, loaded with firmware, numbered, its structure applied, and
-    // once a client turns Rd1 on, each 12 KB frame holds Rd1, Rd2 and Rd3 in turn.
-    [Fact]
-    public void SimulatedCardIsNumberedAndItsVoiceChannelsReachTheDeviceFrames()
+    public readonly CMainControl Mc;
+
+    public SimulatedCardFixture()
     {
         Environment.SetEnvironmentVariable("CYUSB_SIMULATED_CARDS", "1");
         CMainControl.m_iTcpMessagePort = 37713;
         CMainControl.m_iTcpClientInfoPort = 37714;
-        var mc = new CMainControl();
-        mc.Start();
+        Mc = new CMainControl();
+        Mc.Start();
+        Assert.True(ServiceTests.WaitFor(() => Mc.GetDeviceList().Any(d => d.DeviceInfo.ReadBuffChList.Count == 4), 400));
+    }
+
+    public void Dispose()
+    {
+        Mc.Stop();
+        Environment.SetEnvironmentVariable("CYUSB_SIMULATED_CARDS", null);
+    }
+}
+
+public class SimulatedCardTests : IClassFixture<SimulatedCardFixture>
+{
+    readonly CMainControl mc;
+    public SimulatedCardTests(SimulatedCardFixture fixture) { mc = fixture.Mc; }
+
+    // Once a client turns Rd1 on, each 12 KB frame holds Rd1, Rd2 and Rd3 in turn.
+    [Fact]
+    public void SimulatedCardIsNumberedAndItsVoiceChannelsReachTheDeviceFrames()
+    {
         var client = new clsTcpClient("127.0.0.1", 37713, "telsa");
         try
         {
-            Assert.True(ServiceTests.WaitFor(() => mc.GetDeviceList().Any(d => d.DeviceInfo.ReadBuffChList.Count == 4), 400));
             CDevice card = Assert.Single(mc.GetDeviceList());
             Assert.Equal(1, card.DeviceInfo.CardJumper_Int);
             Assert.Equal(new[] { 0, 1, 2, 3 }, card.DeviceInfo.ReadVoiceChannelList.Select(ch => ch.ChannelIndex));
@@ -147,40 +166,30 @@ public class SimulatedCardTests
         finally
         {
             client.Disconnect();
-            mc.Stop();
-            Environment.SetEnvironmentVariable("CYUSB_SIMULATED_CARDS", null);
         }
     }
-}
 
-// A simulated card's channel recorded through the service's own packet router, as a client's
-// text lines reach it: Save Start answers with the recording's file name and the file grows
-// from the card's tone; Save Stop keeps it; a Save value the schema doesn't list is refused.
-public class RecordingTests
-{
     static void Send(CDevice card, string strLine)
     {
         CPacketFunction.ReceiveFromClient(card, null, new CMsgPacket(null, CMsgPacket.eTypeProject.Service, CMsgPacket.eTypeProject.Client, CMainControl.Mc._XmlGroupSubject.GroupList, strLine));
     }
 
+    // A channel recorded through the service's own packet router, as a client's text lines reach
+    // it: Save Start answers with the recording's file name and the file grows from the card's
+    // tone; Save Stop keeps it; a Save value the schema doesn't list is refused.
     [Fact]
     public void SaveRecordsAChannelToAFileUntilStopped()
     {
-        Environment.SetEnvironmentVariable("CYUSB_SIMULATED_CARDS", "1");
-        CMainControl.m_iTcpMessagePort = 37715;
-        CMainControl.m_iTcpClientInfoPort = 37716;
-        var mc = new CMainControl();
-        mc.Start();
-        var client = new clsTcpClient("127.0.0.1", 37715, "telsa");
+        var client = new clsTcpClient("127.0.0.1", 37713, "telsa");
         var rec = new ConcurrentQueue<string>();
         client.m_eventReceived += m => rec.Enqueue(m);
         try
         {
-            Assert.True(ServiceTests.WaitFor(() => mc.GetDeviceList().Any(d => d.DeviceInfo.ReadVoiceChannelList.Count == 4), 400));
             CDevice card = mc.GetDeviceList()[0];
             Send(card, "Card:1|Channel:2|TelsaRecorder|Save|Status: 5");
             Assert.Empty(mc.m_listFileRecording);
             Send(card, "Card:1|Service:-|TelsaRecorder|CardIO|IO: RdVoice|Status: On");
+            Thread.Sleep(500);
             Send(card, "Card:1|Channel:2|TelsaRecorder|Save|Status: Start");
             string strName = Assert.Single(mc.m_listFileRecording).m_strFileName;
             Assert.True(ServiceTests.WaitFor(() => rec.Any(m => m.Contains("Card:0x1 | Channel:2 | TelsaRecorder | RecordingFileName | FileName: " + strName))));
@@ -196,8 +205,6 @@ public class RecordingTests
         finally
         {
             client.Disconnect();
-            mc.Stop();
-            Environment.SetEnvironmentVariable("CYUSB_SIMULATED_CARDS", null);
         }
     }
 }
