@@ -25,6 +25,9 @@ public class AlbeRexTests
             ConcurrentQueue<string> steps = RecorderStandIn.Listen(3027, out client);
             // The channel count comes from the card's structure; a hook question is asked until the channel is on hook.
             Assert.True(recorder.WasSent("Card:0x1 | Channel:- | TelsaRecorder | CardStruct | ?"));
+            // A call is dialled only once the recorder's answer, which follows the question, has
+            // given the channel count.
+            Thread.Sleep(1000);
             client.SendMsg("201|5551234");
             Assert.True(RecorderDb.WaitFor(() => steps.Any(s => s.Contains("EndCall > ") && s.Contains("Hook | Status: OnHook")), 40), string.Join("\n", steps));
             Assert.Equal(new[] { "Init", "SendHookStatus", "OnHook", "CallNumber", "HookFlash", "EndCall" },
