@@ -529,6 +529,7 @@ namespace SqlServer
             s = Regex.Replace(s, @"^DELETE\s+(?!FROM\b)", "DELETE FROM ", I);
             s = Top(s);
             if (s.Contains('+')) s = Concat(s);
+            s = TextToNumber(s);
             return Restore(s);
         }
 
@@ -550,17 +551,34 @@ namespace SqlServer
             return s;
         }
 
+        /// <summary>The names of the text columns of this database's tables and views.</summary>
+        HashSet<string> TextColumns()
+        {
+            var textCols = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
+            using var cmd = m_conn.CreateCommand();
+            cmd.Transaction = m_tx;
+            cmd.CommandText = "SELECT DISTINCT p.name FROM sqlite_master m, pragma_table_info(m.name) p WHERE m.type IN ('table','view') AND (p.type LIKE '%char%' OR p.type LIKE '%text%' OR p.type LIKE 'sysname%')";
+            using var rd = cmd.ExecuteReader();
+            while (rd.Read()) textCols.Add(rd.GetString(0));
+            return textCols;
+        }
+
+        /// <summary>A text column compared with a number is compared as a number, as SQL Server converts it (Co = 6 matches '06'); an UPDATE's SET list is left as it is.</summary>
+        string TextToNumber(string s)
+        {
+            const string Num = @"-?\d+(?:\.\d+)?(?![\w.])", Op = @"\s*(?:=|<>|!=|<=|>=|<|>)\s*";
+            string col = @"(?<![\w\]\.@#\u0001])(?:" + Id + @"\.)?(?<c>" + Id + ")";
+            var re = new Regex("(?<e>" + col + ")(?=" + Op + Num + ")|(?<=(?<![\\w.\u0001])" + Num + Op + ")(?<e>" + col + ")", I);
+            if (!re.IsMatch(s)) return s;
+            var textCols = TextColumns();
+            var set = Regex.Match(s, @"^UPDATE\b.*?\bSET\b.*?(?=\bWHERE\b|$)", I | RegexOptions.Singleline);
+            return re.Replace(s, m => set.Success && m.Index < set.Length || !textCols.Contains(Unquote(m.Groups["c"].Value)) ? m.Value : "CAST(" + m.Value + " AS NUMERIC)");
+        }
+
         /// <summary>+ between strings becomes ||: where an operand is a string literal, a text column or a string function.</summary>
         string Concat(string s)
         {
-            var textCols = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
-            using (var cmd = m_conn.CreateCommand())
-            {
-                cmd.Transaction = m_tx;
-                cmd.CommandText = "SELECT DISTINCT p.name FROM sqlite_master m, pragma_table_info(m.name) p WHERE m.type IN ('table','view') AND (p.type LIKE '%char%' OR p.type LIKE '%text%' OR p.type LIKE 'sysname%')";
-                using var rd = cmd.ExecuteReader();
-                while (rd.Read()) textCols.Add(rd.GetString(0));
-            }
+            var textCols = TextColumns();
             bool Texty(string word, string inner) => textCols.Contains(Unquote(word.Split('.').Last())) || TextFns.Contains(word.ToLowerInvariant())
                                                      || (word.Equals("CAST", StringComparison.OrdinalIgnoreCase) && Regex.IsMatch(inner, @"\bAS\s+TEXT\s*$", I));
             var sb = new StringBuilder(s);

@@ -39,10 +39,7 @@ public class RecorderStandIn
     /// <summary>A database with one active recorder server 127.0.0.1 (ServerID 1) and its card 1.</summary>
     public static RecorderDb Db(string strPrefix, string strServer)
     {
-        RecorderDb db = new RecorderDb(strPrefix);
-        db.Exec(File.ReadAllText(Path.Combine(RecorderDb.Bin, "TaldeNor.sql")));
-        db.Exec("CREATE TABLE [dbo].[OfflineCard] ([CardID] [int] IDENTITY (1, 1) NOT NULL PRIMARY KEY, [RecordServerID] [int] NULL, [CardNum] [int] NULL)");
-        db.Exec("CREATE TABLE [dbo].[OfflineChannel] ([ChannelID] [int] IDENTITY (1, 1) NOT NULL PRIMARY KEY, [TF_Id] [uniqueidentifier] NULL, [RecordServerID] [int] NULL, [CardID] [int] NULL, [ChannelNum] [int] NULL, [Name] [nvarchar] (100) NULL)");
+        RecorderDb db = new RecorderDb(strPrefix, true);
         db.Exec("insert into OfflineRecordServers (TF_Id, ServerName, ServerIP, IsActive, iType) values ('" + strServer + "', '127.0.0.1', '127.0.0.1', 1, 1)");
         db.Exec("insert into OfflineCard (RecordServerID, CardNum) values (1, 1)");
         return db;

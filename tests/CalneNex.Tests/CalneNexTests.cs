@@ -9,13 +9,8 @@ public class CalneNexTests
     [Fact]
     public void MovesRecordingsIntoTheArchiveAndWritesTheirCalls()
     {
-        RecorderDb db = new RecorderDb("Cal");
+        RecorderDb db = new RecorderDb("Cal", true);
         string strRoot = Path.Combine(Path.GetTempPath(), "Cal" + Guid.NewGuid().ToString("N")), strRec = Path.Combine(strRoot, "rec"), strArch = Path.Combine(strRoot, "arch");
-        db.Exec(File.ReadAllText(Path.Combine(RecorderDb.Bin, "TaldeNor.sql")));
-        db.Exec("CREATE TABLE [dbo].[OfflineCard] ([CardID] [int] IDENTITY (1, 1) NOT NULL PRIMARY KEY, [RecordServerID] [int] NULL, [CardNum] [int] NULL, [Name] [nvarchar] (50) NULL)");
-        db.Exec("CREATE TABLE [dbo].[OfflineChannel] ([ChannelID] [int] IDENTITY (1, 1) NOT NULL PRIMARY KEY, [RecordServerID] [int] NULL, [CardID] [int] NULL, [ChannelNum] [int] NULL, [Name] [nvarchar] (100) NULL, "
-           + "[FaxDetection] [int] NULL, [FaxDecoding] [int] NULL, [OutputFileType] [int] NULL, [MdcDetection] [int] NULL, [SilenceDetection] [int] NULL, [DeleteStars] [int] NULL, [EncryptFile] [int] NULL)");
-        db.Exec("CREATE TABLE [dbo].[OfflinePath] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [Path] [nvarchar] (500) NULL, [GeneralSettingPointer] [nvarchar] (50) NULL, [Type] [int] NULL)");
         string strColumns = "[TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY";
         foreach (string c in "CallID IsProccesedMsg RecordServerID CardID ChannelID LocationID FileName SaveType StartSaveDatePersian StartSaveDataGregorian StartSaveTime PersianStartSaveDateTime GregorianStartSaveDateTime WeekDay StartSaveMode EndSaveMode RingCount Duration CallType FilesCount CallNumbers CallerID CallerIDType Played PlayLock IsDeleted IsProcessed IsArchived PalsNumber PRICallerID PRINumber PRISubscriber Refrence".Split(' '))
             strColumns += ", [" + c + "] [nvarchar] (200) NULL";

@@ -23,11 +23,10 @@ public class CybeLiaTests
     [Fact]
     public void ChannelSettingsAreEditedSavedReloadedAndDeleted()
     {
-        string strConn = Ui.NewDatabase("Cybe");
+        string strConn = Ui.NewDatabase("Cybe", true);
         string err = "";
-        Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(strConn, "create table OfflineChannel (TF_Id uniqueidentifier, ChannelID int, Name nvarchar(50), RecordServerID int, CardID int, ChannelNum int); "
-            + "insert into OfflineChannel values ('6d1c5b0e-0b7a-4a43-a0a1-4f5a2e7b9c01', 1, 'Line 1', 1, 1, 1); "
-            + "insert into OfflineChannel values ('6d1c5b0e-0b7a-4a43-a0a1-4f5a2e7b9c02', 2, 'Line 2', 1, 1, 2)", ref err), err);
+        Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(strConn, "insert into OfflineChannel (TF_Id, ChannelID, Name, RecordServerID, CardID, ChannelNum) values ('6d1c5b0e-0b7a-4a43-a0a1-4f5a2e7b9c01', 1, 'Line 1', 1, 1, 1); "
+            + "insert into OfflineChannel (TF_Id, ChannelID, Name, RecordServerID, CardID, ChannelNum) values ('6d1c5b0e-0b7a-4a43-a0a1-4f5a2e7b9c02', 2, 'Line 2', 1, 1, 2)", ref err), err);
         ucAutoOutgoingCall uc;
         Form f;
         DataGridView dgv = Open(strConn, out uc, out f);

@@ -11,8 +11,7 @@ Public Class ElneNoTests
 
     Shared Function Prepare() As String
         Dim s As String = RecorderDb.Create("ElneNoTest")
-        OfficeDb.Run(s, "CREATE TABLE TF_GeneralSetting (strValue nvarchar(100), TFPointer nvarchar(50), Sequence int)")
-        OfficeDb.Run(s, "insert into TF_GeneralSetting values ('(LOCAL)', '5c8c059c-b815-4c0b-9fc2-8f2d67289dbb', 1)")
+        OfficeDb.Run(s, "insert into TF_GeneralSetting (strValue, TFPointer, Sequence) values ('(LOCAL)', '5c8c059c-b815-4c0b-9fc2-8f2d67289dbb', 1)")
         OfficeDb.Run(s, "insert into [User] (Id,NickName,Password,iLevel) values (1,'admin','',2); insert into [User] (Id,NickName,Password,iLevel) values (2,'op','',1)")
         Return s
     End Function
@@ -28,7 +27,7 @@ Public Class ElneNoTests
             Dim sId As String = n.TrimEnd("!"c, "?"c)
             If Not n.EndsWith("?") Then File.WriteAllText(Path.Combine(Src, sId & ".wav"), sId)
             t.Rows.Add(Src.Replace("/", "\") & "\" & sId & ".wav", sId, 3, If(n.EndsWith("!"), 1, 0))
-            OfficeDb.Run(Cs, "insert into OfflineCallInfo (CallId, SecurityCartablID, IsArchived, IsDeleted) values ('" & sId & "', 3, 0, 0)")
+            OfficeDb.Run(Cs, "insert into OfflineCallInfo (TF_Id, CallId, SecurityCartablID, IsArchived, IsDeleted) values (newid(), '" & sId & "', 3, 0, 0)")
         Next
         Return t.Select()
     End Function

@@ -36,7 +36,7 @@ public class IxdaTixTests
     {
         string strConfig = Path.Combine(Path.GetDirectoryName(typeof(ucSetting).Assembly.Location), "Config");
         string[] arrBefore = Directory.GetFiles(strConfig, "NorvivexCallCenterDecoder*.xml");
-        string strConn = Ui.NewDatabase("Ixda", "CallCenter.sql");
+        string strConn = Ui.NewDatabase("Ixda", true);
         // The reload notice goes to port 2024 of this setting's machine; here that port belongs to the
         // machine's own agent, so the setting names no machine and the notice is not observed.
         Assert.True(new DraleDor.clsGeneralSetting(strConn).NewStrSetting_WithoutEncription("4a07c1b0-e6f4-4223-9212-528896c228b8", "telsa-server.invalid", 1));

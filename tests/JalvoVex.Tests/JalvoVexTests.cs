@@ -18,7 +18,7 @@ using Xunit;
 public class JalvoVexTests
 {
     const string Line = "03/15/24 10:28:30AM 101 6 02188776655 00:01:30";
-    readonly RecorderDb m_Db = new RecorderDb("Jal");
+    readonly RecorderDb m_Db = new RecorderDb("Jal", true);
     readonly string m_strTable, m_strArchive = Path.Combine(Path.GetTempPath(), "Jal" + Guid.NewGuid().ToString("N"));
 
     public JalvoVexTests()
@@ -26,7 +26,8 @@ public class JalvoVexTests
         PersianCalendar pc = new PersianCalendar();
         m_strTable = "CallCenterMessage_" + pc.GetYear(DateTime.Now).ToString("0000") + pc.GetMonth(DateTime.Now).ToString("00");
         m_Db.CallCenter(m_strTable);
-        m_Db.Exec("ALTER TABLE CallCenterPhysicalLayer ADD ComputerName nvarchar(100)");
+        // Channels whose call-centre Co the service keeps in step.
+        m_Db.Exec("insert into OfflineChannel (RecordServerID, CardID, ChannelNum, Name, CallCenterCo) values (1, 1, 1, 'Line 1', '6'); insert into OfflineChannel (RecordServerID, CardID, ChannelNum, Name) values (1, 1, 2, 'Line 2')");
         clsGeneralSetting s = new clsGeneralSetting(m_Db.m_strConn);
         Assert.True(s.NewStrSetting_WithoutEncription("5c8c059c-b815-4c0b-9fc2-8f2d67289dbb", "localhost", 1));
         Assert.True(s.NewStrSetting_WithoutEncription("2b2a0262-6173-498d-aa83-bdc6980d12bd", m_strArchive, 1));

@@ -10,20 +10,16 @@ public class NorlaTorTests
     [Fact]
     public void AMonoCallOnAConvertingChannelBecomesAnMp3AndIsMarked()
     {
-        RecorderDb db = new RecorderDb("Nor");
+        RecorderDb db = new RecorderDb("Nor", true);
         string strDir = Path.Combine(Path.GetTempPath(), "Nor" + Guid.NewGuid().ToString("N")) + "/";
         Directory.CreateDirectory(strDir);
-        db.Exec("CREATE TABLE [dbo].[OfflineCallInfo] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [ChannelID] [int] NULL, [LocationID] [uniqueidentifier] NULL, [RecordServerID] [int] NULL, [FileName] [nvarchar] (200) NULL, [SaveType] [int] NULL, [IsFax] [int] NULL)");
-        db.Exec("CREATE TABLE [dbo].[OfflineLocation] ([LocationID] [uniqueidentifier] NOT NULL PRIMARY KEY, [DBFolderName] [nvarchar] (500) NULL, [ArchiveFolderName] [nvarchar] (500) NULL, [CardNum] [int] NULL, [ChannelNum] [int] NULL)");
-        db.Exec("CREATE TABLE [dbo].[OfflineChannel] ([ChannelID] [int] NOT NULL PRIMARY KEY, [FaxDetection] [bit] NULL)");
-        db.Exec("CREATE TABLE [dbo].[OfflineRecordServers] ([ServerId] [int] NOT NULL PRIMARY KEY, [servername] [nvarchar] (100) NULL)");
         string strLocation = Guid.NewGuid().ToString();
         db.Exec("insert into OfflineLocation values ('" + strLocation + "', '" + strDir + "', '', 1, 2)");
-        db.Exec("insert into OfflineChannel values (7, 1)");
-        db.Exec("insert into OfflineChannel values (8, 0)");
-        db.Exec("insert into OfflineRecordServers values (3, '')");
-        db.Exec("insert into OfflineCallInfo values ('" + Guid.NewGuid() + "', 7, '" + strLocation + "', 3, 'a', 1, null)");
-        db.Exec("insert into OfflineCallInfo values ('" + Guid.NewGuid() + "', 8, '" + strLocation + "', 3, 'b', 1, null)");
+        db.Exec("insert into OfflineChannel (ChannelID, FaxDetection) values (7, 1)");
+        db.Exec("insert into OfflineChannel (ChannelID, FaxDetection) values (8, 0)");
+        db.Exec("insert into OfflineRecordServers (ServerID, ServerName) values (3, '')");
+        db.Exec("insert into OfflineCallInfo (TF_Id, ChannelID, LocationID, RecordServerID, FileName, SaveType, IsFax) values ('" + Guid.NewGuid() + "', 7, '" + strLocation + "', 3, 'a', 1, null)");
+        db.Exec("insert into OfflineCallInfo (TF_Id, ChannelID, LocationID, RecordServerID, FileName, SaveType, IsFax) values ('" + Guid.NewGuid() + "', 8, '" + strLocation + "', 3, 'b', 1, null)");
         Assert.True(new DraleDor.clsGeneralSetting(db.m_strConn).NewStrSetting_WithoutEncription("5c8c059c-b815-4c0b-9fc2-8f2d67289dbb", "local", 1));
         foreach (string strName in new[] { "card1channel2a", "card1channel2b" })
             foreach (string strExt in new[] { ".WAV", ".out" })

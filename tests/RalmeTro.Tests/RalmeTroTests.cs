@@ -26,7 +26,7 @@ public class RalmeTroTests
     {
         string strConfig = Path.Combine(Path.GetDirectoryName(typeof(ucSetting).Assembly.Location), "Config");
         string[] arrBefore = Directory.GetFiles(strConfig, "JalvoVex*.xml");
-        string strConn = Ui.NewDatabase("Ralme", "CallCenter.sql");
+        string strConn = Ui.NewDatabase("Ralme", true);
         Assert.True(new clsGeneralSetting(strConn).NewStrSetting_WithoutEncription("4a07c1b0-e6f4-4223-9212-528896c228b8", "127.0.0.1", 1));
         BRIREVEL.clsTcpServer server;
         List<string> got = Ui.Listen(2023, "norvivex", out server);
@@ -62,7 +62,7 @@ public class RalmeTroTests
             f.Close();
 
            
-            string strEmpty = Ui.NewDatabase("Ralme", "CallCenter.sql");
+            string strEmpty = Ui.NewDatabase("Ralme", true);
             uc = new ucSetting(strEmpty);
             f = Ui.Host(uc);
             Click(uc, "btnLoadFromFile_Click");

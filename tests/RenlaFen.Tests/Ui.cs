@@ -13,15 +13,19 @@ static class Ui
 {
     public static readonly List<string> Messages = new List<string>();
 
-    public static string NewDatabase(string strPrefix, params string[] strScripts)
+    /// <summary>With bSetup, the tables of TelsaServer's setup script (it ends with DraleDor.sql's), else DraleDor.sql's alone.</summary>
+    public static string NewDatabase(string strPrefix, bool bSetup = false)
     {
         string strServer = "Data Source=127.0.0.1," + (Environment.GetEnvironmentVariable("SQLSERVER_PORT") ?? "1433")
             + ";Initial Catalog=master;User ID=sa;Password=sa;Encrypt=false;";
         string err = "", db = strPrefix + Guid.NewGuid().ToString("N").Substring(0, 8);
         Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(strServer, "CREATE DATABASE " + db, ref err, "master"), err);
         string strConn = strServer.Replace("master", db);
-        foreach (string s in strScripts.Concat(new[] { "DraleDor.sql" }))
-            Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(strConn, File.ReadAllText(Path.Combine(Path.GetDirectoryName(typeof(DraleDor.clsGeneralSetting).Assembly.Location), s)), ref err), err);
+        string strBin = Path.GetDirectoryName(typeof(DraleDor.clsGeneralSetting).Assembly.Location);
+        IEnumerable<string> batches = !bSetup ? new[] { File.ReadAllText(Path.Combine(strBin, "DraleDor.sql")) } // else the batches after CREATE DATABASE and USE [ElriRix]
+            : File.ReadAllText(Path.Combine(strBin, "Scripts", "ElriRix", "ElriRix.sql")).Split(new[] { "GO" }, StringSplitOptions.RemoveEmptyEntries).Skip(3);
+        foreach (string s in batches)
+            Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(strConn, s, ref err), err);
         return strConn;
     }
 

@@ -119,4 +119,17 @@ public class SqlServerTests
         Assert.Single(ds.Tables[3].Rows);
         Assert.Equal("60 2 3", string.Join(" ", ds.Tables[4].Rows[0].ItemArray));
     }
+
+    [Fact]
+    public void TextColumnComparedWithANumberIsComparedAsANumber()
+    {
+        string db = NewDatabase("N");
+        Exec("CREATE TABLE [dbo].[CallCenterMessage_140509] ([Co] [nvarchar] (50) NULL, [Ext] [nvarchar] (50) NULL)", db);
+        Exec("insert into CallCenterMessage_140509 (Co, Ext) values ('06', '201'); insert into CallCenterMessage_140509 (Co, Ext) values ('7', '202')", db);
+        Assert.Equal("201", Fill("select m.Ext from [dbo].[CallCenterMessage_140509] as m where m.Co=6", db).Rows[0][0]);
+        Assert.Equal("202", Fill("select Ext from CallCenterMessage_140509 where 6 < Co", db).Rows[0][0]);
+        // An UPDATE's assignment stays an assignment; its WHERE compares as a number.
+        Exec("update CallCenterMessage_140509 set Co = 8 where Co = 7", db);
+        Assert.Equal("8", Fill("select Co from CallCenterMessage_140509 where Ext = '202'", db).Rows[0][0]);
+    }
 }

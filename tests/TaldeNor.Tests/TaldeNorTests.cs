@@ -24,7 +24,7 @@ public class TaldeNorTests
     [Fact]
     public void ServersAndPathsAreAddedSavedReloadedAndDeletedUnlessUsed()
     {
-        string strConn = Ui.NewDatabase("Talde", "TaldeNor.sql");
+        string strConn = Ui.NewDatabase("Talde", true);
         string strFolder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "TaldeNorArchive")).FullName;
         var uc = new ucSetting(strConn);
         Form f = Ui.Host(uc);

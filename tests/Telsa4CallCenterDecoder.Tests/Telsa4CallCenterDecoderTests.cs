@@ -12,7 +12,7 @@ using Xunit;
 public class DecoderFixture : IDisposable
 {
     public const string Link = "11111111-1111-1111-1111-111111111111";
-    public readonly RecorderDb Db = new RecorderDb("Dec");
+    public readonly RecorderDb Db = new RecorderDb("Dec", true);
     public readonly string Month, Archive = Path.Combine(Path.GetTempPath(), "Dec" + Guid.NewGuid().ToString("N"));
     readonly Process m_Program;
 
@@ -22,14 +22,13 @@ public class DecoderFixture : IDisposable
         Month = pc.GetYear(DateTime.Now).ToString("0000") + pc.GetMonth(DateTime.Now).ToString("00");
         Db.CallCenter("CallCenterMessage_" + Month);
         Db.CallInfo("OfflineCallInfo_" + Month);
-        Db.Exec("CREATE TABLE [dbo].[OfflineChannel] ([ChannelID] [int] NOT NULL PRIMARY KEY, [CallCenterCo] [nvarchar] (50) NULL)");
         Db.Exec("insert into OfflineChannel (ChannelID, CallCenterCo) values (3, '6')");
         Db.Exec("insert into CallCenterPhysicalLayer (TF_Id, PortType, Port) values ('" + Link + "', 'Serial', 'COM1')");
         Db.Exec("insert into CallCenterFormat (TF_Id, PhysicalLayerId, chPatternName, chPatternKey, chPatternFormat, iDirection) values ('" + Guid.NewGuid() + "', '" + Link + "', 'Default', '', ':DATE_mdy:,:TIME_S:,:EXT:,:CO:,:CALLNUM:,:DURATION:', 1)");
         DraleDor.clsGeneralSetting setting = new DraleDor.clsGeneralSetting(Db.m_strConn);
         Assert.True(setting.NewStrSetting_WithoutEncription("5c8c059c-b815-4c0b-9fc2-8f2d67289dbb", "localhost", 1));
         Assert.True(setting.NewStrSetting_WithoutEncription("2b2a0262-6173-498d-aa83-bdc6980d12bd", Archive, 1));
-        Raw("03/15/24 10:28:30AM 101 6 02188776655 00:01:30");
+        Raw("03/15/24 10:28:30AM 101 06 02188776655 00:01:30");
         m_Program = Db.Start("Telsa4CallCenterDecoder");
     }
 
@@ -56,12 +55,12 @@ public class Telsa4CallCenterDecoderTests : IClassFixture<DecoderFixture>
         string strTable = "CallCenterMessage_" + m_f.Month;
         Assert.True(RecorderDb.WaitFor(() => m_f.Db.Scalar("select count(*) from " + strTable + " where Status = 1").ToString() == "1"), "not decoded");
         var r = m_f.Db.Fill("select StartDate, StartTime, Ext, Co, CallNumber, Duration, Direction from " + strTable).Rows[0];
-        Assert.Equal("20240315 102830 101 6 02188776655 90 1", string.Join(" ", r.ItemArray));
+        Assert.Equal("20240315 102830 101 06 02188776655 90 1", string.Join(" ", r.ItemArray));
         PersianCalendar pc = new PersianCalendar();
         DateTime d = new DateTime(2024, 3, 15);
         string strFile = Path.Combine(m_f.Archive, "CallCenterRecord", "WriteToFile", "Serial_COM1", pc.GetYear(d).ToString(), pc.GetMonth(d).ToString("00"), pc.GetDayOfMonth(d).ToString("00"), "20240315.txt");
         Assert.True(RecorderDb.WaitFor(() => File.Exists(strFile)), strFile);
-        Assert.Contains(DecoderFixture.Link + ">>03/15/24 10:28:30AM 101 6", File.ReadAllText(strFile));
+        Assert.Contains(DecoderFixture.Link + ">>03/15/24 10:28:30AM 101 06", File.ReadAllText(strFile));
     }
 
     [Fact]

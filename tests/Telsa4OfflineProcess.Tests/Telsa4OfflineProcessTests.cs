@@ -12,10 +12,7 @@ public class Telsa4OfflineProcessTests
     [Fact]
     public void EachWaitingCallIsProcessedOnceAndFaxCallsWaitForTheirFlag()
     {
-        RecorderDb db = new RecorderDb("Off");
-        db.Exec("CREATE TABLE [dbo].[OfflinePath] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [Path] [nvarchar] (500) NULL)");
-        db.Exec("CREATE TABLE [dbo].[OfflineChannel] ([ChannelID] [int] NOT NULL PRIMARY KEY, [OutputFileType] [int] NULL, [AGC] [int] NULL, [FaxDetection] [int] NULL, [MdcDetection] [int] NULL)");
-        db.Exec("CREATE TABLE [dbo].[OfflineRecordServers] ([ServerID] [int] NOT NULL PRIMARY KEY)");
+        RecorderDb db = new RecorderDb("Off", true);
         string strColumns = "[TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [ChannelID] [int] NULL, [RecordServerID] [int] NULL, [LocationID] [uniqueidentifier] NULL, [SaveType] [int] NULL, [IsFax] [int] NULL, [IsDeleted] [int] NULL, [IsProcessed] [int] NULL";
         foreach (string c in "FileName CallType Duration CallerID CallNumbers PRISubscriber StartSaveDatePersian StartSaveDataGregorian StartSaveTime OfflineTone OfflineCid Mdc".Split(' '))
             strColumns += ", [" + c + "] [nvarchar] (200) NULL";

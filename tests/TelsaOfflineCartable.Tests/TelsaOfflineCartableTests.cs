@@ -8,9 +8,8 @@ public class TelsaOfflineCartableTests
     [Fact]
     public void FilesWaitingCallsIntoTheFirstMatchingCartable()
     {
-        RecorderDb db = new RecorderDb("Car");
+        RecorderDb db = new RecorderDb("Car", true);
         db.CallInfo("OfflineCallInfo_140501");
-        db.Exec("CREATE TABLE [dbo].[SecurityCartable] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [CartableName] [nvarchar] (100) NULL, [CartableColor] [nvarchar] (50) NULL, [Query] [nvarchar] (4000) NULL)");
         string strMobile = Guid.NewGuid().ToString(), strIncoming = Guid.NewGuid().ToString();
         db.Exec("insert into SecurityCartable (TF_Id, CartableName, Query) values ('" + Guid.NewGuid() + "', 'None', '')");
         db.Exec("insert into SecurityCartable (TF_Id, CartableName, Query) values ('" + strMobile + "', 'Mobile', 'select * from offlinecallinfo where CallerID like $0912%$')");

@@ -76,6 +76,28 @@ public class TelsaServerTests : IClassFixture<ServiceFixture>
     }
 
     [Fact]
+    public void SetupMakesTheTablesAndSettingsTheRecorderProgramsRead()
+    {
+        string cs = m_s.ConnectionString;
+        // TelleBex offers to set the password of a user whose password is NULL.
+        Assert.Equal(DBNull.Value, Query("select Password from [User] where NickName = 'Admin'").Rows[0][0]);
+        // 055's text settings are only updated, so their rows come with the setup.
+        Assert.True(new DraleDor.clsGeneralSetting(cs).UpdateStrValue_WithoutEncription("69be0beb-c101-4c00-99f3-cb5067f0bacd", "archive", 1));
+        // The channels as 115 reads them, with their bit flags.
+        Query("insert into OfflineRecordServers (ServerName, IsActive) values ('R1', 1); insert into OfflineCard (RecordServerID, CardNum) values (1, 1); "
+            + "insert into OfflineChannel (RecordServerID, CardID, ChannelNum, Name, CallCenterCo, FaxDetection) values (1, 1, 1, 'Line 1', '06', 1)");
+        TaldeNor.clsChannel ch = TaldeNor.clsSql.GetChannels(cs).Single();
+        Assert.True(ch.m_bFaxDetection);
+        Assert.Equal("06", ch.m_strCallCenterCo);
+        // 106 makes a month's message table from the framework description that the setup imported.
+        new VelraTor.clsMain(new MSILog.clsLog("TelsaServerTests", false), cs);
+        Assert.True(new VelraTor.clsDatabase(cs).InsertRawMessage(14050915, "", "0915 1030 201 06 02188776655 00:01:30"));
+        DataTable dt = Query("select * from CallCenterMessage_140509");
+        Assert.Equal("0915 1030 201 06 02188776655 00:01:30", dt.Rows[0]["RawMessage"]);
+        Assert.Equal(Query("select * from CallCenterMessage").Columns.Cast<DataColumn>().Select(c => c.ColumnName), dt.Columns.Cast<DataColumn>().Select(c => c.ColumnName));
+    }
+
+    [Fact]
     public void ChildProgramsWaitForTheLicenceAndAreReadInOrder()
     {
         // The licence stand-in refuses, so the service stays at the licence check and starts nothing.

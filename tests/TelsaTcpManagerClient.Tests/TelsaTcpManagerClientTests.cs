@@ -7,7 +7,7 @@ using Xunit;
 public class TelsaTcpManagerClientTests
 {
     const string TcpSenderPort = "0a8c0ef8-52d6-45d3-8588-5697d825a979";
-    readonly string m_strConn = Ui.NewDatabase("TelsaTcp", "TaldeNor.sql");
+    readonly string m_strConn = Ui.NewDatabase("TelsaTcp", true);
 
     List<string[]> Open()
     {

@@ -13,14 +13,8 @@ using Xunit;
 /// recordings archived with their calls; the Asterisk CDR read over MySQL (a MariaDB server on 127.0.0.1:3306, user asterisk).</summary>
 public class ValdaLinTests
 {
-    readonly RecorderDb m_Db = new RecorderDb("Val");
+    readonly RecorderDb m_Db = new RecorderDb("Val", true);
     readonly string m_strRoot = Path.Combine(Path.GetTempPath(), "Val" + Guid.NewGuid().ToString("N"));
-
-    public ValdaLinTests()
-    {
-        m_Db.Exec(File.ReadAllText(Path.Combine(RecorderDb.Bin, "TaldeNor.sql")));
-        m_Db.Exec(File.ReadAllText(Path.Combine(RecorderDb.Bin, "ValdaLin.sql")));
-    }
 
     [Fact]
     public void ADiscoveredRecorderServerHasItsRecordingsArchivedWithTheirCalls()

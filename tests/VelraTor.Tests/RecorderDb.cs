@@ -12,14 +12,21 @@ public class RecorderDb
 {
     public static readonly string Bin = Path.GetDirectoryName(typeof(RecorderDb).Assembly.Location);
     public readonly string m_strConn;
+    readonly bool m_bSetup;
 
-    public RecorderDb(string strPrefix)
+    /// <summary>With bSetup, the tables of TelsaServer's setup script (it ends with DraleDor.sql's), else DraleDor.sql's alone.</summary>
+    public RecorderDb(string strPrefix, bool bSetup = false)
     {
         string err = "", db = strPrefix + Guid.NewGuid().ToString("N").Substring(0, 8);
         string server = "Data Source=127.0.0.1," + (Environment.GetEnvironmentVariable("SQLSERVER_PORT") ?? "1433") + ";Initial Catalog=master;User ID=sa;Password=sa;Encrypt=false;";
         Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(server, "CREATE DATABASE " + db, ref err, "master"), err);
         m_strConn = server.Replace("master", db);
-        Exec(File.ReadAllText(Path.Combine(Bin, "DraleDor.sql")));
+        m_bSetup = bSetup;
+        if (!bSetup)
+            Exec(File.ReadAllText(Path.Combine(Bin, "DraleDor.sql")));
+        else // the batches after CREATE DATABASE and USE [ElriRix]
+            foreach (string strBatch in File.ReadAllText(Path.Combine(Bin, "Scripts", "ElriRix", "ElriRix.sql")).Split(new[] { "GO" }, StringSplitOptions.RemoveEmptyEntries).Skip(3))
+                Exec(strBatch);
     }
 
     public void Exec(string strSql)
@@ -38,10 +45,13 @@ public class RecorderDb
 
     public object Scalar(string strSql) => Fill(strSql).Rows[0][0];
 
+    /// <summary>The month's message table; the link and pattern tables too when the setup did not make them.</summary>
     public void CallCenter(string strMessageTable)
     {
-        Exec("CREATE TABLE [dbo].[CallCenterPhysicalLayer] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [PortType] [nvarchar] (50) NULL, [Port] [nvarchar] (100) NULL)");
-        Exec("CREATE TABLE [dbo].[CallCenterFormat] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [PhysicalLayerId] [uniqueidentifier] NULL, [chPatternName] [nvarchar] (100) NULL, [chPatternKey] [nvarchar] (500) NULL, "
+        if (!m_bSetup)
+            Exec("CREATE TABLE [dbo].[CallCenterPhysicalLayer] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [PortType] [nvarchar] (50) NULL, [Port] [nvarchar] (100) NULL)");
+        if (!m_bSetup)
+            Exec("CREATE TABLE [dbo].[CallCenterFormat] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [PhysicalLayerId] [uniqueidentifier] NULL, [chPatternName] [nvarchar] (100) NULL, [chPatternKey] [nvarchar] (500) NULL, "
            + "[chPatternFormat] [nvarchar] (1000) NULL, [chFilter] [nvarchar] (500) NULL, [chTransfer] [nvarchar] (500) NULL, [chInternal] [nvarchar] (500) NULL, [chIsNotAnswer] [nvarchar] (500) NULL, [chRowSpliter] [nvarchar] (50) NULL, [iDirection] [int] NULL)");
         Exec("CREATE TABLE [dbo].[" + strMessageTable + "] ([MessageID] [int] IDENTITY (1, 1) NOT NULL, [TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [RawMessage] [nvarchar] (4000) NULL, [Status] [int] NULL, [ServerName] [nvarchar] (100) NULL, "
            + "[PhysicalLayerId] [uniqueidentifier] NULL, [StartDate] [int] NULL, [StartTime] [int] NULL, [Ext] [nvarchar] (50) NULL, [Co] [nvarchar] (50) NULL, [Direction] [int] NULL, [CallNumber] [nvarchar] (50) NULL, [CallerID] [nvarchar] (50) NULL, "

@@ -1,3 +1,0 @@
--- The call-centre link tables: the physical links (serial ports, TCP links) and their decoder patterns.
-CREATE TABLE [dbo].[CallCenterPhysicalLayer] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [PortType] [nvarchar] (50) NULL, [Port] [nvarchar] (100) NULL, [ComputerName] [nvarchar] (100) NULL)
-CREATE TABLE [dbo].[CallCenterFormat] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [chPatternName] [nvarchar] (100) NULL, [chPatternKey] [nvarchar] (500) NULL, [chPatternFormat] [nvarchar] (1000) NULL, [chFilter] [nvarchar] (500) NULL, [chTransfer] [nvarchar] (500) NULL, [chInternal] [nvarchar] (500) NULL, [chIsNotAnswer] [nvarchar] (500) NULL, [chRowSpliter] [nvarchar] (50) NULL, [iDirection] [int] NULL, [PhysicalLayerId] [uniqueidentifier] NULL)

@@ -1,4 +1,0 @@
--- The archive's cards, channels and archive paths (the recorder servers and their paths are in TaldeNor.sql).
-CREATE TABLE [dbo].[OfflineCard] ([CardID] [int] IDENTITY (1, 1) NOT NULL PRIMARY KEY, [RecordServerID] [int] NULL, [CardNum] [bigint] NULL, [Name] [nvarchar] (50) NULL)
-CREATE TABLE [dbo].[OfflineChannel] ([ChannelID] [int] IDENTITY (1, 1) NOT NULL PRIMARY KEY, [RecordServerID] [int] NULL, [CardID] [int] NULL, [ChannelNum] [int] NULL, [Name] [nvarchar] (100) NULL, [FaxDetection] [int] NULL, [FaxDecoding] [int] NULL, [OutputFileType] [int] NULL, [MdcDetection] [int] NULL, [SilenceDetection] [int] NULL, [DeleteStars] [int] NULL, [EncryptFile] [int] NULL, [AGC] [int] NULL)
-CREATE TABLE [dbo].[OfflinePath] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [Path] [nvarchar] (500) NULL, [GeneralSettingPointer] [nvarchar] (50) NULL, [Type] [int] NULL)

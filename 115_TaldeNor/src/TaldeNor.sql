@@ -1,3 +1,0 @@
--- The recorder servers and their archive paths.
-CREATE TABLE [dbo].[OfflineRecordServers] ([ServerID] [int] IDENTITY (1, 1) NOT NULL PRIMARY KEY, [TF_Id] [uniqueidentifier] NOT NULL, [ServerName] [nvarchar] (100) NULL, [ServerIP] [nvarchar] (50) NULL, [UserName] [nvarchar] (100) NULL, [Password] [nvarchar] (500) NULL, [OfflineProcessShare] [int] NULL, [IsActive] [int] NULL, [iType] [int] NULL, [THWPath] [nvarchar] (500) NULL, [IsShadow] [int] NULL)
-CREATE TABLE [dbo].[OfflineRecordServerPath] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [Path] [nvarchar] (500) NULL, [UserName] [nvarchar] (100) NULL, [Password] [nvarchar] (500) NULL, [Type] [int] NULL, [IsShadow] [int] NULL, [IsActive] [int] NULL, [RecorderServerPointer] [uniqueidentifier] NULL)
