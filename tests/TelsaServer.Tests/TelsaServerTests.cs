@@ -89,7 +89,9 @@ public class TelsaServerTests : IClassFixture<ServiceFixture>
         TaldeNor.clsChannel ch = TaldeNor.clsSql.GetChannels(cs).Single();
         Assert.True(ch.m_bFaxDetection);
         Assert.Equal("06", ch.m_strCallCenterCo);
-        // 106 makes a month's message table from the framework description that the setup imported.
+        // 106 makes a month's message table from the framework description that the setup imports (the service goes on once [User] has its rows).
+        int iNodes = System.Xml.Linq.XDocument.Load(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(typeof(TelsaServer.TelsaServer).Assembly.Location), "Xml", "Table2XML", "ElriRix", "TelsaFrameWork.xml")).Root.Elements("TelsaFrameWork").Count();
+        Assert.True(ServiceFixture.WaitFor(() => Convert.ToInt32(Query("select count(*) from TelsaFrameWork").Rows[0][0]) >= iNodes, 120));
         new VelraTor.clsMain(new MSILog.clsLog("TelsaServerTests", false), cs);
         Assert.True(new VelraTor.clsDatabase(cs).InsertRawMessage(14050915, "", "0915 1030 201 06 02188776655 00:01:30"));
         DataTable dt = Query("select * from CallCenterMessage_140509");
