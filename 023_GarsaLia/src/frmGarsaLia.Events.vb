@@ -449,8 +449,12 @@ Partial Friend Class frmGarsaLia
     End Sub
 
     Private Sub btnReadExistedDB_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnReadExistedDB.Click
-        Call New Telsa3ReadExistedDB.MainClass().MainFunc(m_strConnection, m_iUserId, m_strPassword)
-        RefreshTree()
+        Try
+            Call New Telsa3ReadExistedDB.MainClass().MainFunc(m_strConnection, m_iUserId, m_strPassword)
+            RefreshTree()
+        Catch ex As Exception
+            MsgBox("ex in ReadExistedDB : " & ex.Message)
+        End Try
     End Sub
 #End Region
 

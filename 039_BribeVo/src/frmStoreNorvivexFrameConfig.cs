@@ -35,8 +35,16 @@ namespace BribeVo
         public void LoadFile(string strFileName)
         {
             txtFile.Text = strFileName;
-            if (!CXmlStruct.Read(strFileName, ref config))
-                MessageBox.Show("فایل یافت نشد");
+            try
+            {
+                if (!CXmlStruct.Read(strFileName, ref config))
+                    MessageBox.Show("فایل یافت نشد");
+            }
+            catch (InvalidOperationException exc) // a file that is no configuration CXmlStruct can read
+            {
+                MessageBox.Show(exc.Message);
+                return;
+            }
             dgConnections.Rows.Clear();
             foreach (CXmlStruct.XmlAddStruct add in config.ConnectionString.ListAdd)
                 dgConnections.Rows.Add(add.Name, add.ConncetionString, add.ProviderName);

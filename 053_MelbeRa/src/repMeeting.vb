@@ -33,6 +33,23 @@ Public Class repMeeting
         Text = Text & " " & "نسخه :" & DVer.VersionCaption("MelbeRa")
         Fill_User(1)
     End Sub
+    ' The period controls as 030's frmPersonnelState sets them: dates for "date", month lists for "month".
+    Private Sub cmbTerm_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTerm.SelectedIndexChanged
+        Select Case cmbTerm.SelectedIndex
+            Case -1, 0
+                grpAzTa.Enabled = False
+            Case 1
+                grpAzTa.Enabled = True
+                fdpAz.Visible = True : fdpTa.Visible = True
+                fdpAz.Text = iFarsiDate.ToString("####/##/##") : fdpTa.Text = iFarsiDate.ToString("####/##/##")
+            Case 2
+                grpAzTa.Enabled = True
+                fdpAz.Visible = False : fdpTa.Visible = False
+                Dim iMonth As Integer = Strings.Left(iFarsiDate, 6)
+                iMonth = Strings.Right(iMonth, 2)
+                cmbAz.SelectedIndex = iMonth - 1 : cmbTa.SelectedIndex = iMonth - 1
+        End Select
+    End Sub
     Private Sub Fill_CPName()
         Try
             Dim sSplit() As String

@@ -24,7 +24,7 @@ Public Class frmNoteBook
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
         If Trim(txtDes.Text) = "" Then Exit Sub
         Dim sDate As String = New DalteZa.clsSQL().SQLDateP(iUserId, sConnect)
-        If New clsNote().Save(iUserId, sConnect, WeekdayName(Weekday(Now)), sDate, txtDes.Text) <> "Error" Then
+        If CStr(New clsNote().Save(iUserId, sConnect, WeekdayName(Weekday(Now)), sDate, txtDes.Text)) <> "Error" Then
             txtDes.Text = ""
             frmNoteBook_Load(Nothing, Nothing)
         End If

@@ -44,20 +44,21 @@ Public Class clsCompanyPerson
             If iId = -1 Then
                 iId = New clsGenaral().MaxNo(iUId, sConnect, "iId", "tblIMS_CompanyPerson")
                 cn = Connect.ConnectDB(sConnect)
-                sSQL = "insert into tblIMS_CompanyPerson (iUserId,iId,bDelete," & Join(sCols, ",") & ") values (@iUserId,@iId,0,@" & Join(sCols, ",@") & ")"
+                sSQL = "insert into tblIMS_CompanyPerson (iUserId,iId,bDelete,TF_Id," & Join(sCols, ",") & ") values (@iUserId,@iId,0,@TF_Id,@" & Join(sCols, ",@") & ")"
             Else
                 sSQL = "update tblIMS_CompanyPerson set " & String.Join(",", Array.ConvertAll(sCols, Function(c) c & "=@" & c)) & " where iId=@iId"
             End If
             cmd = New SqlCommand(sSQL, cn)
             cmd.Parameters.AddWithValue("@iUserId", iUId)
             cmd.Parameters.AddWithValue("@iId", iId)
+            cmd.Parameters.AddWithValue("@TF_Id", Guid.NewGuid().ToString()) ' the phone book (040) names a caller by it
             For i As Integer = 0 To sCols.Length - 1
                 cmd.Parameters.AddWithValue("@" & sCols(i), If(oVal(i), ""))
             Next
             cmd.ExecuteNonQuery()
             If sSQL.StartsWith("insert") And oVal(24) = 2 Then
                 cmd = New SqlCommand("insert into tblIMS_Personnel (chUserName,iUserId,chDadName,chShNo,chMeliCd,iBirthDate,iCompanyUnitCd,bActive,chAccessForms,iPNo,iStartWDate,iEndWDate,iEmployId,iKartNo,chBime,iBimeDate,iEmploy,bOn,iFixQNo,bFullAccess,chPic,chAccountNo,chIP) " & _
-                                     "values ('',@iId,'','','',13,-1,1,'',@iId,13,0,0,0,'',13,-1,0,0,0,'','','')", cn)
+                                     "values ('',@iId,'','','',13,-1,1,'',1,13,0,0,0,'',13,-1,0,0,0,'','','')", cn)
                 cmd.Parameters.AddWithValue("@iId", iId)
                 cmd.ExecuteNonQuery()
                 cmd = New SqlCommand("insert into [User] (Id,NickName,Password) values (@iId,'','')", cn)

@@ -2,7 +2,7 @@ using System.IO;
 using BribeVo;
 using Xunit;
 
-public class BribeVoTests
+public partial class BribeVoTests
 {
     [Fact]
     public void WriteReplacesTheFileAndReadGetsTheConnectionStringsBack()

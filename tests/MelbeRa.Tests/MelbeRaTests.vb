@@ -48,6 +48,7 @@ Public Class MelbeRaTests
         Dim f As New repMeeting(OfficeDb.Cs, 1, "")
         f.Show()
         OfficeDb.Ctl(f, "cmbTerm").SelectedIndex = 1
+        OfficeDb.Ctl(f, "fdpAz").Text = "" : OfficeDb.Ctl(f, "fdpTa").Text = ""
         Dim iShown As Integer
         OfficeDb.WithMessages(Function() OfficeDb.Fire(f, "btnRefresh_Click"), iShown)
         Assert.Equal(1, iShown)
