@@ -275,7 +275,7 @@ Partial Public Class frmGroupComponentProduct
                     If UBound(sRecords) = 1 Then
                         sFields = Split(sRecords(i), "|")
                         txtName.Text = sFields(1)
-                        Search_MatchWholeWord(sFields(1))
+                        Search_MatchWholeWord(UCase(sFields(1)))
                     Else
                         ' The list is cleared first, so lvReport.Items(i) is the item just added
                         ' for record i.

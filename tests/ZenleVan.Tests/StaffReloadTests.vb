@@ -10,11 +10,16 @@ Partial Public Class ZenleVanTests
         Ctl(f, "mskBirthDate").Text = "13610202"
         Ctl(f, "txtDadName").Text = "Hasan"
         NewStaff(f, "Sadeghi", "Mina")
-        CType(Ctl(f, "cmbP"), ComboBox).SelectedIndex = 4
+        Ctl(f, "txtName").Text = "Sadeghi"
+        Raise(f, "OnKeyDown", New KeyEventArgs(Keys.F6))
         Dim lv As ListView = Ctl(f, "lvP")
-        Dim it As ListViewItem = lv.Items.Cast(Of ListViewItem).FirstOrDefault(Function(i) i.SubItems(1).Text.Contains("Sadeghi"))
-        Assert.True(it IsNot Nothing, String.Join(",", lv.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(0).Text & ":" & i.SubItems(1).Text)))
-        Assert.Empty(WithForms(Sub() it.Selected = True)) ' no «not found» message
+        Dim it As ListViewItem = lv.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "Sadeghi Mina")
+        Dim sShown As String = ""
+        WithForms(Function()
+                      it.Selected = True
+                      Return Nothing
+                  End Function, sShown)
+        Assert.Equal("", sShown) ' no «not found» message
         Assert.Equal("Hasan", Ctl(f, "txtDadName").Text)
         Assert.Equal("1361/02/02", Ctl(f, "mskBirthDate").Text)
         Assert.Equal("Sales", CType(Ctl(f, "cmbCompanyUnit"), ComboBox).SelectedItem)
