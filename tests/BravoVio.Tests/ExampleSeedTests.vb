@@ -24,7 +24,7 @@ Public Class ExampleSeedTests
     End Function
 
     ' Refused before TelsaServer's setup; after it (ElriRix.sql and the import of its data, as the setup runs them) admin / admin1 logs in
-    ' and the options row, the own company 2 and one store are there.
+    ' and the options row, the own company 2, one store and the admin's customer-ownership access are there.
     <Fact>
     Public Sub Seed_RefusesBeforeTelsaServersSetupAndFillsElriRixAfterIt()
         Try
@@ -47,7 +47,8 @@ Public Class ExampleSeedTests
         Dim f As New NorvivexLogIn.frmConnect(New Windows.Forms.Label)
         f.txtServer.Text = "127.0.0.1" : f.txtDB.Text = "ElriRix" : f.txtUser.Text = "admin" : f.txtPassword.Text = "admin1"
         Assert.True(f.LogIn())
-        Assert.Equal("1|1|1|1", String.Join("|", Run("ElriRix", "select count(*) from tblIMS_Options"), Run("ElriRix", "select iPNo from tblIMS_Personnel where iUserId=1"),
-                                             Run("ElriRix", "select count(*) from tblIMS_CompanyPerson where iId=2 and bC=1"), Run("ElriRix", "select count(*) from tblSTORE_DynamicStores")))
+        Assert.Equal("1|1|1|1|1", String.Join("|", Run("ElriRix", "select count(*) from tblIMS_Options"), Run("ElriRix", "select iPNo from tblIMS_Personnel where iUserId=1"),
+                                             Run("ElriRix", "select count(*) from tblIMS_CompanyPerson where iId=2 and bC=1"), Run("ElriRix", "select count(*) from tblSTORE_DynamicStores"),
+                                             Run("ElriRix", "select count(*) from tblIMS_PersonnelAccess a inner join tblIMS_Tables t on t.iId=a.iFormId where a.iUserId=1 and t.chEFormName='frmQuarantine'")))
     End Sub
 End Class
