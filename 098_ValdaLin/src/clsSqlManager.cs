@@ -195,12 +195,12 @@ namespace ValdaLin
             + "PersianStartSaveDateTime, GregorianStartSaveDateTime, SaveType, StartSaveMode, EndSaveMode, RingCount, WeekDay, Duration, CallType, FilesCount, CallNumbers, CallerID, "
             + "PalsNumber, PRICallerID, PRINumber, PRISubscriber, CallerIDType, IsProcessed, IsDeleted, IsArchived";
 
-        /// <summary>Writes the call into its month's table, which is made when it is the month's first call.</summary>
+        /// <summary>Writes the call into its month's table, which is made when it is the month's first call, in the shape of the setup's OfflineCallInfo.</summary>
         public bool InsertIntoCallInfo(clsCallInfo ci)
         {
             string strTable = "OfflineCallInfo_" + (ci.m_iStartSaveDatePersian / 100).ToString("000000");
             if (Count("select count(*) from sys.tables where name = @p0", strTable) == 0
-                && !Execute("CREATE TABLE [dbo].[" + strTable + "] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [CallId] [nvarchar] (50) NULL, [Refrence] [nvarchar] (200) NULL, "
+                && !Execute("CREATE TABLE [dbo].[" + strTable + "] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [CallId] [nvarchar] (50) NULL, [Refrence] [nvarchar] (200) NULL, [IsProccesedMsg] [int] NULL, "
                     + "[RecordServerID] [int] NULL, [CardID] [int] NULL, [ChannelID] [int] NULL, [LocationID] [uniqueidentifier] NULL, [FileName] [nvarchar] (200) NULL, "
                     + "[StartSaveDatePersian] [bigint] NULL, [StartSaveDataGregorian] [bigint] NULL, [StartSaveTime] [bigint] NULL, [PersianStartSaveDateTime] [bigint] NULL, "
                     + "[GregorianStartSaveDateTime] [bigint] NULL, [SaveType] [int] NULL, [StartSaveMode] [nvarchar] (50) NULL, [EndSaveMode] [nvarchar] (50) NULL, [RingCount] [int] NULL, "
