@@ -23,6 +23,12 @@ public class ServiceFixture : IDisposable
     {
         string log = "";
         Assert.True(new ZendeZa.clsXmlSearch().SetLastConnectionString(Server + "Initial Catalog=ElriRix;", ref log), log);
+        // A first start: an ElriRix that an earlier test assembly left on the stand-in (the office seed's) goes first.
+        using (var c = new System.Data.SqlClient.SqlConnection(Server + "Initial Catalog=master;"))
+        {
+            c.Open();
+            try { new System.Data.SqlClient.SqlCommand("DROP DATABASE ElriRix", c).ExecuteNonQuery(); } catch (System.Data.SqlClient.SqlException) { }
+        }
         Call("OnStart", (object)new string[0]);
         Assert.True(WaitFor(() => State == "eCheckLicsence", 120), "state " + State);
     }
