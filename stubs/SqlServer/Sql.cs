@@ -528,8 +528,9 @@ namespace SqlServer
             s = Calls(s, "EXISTS", a => Regex.IsMatch(a[0], @"^\s*\((.*)\)\s*$", RegexOptions.Singleline) ? "EXISTS " + a[0].Trim() : "EXISTS (" + a[0] + ")");
             s = Regex.Replace(s, @"^DELETE\s+(?!FROM\b)", "DELETE FROM ", I);
             s = Top(s);
-            if (s.Contains('+')) s = Concat(s);
-            s = TextToNumber(s);
+            var textCols = new Lazy<HashSet<string>>(TextColumns); // read once, and only by a rewrite that needs it
+            if (s.Contains('+')) s = Concat(s, textCols);
+            s = TextToNumber(s, textCols);
             return Restore(s);
         }
 
@@ -564,22 +565,20 @@ namespace SqlServer
         }
 
         /// <summary>A text column compared with a number is compared as a number, as SQL Server converts it (Co = 6 matches '06'); an UPDATE's SET list is left as it is.</summary>
-        string TextToNumber(string s)
+        string TextToNumber(string s, Lazy<HashSet<string>> textCols)
         {
             const string Num = @"-?\d+(?:\.\d+)?(?![\w.])", Op = @"\s*(?:=|<>|!=|<=|>=|<|>)\s*";
             string col = @"(?<![\w\]\.@#\u0001])(?:" + Id + @"\.)?(?<c>" + Id + ")";
             var re = new Regex("(?<e>" + col + ")(?=" + Op + Num + ")|(?<=(?<![\\w.\u0001])" + Num + Op + ")(?<e>" + col + ")", I);
             if (!re.IsMatch(s)) return s;
-            var textCols = TextColumns();
             var set = Regex.Match(s, @"^UPDATE\b.*?\bSET\b.*?(?=\bWHERE\b|$)", I | RegexOptions.Singleline);
-            return re.Replace(s, m => set.Success && m.Index < set.Length || !textCols.Contains(Unquote(m.Groups["c"].Value)) ? m.Value : "CAST(" + m.Value + " AS NUMERIC)");
+            return re.Replace(s, m => set.Success && m.Index < set.Length || !textCols.Value.Contains(Unquote(m.Groups["c"].Value)) ? m.Value : "CAST(" + m.Value + " AS NUMERIC)");
         }
 
         /// <summary>+ between strings becomes ||: where an operand is a string literal, a text column or a string function.</summary>
-        string Concat(string s)
+        string Concat(string s, Lazy<HashSet<string>> textCols)
         {
-            var textCols = TextColumns();
-            bool Texty(string word, string inner) => textCols.Contains(Unquote(word.Split('.').Last())) || TextFns.Contains(word.ToLowerInvariant())
+            bool Texty(string word, string inner) => textCols.Value.Contains(Unquote(word.Split('.').Last())) || TextFns.Contains(word.ToLowerInvariant())
                                                      || (word.Equals("CAST", StringComparison.OrdinalIgnoreCase) && Regex.IsMatch(inner, @"\bAS\s+TEXT\s*$", I));
             var sb = new StringBuilder(s);
             for (int k = 0; k < sb.Length; k++)
