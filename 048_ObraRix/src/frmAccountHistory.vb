@@ -12,17 +12,7 @@ Public Class frmAccountHistory
     Friend lblTotal As New Label With {.Name = "lblTotal", .Dock = DockStyle.Bottom}
 
     Public Sub New(ByVal Connection As String, ByVal UserID As Integer, ByVal Password As String, ByVal strQuery As String)
-        Con = Connection
-        Pass = Password
-        User = UserID
-        g_User.iUserID = UserID
-        g_User.strPassword = Password
-        g_DatabaseMng = New clsDatabaseManager
-        If Not g_DatabaseMng.CheckUser(User, Pass) Then
-            MsgBox("Incorrect UserName or Password")
-            AddHandler Load, Sub() BeginInvoke(New MethodInvoker(AddressOf Close))
-            Exit Sub
-        End If
+        If Not LogIn(Me, Connection, UserID, Password) Then Exit Sub
         Text = "گردش حساب"
         RightToLeft = RightToLeft.Yes
         For Each sCol As String In {"تاریخ", "شرح", "شماره", "بدهکار", "بستانکار", "مانده"}
@@ -32,6 +22,20 @@ Public Class frmAccountHistory
         Controls.Add(lblTotal)
         Fill_History(CLng(Val(strQuery)))
     End Sub
+
+    ''' <summary>Keeps the connection and user for this part's forms and checks the password; a refused form closes as it loads.</summary>
+    Friend Shared Function LogIn(ByVal f As Form, ByVal Connection As String, ByVal UserID As Integer, ByVal Password As String) As Boolean
+        Con = Connection
+        Pass = Password
+        User = UserID
+        g_User.iUserID = UserID
+        g_User.strPassword = Password
+        g_DatabaseMng = New clsDatabaseManager
+        If g_DatabaseMng.CheckUser(User, Pass) Then Return True
+        MsgBox("Incorrect UserName or Password")
+        AddHandler f.Load, Sub() f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+        Return False
+    End Function
 
     Private Sub Fill_History(ByVal lCPID As Long)
         Dim dBalance As Decimal = 0

@@ -8,15 +8,7 @@ Public Class frmTotalAccount
     Friend WithEvents dgAccount As New DataGridView With {.Name = "dgAccount", .Dock = DockStyle.Fill, .AllowUserToAddRows = False, .ReadOnly = True, .SelectionMode = DataGridViewSelectionMode.FullRowSelect}
 
     Public Sub New(ByVal Connection As String, ByVal UserID As Integer, ByVal Password As String)
-        frmAccountHistory.Con = Connection
-        frmAccountHistory.Pass = Password
-        frmAccountHistory.User = UserID
-        g_DatabaseMng = New clsDatabaseManager
-        If Not g_DatabaseMng.CheckUser(UserID, Password) Then
-            MsgBox("Incorrect UserName or Password")
-            AddHandler Load, Sub() BeginInvoke(New MethodInvoker(AddressOf Close))
-            Exit Sub
-        End If
+        If Not frmAccountHistory.LogIn(Me, Connection, UserID, Password) Then Exit Sub
         Text = "وضعیت حساب ها"
         Size = New Size(500, 350)
         RightToLeft = RightToLeft.Yes
