@@ -49,10 +49,11 @@ public class RecorderDb
     public void CallCenter(string strMessageTable)
     {
         if (!m_bSetup)
+        {
             Exec("CREATE TABLE [dbo].[CallCenterPhysicalLayer] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [PortType] [nvarchar] (50) NULL, [Port] [nvarchar] (100) NULL)");
-        if (!m_bSetup)
             Exec("CREATE TABLE [dbo].[CallCenterFormat] ([TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [PhysicalLayerId] [uniqueidentifier] NULL, [chPatternName] [nvarchar] (100) NULL, [chPatternKey] [nvarchar] (500) NULL, "
            + "[chPatternFormat] [nvarchar] (1000) NULL, [chFilter] [nvarchar] (500) NULL, [chTransfer] [nvarchar] (500) NULL, [chInternal] [nvarchar] (500) NULL, [chIsNotAnswer] [nvarchar] (500) NULL, [chRowSpliter] [nvarchar] (50) NULL, [iDirection] [int] NULL)");
+        }
         Exec("CREATE TABLE [dbo].[" + strMessageTable + "] ([MessageID] [int] IDENTITY (1, 1) NOT NULL, [TF_Id] [uniqueidentifier] NOT NULL PRIMARY KEY, [RawMessage] [nvarchar] (4000) NULL, [Status] [int] NULL, [ServerName] [nvarchar] (100) NULL, "
            + "[PhysicalLayerId] [uniqueidentifier] NULL, [StartDate] [int] NULL, [StartTime] [int] NULL, [Ext] [nvarchar] (50) NULL, [Co] [nvarchar] (50) NULL, [Direction] [int] NULL, [CallNumber] [nvarchar] (50) NULL, [CallerID] [nvarchar] (50) NULL, "
            + "[Ring] [int] NULL, [Duration] [int] NULL, [IsInternal] [bit] NULL, [IsTransfer] [bit] NULL, [IsNotAnswer] [bit] NULL, [CallID] [nvarchar] (50) NULL, [PhoneBookId] [int] NULL, [PhoneBookName] [nvarchar] (100) NULL)");
