@@ -86,6 +86,9 @@ namespace MSILog
         private string m_strFileName;
         private string m_strExtention = ".log";
         private StreamWriter m_streamWriter;
+        // AddRawLog writes on the caller's thread and the loop on its own; both share the writer
+        // and the masking state, so WriteToFile takes this lock.
+        private readonly object m_objWriteLock = new object();
         private Thread m_thLog;
         private ConcurrentQueue<clsLogStruct> m_arrLog = new ConcurrentQueue<clsLogStruct>();
         private bool m_bContinu = true;
@@ -629,7 +632,7 @@ namespace MSILog
         // ================================================================================================================
         private void WriteToFile(string str)
         {
-            try
+            lock (m_objWriteLock) try
             {
                 // Check file size to prevent from too big file
                 string strFileName = m_strDirectory + (m_bDaily ? (m_strTodayDirectory + "\\") : "") + m_strFileName + m_strExtention;
@@ -797,11 +800,12 @@ namespace MSILog
                 WriteToBuffer(new clsLogStruct("", "", "", "*************************"));
                 // 終止迴圈
                 m_bContinu = false;
-                // m_bContinu is cleared first so the loop would end by itself; the thread is then
-                // aborted instead of waiting out its sleep, and what is still queued is written here.
+                // m_bContinu is cleared first so the loop ends by itself; the thread is then
+                // woken from its sleep (an abort could land mid-write and lose a dequeued batch),
+                // and what is still queued is written here.
                 if (m_thLog != null)
                 {
-                    m_thLog.Abort();
+                    m_thLog.Interrupt();
                     m_thLog.Join();
                 }
                 WriteBuffer();
