@@ -99,15 +99,21 @@ public class ServiceTests : IClassFixture<ServiceFixture>
 
 public class WriteJobTests
 {
+    // The shipped _Silence_.wav plays first: 127 bytes of A-law silence (0xd5) in the first frame.
     [Fact]
-    public void OnceFilePlaysTheFileThenFallsBackToSilence()
+    public void OnceFilePlaysSilenceThenTheFileThenFallsBackToSilence()
     {
-        string path = Path.GetTempFileName();
+        string path = Path.GetTempFileName(), strLogDir = path + ".log/";
         File.WriteAllBytes(path, Enumerable.Range(0, 300).Select(i => (byte)i).ToArray());
+        var logGeneral = CMainControl.m_logGeneral;
+        CMainControl.m_logGeneral = new MSILog.clsLog(strLogDir, "Write", "log", false, false, 0);
         var job = new CWrite.CBufferJob();
         job.Start(0, CWrite.CBufferJob.eMode.Once_File, 0, path);
-        // _Silence_.wav, played first, is not shipped: its turn is one empty frame.
         var frames = Enumerable.Range(0, 4).Select(i => job.CreateBuff()).ToList();
+        CMainControl.m_logGeneral.Close();
+        CMainControl.m_logGeneral = logGeneral;
+        Assert.DoesNotContain("not exist to write", File.ReadAllText(strLogDir + "Write.log"));
+        Assert.All(frames[0].Take(127), b => Assert.Equal(0xd5, b));
         Assert.Equal(Enumerable.Range(0, 300).Select(i => (byte)i), frames.Skip(1).SelectMany(f => f).Take(300));
         Assert.All(job.CreateBuff(), b => Assert.Equal(0xd5, b));
         for (int i = 0; i < 14; i++) job.CreateBuff();
