@@ -62,7 +62,7 @@ Public Class frmAccountHistory
         g_DatabaseMng.Get_tblSTORE_FinanceForm(ds, lCPID)
         For Each r As DataRow In ds.Tables(0).Rows
             Dim f As New TNeededFinanceFormItems With {.dFactureNO = If(IsDBNull(r("FactureNO")), 0, r("FactureNO")), .dID = r("FormID"), .lCPID = lCPID, _
-                .fType = If(InStr(r("CallType").ToString, "Output") > 0, TFinanceType.output, TFinanceType.input), _
+                .fType = If(InStr(r("CallType").ToString, "Output", CompareMethod.Text) > 0, TFinanceType.output, TFinanceType.input), _
                 .dTotalCash = r("TotalCash"), .dTotalCheque = r("TotalCheque"), .dTotalTransfer = r("TotalTransfer"), .strDate = Format(r("FormDate"), "yyyy/MM/dd")}
             Dim dSum As Decimal = f.dTotalCash + f.dTotalCheque + f.dTotalTransfer
             If f.fType = TFinanceType.output Then

@@ -12,7 +12,8 @@ Public Class ObraRixTests
             If InStr(sBatch, "CREATE") > 0 Then OfficeDb.Run(Cs, Mid(sBatch, InStr(sBatch, "CREATE")))
         Next
         OfficeDb.Run(Cs, "insert into tblSTORE_SellFacture (FactureNO,FormDate,PurchaserCPID,TotalPrice,IsPre,IsDeleted) values (11,'2024-01-01',7,1000,0,0),(12,'2024-01-02',7,50,1,0),(13,'2024-01-03',7,70,0,1),(14,'2024-01-04',8,90,0,0)")
-        OfficeDb.Run(Cs, "insert into tblSTORE_FinanceForm (FactureNO,FormDate,CPID,CallType,TotalCash,TotalCheque,TotalTransfer) values (21,'2024-01-05',7,'Input',300,0,200),(22,'2024-01-10',7,'Output',100,0,0),(23,'2024-01-06',8,'Input',5,0,0)")
+        ' CallType as 099's FormFinance stores it: "Input" for a receipt, "OutPut" for a payment.
+        OfficeDb.Run(Cs, "insert into tblSTORE_FinanceForm (FactureNO,FormDate,CPID,CallType,TotalCash,TotalCheque,TotalTransfer) values (21,'2024-01-05',7,'Input',300,0,200),(22,'2024-01-10',7,'OutPut',100,0,0),(23,'2024-01-06',8,'Input',5,0,0)")
     End Sub
 
     <Fact>
