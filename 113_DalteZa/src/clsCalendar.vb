@@ -36,7 +36,7 @@ Public Class clsCalendar
                     dGDate = c.persian_civil(d(0), d(1), d(2))
                     If Not sr("bFix") Then
                         dGDate = DateAdd(DateInterval.Day, iSpan, dGDate)
-                        d = Split(dGDate, "/")
+                        d = Split(dGDate.Year & "/" & dGDate.Month & "/" & dGDate.Day, "/")
                         TDate = c.civil_persian(d(0), d(1), d(2))
                     End If
 
