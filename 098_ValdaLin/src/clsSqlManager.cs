@@ -119,11 +119,12 @@ namespace ValdaLin
             }
         }
 
-        /// <summary>Inserts the server with its paths and sets its ServerID from the database.</summary>
+        /// <summary>Inserts the server with its paths and sets its ServerID from the database. A found server
+        /// is a Norvivex recorder (its paths are eNorvivex), so its iType is 1, the type SyraFen connects to.</summary>
         public bool InsertIntoRecorderServer(ref clsRecorderServer rs)
         {
             if (!Execute("insert into [dbo].[OfflineRecordServers] (TF_Id, ServerName, ServerIP, UserName, Password, OfflineProcessShare, IsActive, iType, THWPath, IsShadow) "
-                + "values (@p0, @p1, '', '', '', 100, 1, 0, '', 0)", rs.m_strId, rs.m_strServerName))
+                + "values (@p0, @p1, '', '', '', 100, 1, 1, '', 0)", rs.m_strId, rs.m_strServerName))
                 return false;
             rs.m_iId = Count("select ServerID from [dbo].[OfflineRecordServers] where TF_Id = @p0", rs.m_strId);
             bool bOk = true;

@@ -40,7 +40,7 @@ public class ValdaLinTests
             // The recorder server answers the finder's request from this machine with the folder it records into.
             using (UdpClient udp = new UdpClient())
                 Assert.True(RecorderDb.WaitFor(() => udp.Send(Encoding.UTF8.GetBytes("THW:" + strMachine + "|" + strRec), 4 + strMachine.Length + 1 + strRec.Length, "127.0.0.1", 2001) > 0
-                    && m_Db.Scalar("select count(*) from OfflineRecordServers where ServerName = '" + strMachine + "'").ToString() == "1"));
+                    && m_Db.Scalar("select count(*) from OfflineRecordServers where iType = 1 and ServerName = '" + strMachine + "'").ToString() == "1"));
             Assert.True(RecorderDb.WaitFor(() => m_Db.Scalar("select count(*) from sys.tables where name = 'OfflineCallInfo_140301'").ToString() == "1"
                 && m_Db.Scalar("select count(*) from OfflineCallInfo_140301").ToString() == "2", 60));
             Assert.Equal(strRec + "|1|1", string.Join("|", m_Db.Fill("select Path, Type, IsActive from OfflineRecordServerPath where Path <> '/'").Rows[0].ItemArray));
