@@ -133,7 +133,7 @@ namespace RenraDex
             try
             {
                 int count = 0;
-                for (int i = 0; i < subject.DataList.Count - 1; i++)
+                for (int i = 0; i < subject.DataList.Count; i++)
                 {
                     if (subject.DataList[i].SW_LEDList.Count > 0)
                         count++;

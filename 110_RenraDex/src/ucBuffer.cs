@@ -38,6 +38,7 @@ namespace RenraDex
 
         private frmShowConfig m_frmShowInformation;
         private frmShowConfig m_frmShowConfig;
+        private frmTaskManager m_frmTaskManager;
 
         public EBufferType m_eBufferType = EBufferType.ReadBuffer;
         public int m_iBufferIndex = 0;
@@ -99,6 +100,11 @@ namespace RenraDex
 			if (m_frmShowConfig != null)
 			{
 				m_frmShowConfig.Close();
+			}
+
+			if (m_frmTaskManager != null)
+			{
+				m_frmTaskManager.Close();
 			}
 		}
 
@@ -516,6 +522,20 @@ namespace RenraDex
             m_frmShowInformation.Show();
         }
 
+        private void TaskManager_Click(object sender, EventArgs e)
+        {
+            m_frmTaskManager = new frmTaskManager(m_XmlGroupSubjects, m_strIndexName, " Card " + CGeneral.ConvertToHex(m_iCardJumper) + " " + m_strIndexName + " " + lblIndex.Text);
+            m_frmTaskManager.m_evtTaskManagerStatus += M_frmTaskManager_m_evtTaskManagerStatus;
+            m_frmTaskManager.Show();
+            m_frmTaskManager.StartTaskManager();
+        }
+
+        public void TaskManager(CMsgPacket packet)
+        {
+            if (m_frmTaskManager != null && !m_frmTaskManager.IsDisposed)
+                m_frmTaskManager.UpdateRow(packet);
+        }
+
         private void ReadConfig_Click(object sender, EventArgs e)
         {
             // As with Information, only the latest Config window is updated or closed by Stop.
@@ -643,8 +663,8 @@ namespace RenraDex
                 case EBufferType.ReadBuffer:
                     // Both default colours are DarkGray, and voice and data channels never show
                     // that colour, even when selected. So Command and Question are offered only
-                    // for voice or data channels, and a plain channel gets just Config and
-                    // Information.
+                    // for voice or data channels, and a plain channel gets just Config, Information and
+                    // Task Manager.
                     if (lblIndex.BackColor != m_COLOR_ReadBuffer_Default)
                     {
                         // These filter strings must equal the names returned by GetIndexName,
@@ -676,6 +696,12 @@ namespace RenraDex
             R.Click += new EventHandler(ReadInformation_Click);
             cmsDynamicItems.Items.Add(R);
             R.Text = "Information";
+
+            ToolStripMenuItem T = new ToolStripMenuItem();
+            T.Tag = "TM";
+            T.Click += new EventHandler(TaskManager_Click);
+            cmsDynamicItems.Items.Add(T);
+            T.Text = "Task Manager";
 
 
         }

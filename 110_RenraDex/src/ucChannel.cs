@@ -43,6 +43,7 @@ namespace RenraDex
 
         private frmShowConfig m_frmShowInformation;
         private frmShowConfig m_frmShowConfig;
+        private frmTaskManager m_frmTaskManager;
         private List<frmGetDataList> m_listFrmGetData = new List<frmGetDataList>();
 
         /// <summary>
@@ -145,6 +146,11 @@ namespace RenraDex
             if (m_frmShowInformation != null)
             {
                 m_frmShowInformation.Close();
+            }
+
+            if (m_frmTaskManager != null)
+            {
+                m_frmTaskManager.Close();
             }
         }
 
@@ -622,6 +628,20 @@ namespace RenraDex
             m_frmShowInformation.Show();
         }
 
+        private void TaskManager_Click(object sender, EventArgs e)
+        {
+            m_frmTaskManager = new frmTaskManager(m_XmlGroupSubjects, m_strIndexName, " Card " + CGeneral.ConvertToHex(m_iCardJumper) + " " + m_strIndexName + " " + lblIndex.Text);
+            m_frmTaskManager.m_evtTaskManagerStatus += M_frmTaskManager_m_evtTaskManagerStatus;
+            m_frmTaskManager.Show();
+            m_frmTaskManager.StartTaskManager();
+        }
+
+        public void TaskManager(CMsgPacket packet)
+        {
+            if (m_frmTaskManager != null && !m_frmTaskManager.IsDisposed)
+                m_frmTaskManager.UpdateRow(packet);
+        }
+
         private void ReadConfig_Click(object sender, EventArgs e)
         {
             m_frmShowConfig = new frmShowConfig(m_XmlGroupSubjects, m_strIndexName, this, frmShowConfig.eMode.eConfigMode);
@@ -727,7 +747,7 @@ namespace RenraDex
 
         /// <summary>
         /// The menu is cleared and rebuilt on every opening, so handlers are attached only to the
-        /// new items. "Config" and "Information" are always present, and "OnlinePlay" only on
+        /// new items. "Config", "Information" and "Task Manager" are always present, and "OnlinePlay" only on
         /// ReadVoiceChannel.
         /// </summary>
         private void cmsDynamicItems_Opening(object sender, CancelEventArgs e)
@@ -762,6 +782,12 @@ namespace RenraDex
             tmiNQ1.Click += new EventHandler(ReadInformation_Click);
             cmsDynamicItems.Items.Add(tmiNQ1);
             tmiNQ1.Text = "Information";
+
+            ToolStripMenuItem tmiNQ3 = new ToolStripMenuItem();
+            tmiNQ3.Tag = "TM";
+            tmiNQ3.Click += new EventHandler(TaskManager_Click);
+            cmsDynamicItems.Items.Add(tmiNQ3);
+            tmiNQ3.Text = "Task Manager";
 
             if (m_eChannelType == EChannelType.ReadVoiceChannel)
             {

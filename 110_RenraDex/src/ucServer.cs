@@ -282,7 +282,10 @@ namespace RenraDex
 
         public void TaskManager(CMsgPacket packet, string strTime)
         {
-            GetCard(packet.m_iCardJumper)?.TaskManager(packet.m_Subject.Name, packet);
+            Control c = GetIndexControl(packet.m_iCardJumper, packet.m_Subject.Index.Name, packet.m_iIndexValue);
+            if (c is ucCard) ((ucCard)c).TaskManager(packet.m_Subject.Name, packet);
+            else if (c is ucChannel) ((ucChannel)c).TaskManager(packet);
+            else if (c is ucBuffer) ((ucBuffer)c).TaskManager(packet);
         }
 
         public void ManageMessageUI(CMsgPacket packet, string strDate)

@@ -142,6 +142,32 @@ public class RenraDexTests : IClassFixture<ServiceFixture>
     }
 }
 
+// A card's Task Manager built from the shipped schema: a row for each card task the service
+// reports, and an answer packet lights the Status LED by the schema's value map.
+public class TaskManagerTests
+{
+    [Fact]
+    public void CardTasksAreListedAndAnAnswerSetsTheirLeds()
+    {
+        var groups = new SubjectXmlDoc();
+        string log = "";
+        Assert.True(CMsgXmlReader.Read(ref log, ref groups), log);
+        var f = new frmTaskManager(groups, "Card", " Card 0x1");
+        f.Show();
+        var grid = (DataGridView)f.Controls.Find("dgvTaskManager", true)[0];
+        Assert.Equal(new[] { "CardIO", "SaveCardIO", "ShowSignalCardIO" }, grid.Rows.Cast<DataGridViewRow>().Select(r => r.Cells[0].Value));
+        Assert.Equal("Status", grid.Rows[0].Cells[5].Value);
+        Func<string, Color> answer = status =>
+        {
+            f.UpdateRow(new CMsgPacket(null, CMsgPacket.eTypeProject.HwClient, CMsgPacket.eTypeProject.Service, groups.GroupList, "Card:0x1 | Service:- | TelsaRecorder | CardIO | IO: RdVoice | Status: " + status));
+            return ((Bitmap)grid.Rows[0].Cells[4].Value).GetPixel(8, 8);
+        };
+        Assert.Equal(Color.FromArgb(0, 200, 0), answer("On"));
+        Assert.Equal(Color.FromArgb(128, 128, 128), answer("Off"));
+        f.Close();
+    }
+}
+
 public class ShowSignalTests
 {
     [Fact]
