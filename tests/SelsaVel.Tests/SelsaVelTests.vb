@@ -36,6 +36,26 @@ Public Class SelsaVelTests
         Assert.Equal({"7", "late text", "3.2"}, s)
     End Sub
 
+    ' The example seed's options row (112_BravoVio/example/seed.cs, as the seed writes it) loads whole: every field, the
+    ' checked owner admins too, shows its stored value and no error is logged.
+    <Fact>
+    Public Sub Main_ShowsEveryFieldOfTheExampleSeedsOptionsRow()
+        Dim sSeed As String = IO.File.ReadAllLines(IO.Path.Combine(IO.Path.GetDirectoryName(IO.Path.GetDirectoryName(GetType(SelsaVelTests).Assembly.Location)), "112_BravoVio", "example", "seed.cs")).First(Function(l) l.Contains("insert into tblIMS_Options"))
+        OfficeDb.Run(Cs, Split(Split(sSeed, "run(""")(1), """, new object")(0))
+        OfficeDb.Run(Cs, "insert into tblIMS_CompanyPerson (iUserId,iId,chName,chPFName,bDelete) values (1,1,'Ali','Ahmadi',0)")
+        OfficeDb.Run(Cs, "insert into tblIMS_PersonnelAccess (iUserId,iRow,iFormId,iAccessType) select 1,0,iId,3 from tblIMS_Tables where chEFormName='frmQuarantine'")
+        Dim nErrors As Integer = OfficeDb.Run(Cs, "select count(*) from tblIMS_Error")
+        Dim s() As String = Nothing
+        Open(1, "pw", Sub(f) s = Split("nCType0 nCType1 nCType2 nCType3 nCType4 nMaxQNo nQAddDateNo lvCompanuUnit txtLate nLateNo txtEnd txtParticular txtKartSub txtLateSub txtWorkRepSub txtWorkHour txtWorkHourSub txtInsuranceHour txtInsurancePrice nMaxFixQNo").Select(
+                           Function(n) As String
+                               Dim c As Object = OfficeDb.Ctl(f, n)
+                               If TypeOf c Is ListView Then Return String.Concat(CType(c, ListView).CheckedItems.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text & ","))
+                               Return If(TypeOf c Is NumericUpDown, c.Value.ToString, c.Text)
+                           End Function).ToArray())
+        Assert.Equal(Split(New DalteZa.clsOptions().Load(1, Cs), "|"), s)
+        Assert.Equal(nErrors, OfficeDb.Run(Cs, "select count(*) from tblIMS_Error"))
+    End Sub
+
     <Fact>
     Public Sub Save_RefusedForViewOnlyUser()
         Dim n As Integer = OfficeDb.Run(Cs, "select count(*) from tblIMS_Options")
