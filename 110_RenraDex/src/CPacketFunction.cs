@@ -686,7 +686,7 @@ namespace RenraDex
                     break;
 
                 // The first data item is the recording file name. The server control plays it live
-                // for this jumper and index.
+                // when the channel of this jumper and index asked with OnlinePlay.
                 case "RecordingFileName":
 
                     if (packet.m_iCardJumper != ulong.MaxValue)

@@ -6,6 +6,7 @@ using Newtonsoft.Json;
 using System;
 using System.Collections.Generic;
 using System.Drawing;
+using System.IO;
 using System.Linq;
 using System.Windows.Forms;
 using static LanriLio.CXmlStructure;
@@ -335,15 +336,31 @@ namespace RenraDex
         }
 
         /// <summary>
-        /// Plays a channel's recording file, named by the service under its install path.
+        /// Plays the recording of a channel that asked with OnlinePlay: what the service has written so
+        /// far to Dump\<name>.wav under its install path. An answer the channel did not ask for (as after
+        /// a Save Start), or an empty name (the channel does not record), plays nothing.
         /// </summary>
         public void OnlinePlay(ulong iCardJumper, int iIndex, string strFileName)
         {
+            ucChannel ch = GetIndexControl(iCardJumper, "Channel", iIndex) as ucChannel;
+            if (ch == null || !ch.m_bOnlinePlay) return;
+            ch.m_bOnlinePlay = false;
+            if (strFileName == "") return;
             try
             {
+                byte[] wav;
+                using (var f = new FileStream(Path.Combine(m_strInstallPath, "Dump", strFileName + ".wav"), FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+                    wav = new BinaryReader(f).ReadBytes((int)f.Length);
+                // A recording still being written has open sizes in its 44-byte header, more data than
+                // is there: they are closed at what is written so far.
+                if (BitConverter.ToUInt32(wav, 40) > wav.Length - 44)
+                {
+                    BitConverter.GetBytes(wav.Length - 8).CopyTo(wav, 4);
+                    BitConverter.GetBytes(wav.Length - 44).CopyTo(wav, 40);
+                }
                 m_waveOut?.Dispose();
                 m_waveOut = new WaveOutEvent();
-                m_waveOut.Init(new AudioFileReader(System.IO.Path.Combine(m_strInstallPath, strFileName)));
+                m_waveOut.Init(WaveFormatConversionStream.CreatePcmStream(new WaveFileReader(new MemoryStream(wav))));
                 m_waveOut.Play();
             }
             catch (Exception ex)

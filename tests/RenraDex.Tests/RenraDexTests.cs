@@ -2,6 +2,7 @@ using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
 using System.Drawing;
+using System.IO;
 using System.Linq;
 using System.Net;
 using System.Net.Sockets;
@@ -105,6 +106,39 @@ public class RenraDexTests : IClassFixture<ServiceFixture>
         CPacketFunction.SendToService(s.Server.m_listCards[0], null, s.Server.m_tcp, packet, true, true);
         Assert.Equal(new[] { 0, 1, 2, 3 }, sent.Where(m => m.Contains("Led"))
             .Select(m => new CMsgPacket(null, CMsgPacket.eTypeProject.Service, CMsgPacket.eTypeProject.Client, s.Groups.GroupList, m.TrimEnd()).m_iIndexValue).OrderBy(i => i));
+    }
+
+    // A channel's OnlinePlay plays what is written so far of the recording the service names (an A-law
+    // WAV with open sizes) through the wave output, which keeps what it played in WINMM_PLAY_FILE. The
+    // answer for another channel, which did not ask, plays nothing.
+    [Fact]
+    public void OnlinePlayPlaysTheRecordingOfTheAskingChannelOnly()
+    {
+        string dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()), played = Path.Combine(dir, "played.pcm");
+        Directory.CreateDirectory(Path.Combine(dir, "Dump"));
+        Action<byte, int> record = (b, n) =>
+        {
+            using (var w = new BinaryWriter(File.Create(Path.Combine(dir, "Dump", "rec" + b + ".wav")), System.Text.Encoding.ASCII))
+            {
+                w.Write("RIFF".ToCharArray()); w.Write(-1); w.Write("WAVEfmt ".ToCharArray()); w.Write(16); w.Write((short)6); w.Write((short)1);
+                w.Write(8000); w.Write(8000); w.Write((short)1); w.Write((short)8); w.Write("data".ToCharArray()); w.Write(-1); w.Write(Enumerable.Repeat(b, n).ToArray());
+            }
+        };
+        Func<int, string, string> answer = (index, name) => new CMsgPacket(null, CMsgPacket.eTypeProject.Service, CMsgPacket.eTypeProject.Service, s.Groups.GroupList, 2, 76, 5, index, false,
+            new List<CDataStructure> { new CDataStructure("FileName", name, "") }).m_TextPacket;
+        Environment.SetEnvironmentVariable("WINMM_PLAY_FILE", played);
+        s.Server.SetInstallPath(dir);
+        record(0x2a, 2400);
+        record(0xaa, 1200);
+        ContextMenuStrip menu = Find(s.Server.m_listCards[0].m_listReadVoiceChannels[2], "lblIndex").ContextMenuStrip;
+        menu.Show(s.Form, Point.Empty);
+        menu.Items.Cast<ToolStripItem>().First(i => i.Text == "OnlinePlay").PerformClick();
+        menu.Close();
+        s.Message.SendMsgToAllAuthenticationClient(answer(2, "rec42"));
+        s.Message.SendMsgToAllAuthenticationClient(answer(1, "rec170"));
+        Assert.True(ServiceFixture.Pump(() => File.Exists(played) && new FileInfo(played).Length == 4800));
+        byte[] pcm = File.ReadAllBytes(played);
+        Assert.Single(Enumerable.Range(0, 2400).Select(i => BitConverter.ToInt16(pcm, 2 * i)).Distinct());
     }
 
     [Fact]
