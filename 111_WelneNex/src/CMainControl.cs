@@ -79,6 +79,11 @@ namespace WelneNex
             m_TcpServerForClientInfo?.CloseTcpConnection();
             config?.Close();
             AddReportLog("Service stopped", 1);
+            // The logs write every 30 s on background threads: what is queued is written now,
+            // before the process ends.
+            m_logGeneral.Close();
+            m_logDefinedInTF.Close();
+            CLogPerIndex.Close();
         }
 
         private void TcpMessage_Received(clsAcceptableClient client, string strMsg)

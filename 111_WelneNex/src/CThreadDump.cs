@@ -938,24 +938,32 @@ namespace WelneNex
             {
                 CMainControl.AddReportLog("CardJumper: " + Device.DeviceInfo.CardJumper_UInt64.ConvertToHex() + " UsbId: " + Device.DeviceInfo.UsbId + " - Dump Thread Stopping...",1);
 
-                // A forced stop skips the drain wait, so anything still queued is not written.
-                if (!bForcTerminate)
+                try
                 {
-                    Thread.Sleep(500); 
-                    int iRd1Position = Device.Rd1WriteBuffer.Position; 
-                    int iRd2Position = Device.Rd2WriteBuffer.Position; 
-                    int iRd3Position = Device.Rd3WriteBuffer.Position; 
-                    Thread.Sleep(1000);
-                    CMainControl.AddReportLog("StopChannelRecording Ph5: ",1); 
+                    // A forced stop skips the drain wait, so anything still queued is not written.
+                    if (!bForcTerminate)
+                    {
+                        Thread.Sleep(500); 
+                        int iRd1Position = Device.Rd1WriteBuffer.Position; 
+                        int iRd2Position = Device.Rd2WriteBuffer.Position; 
+                        int iRd3Position = Device.Rd3WriteBuffer.Position; 
+                        Thread.Sleep(1000);
+                        CMainControl.AddReportLog("StopChannelRecording Ph5: ",1); 
+                    }
                 }
-
-                CMainControl.AddReportLog("StopChannelRecording Ph6: ",1);
-                // The file is closed only after Join returns, so no write can reach a closed
-                // recorder.
-                Terminated = true;
-                _thread.Join();
-                CMainControl.AddReportLog("StopChannelRecording Ph7: ",1);
-                _fileRecorder.StopSave();
+                finally
+                {
+                    // Also when the service's stop aborts the client's thread waiting in the drain
+                    // (the device's stop no longer lists this dump): the dump thread still ends and
+                    // the file is closed, so the process can end.
+                    CMainControl.AddReportLog("StopChannelRecording Ph6: ",1);
+                    // The file is closed only after Join returns, so no write can reach a closed
+                    // recorder.
+                    Terminated = true;
+                    _thread.Join();
+                    CMainControl.AddReportLog("StopChannelRecording Ph7: ",1);
+                    _fileRecorder.StopSave();
+                }
                 CMainControl.AddReportLog("StopChannelRecording Ph8: ",1);
                 // Readers are freed only after the thread has exited, so no Pop runs on a freed
                 // reader.

@@ -75,6 +75,7 @@ namespace WelneNex
             CMainControl.AddReportLog("A new MSG Q is created.", (byte)CTFConst.LOG_TYPE.LOG_SERVICE);
             m_bContinu = true;
             Thread mainP = new System.Threading.Thread(new ThreadStart(ThreadProcRecPacketJob));
+            mainP.IsBackground = true;
             mainP.Start();
         }
         public void Close()

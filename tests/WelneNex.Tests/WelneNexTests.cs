@@ -2,6 +2,7 @@ using System;
 using System.Collections.Concurrent;
 using System.Data;
 using System.Data.SqlClient;
+using System.Diagnostics;
 using System.IO;
 using System.Linq;
 using System.Threading;
@@ -36,7 +37,7 @@ public class ServiceTests : IClassFixture<ServiceFixture>
         return f();
     }
 
-    static string Ask(int iPort, string strMsg, string strExpected)
+    internal static string Ask(int iPort, string strMsg, string strExpected)
     {
         var client = new clsTcpClient("127.0.0.1", iPort, "telsa");
         var rec = new ConcurrentQueue<string>();
@@ -94,6 +95,33 @@ public class ServiceTests : IClassFixture<ServiceFixture>
         sda.SelectCommand.Parameters.AddRange(ps);
         sda.Fill(dt);
         return dt;
+    }
+}
+
+// The service run by mono-service (--debug keeps it in the foreground, a child the test waits for)
+// with two simulated cards, each re-enumerating after its firmware download: stopped by its lock
+// file's pid, the process ends.
+public class ServiceProcessTests
+{
+    [Fact]
+    public void ServiceProcessEndsAfterItsStop()
+    {
+        string strLock = Path.GetTempFileName();
+        File.Delete(strLock);
+        var psi = new ProcessStartInfo("mono-service", "--debug -l:" + strLock + " WelneNex.exe") { WorkingDirectory = Path.GetDirectoryName(typeof(CMainControl).Assembly.Location), UseShellExecute = false };
+        psi.EnvironmentVariables["CYUSB_SIMULATED_CARDS"] = "2";
+        Process p = Process.Start(psi);
+        try
+        {
+            Assert.True(ServiceTests.WaitFor(() => (ServiceTests.Ask(2027, "all", ">Info>") ?? "").Split(new[] { "CardJumper_UInt64" }, StringSplitOptions.None).Length == 3, 20));
+            Process.Start("kill", File.ReadAllText(strLock)).WaitForExit();
+            Assert.True(p.WaitForExit(15000));
+        }
+        finally
+        {
+            if (!p.HasExited) p.Kill();
+            File.Delete(strLock);
+        }
     }
 }
 
@@ -181,10 +209,11 @@ public class SimulatedCardTests : IClassFixture<SimulatedCardFixture>
     }
 
     // A channel recorded through the service's own packet router, as a client's text lines reach
-    // it: Save Start answers with the recording's file name and the file grows from the card's
-    // tone; Save Stop keeps it; a Save value the schema doesn't list is refused.
+    // it: Save Start answers with the recording's file name and the WAV file grows from the card's
+    // tone, its bytes so far playable while it records; Save Stop keeps it with its sizes
+    // completed; a Save value the schema doesn't list is refused.
     [Fact]
-    public void SaveRecordsAChannelToAFileUntilStopped()
+    public void SaveRecordsAChannelToAWavFileUntilStopped()
     {
         var client = new clsTcpClient("127.0.0.1", 37713, "telsa");
         var rec = new ConcurrentQueue<string>();
@@ -201,16 +230,33 @@ public class SimulatedCardTests : IClassFixture<SimulatedCardFixture>
             Assert.True(ServiceTests.WaitFor(() => rec.Any(m => m.Contains("Card:0x1 | Channel:2 | TelsaRecorder | RecordingFileName | FileName: " + strName))));
             string strFile = CGeneral.GetTarget() + "Dump/" + strName + ".wav";
             Assert.True(ServiceTests.WaitFor(() => File.Exists(strFile) && new FileInfo(strFile).Length > 8000));
+            var live = new MemoryStream();
+            using (var f = new FileStream(strFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)) f.CopyTo(live);
+            Assert.Equal(live.Length - 44, ReadWav(new MemoryStream(live.ToArray())).Length);
             Send(card, "Card:1|Channel:2|TelsaRecorder|Save|Status: Stop");
             Assert.Empty(mc.m_listFileRecording);
             long lLength = new FileInfo(strFile).Length;
             Thread.Sleep(500);
             Assert.Equal(lLength, new FileInfo(strFile).Length);
-            Assert.Contains(File.ReadAllBytes(strFile), b => b != 0xd5);
+            byte[] data = ReadWav(File.OpenRead(strFile));
+            Assert.Equal(lLength - 44, data.Length);
+            Assert.Contains(data, b => b != 0xd5);
         }
         finally
         {
             client.Disconnect();
+        }
+    }
+
+    // An A-law, 8000 Hz WAV of the channel's one buffer; its data as NAudio plays it.
+    static byte[] ReadWav(Stream s)
+    {
+        using (var wav = new NAudio.Wave.WaveFileReader(s))
+        {
+            Assert.Equal(NAudio.Wave.WaveFormat.CreateALawFormat(8000, 1), wav.WaveFormat);
+            var data = new MemoryStream();
+            wav.CopyTo(data);
+            return data.ToArray();
         }
     }
 }
