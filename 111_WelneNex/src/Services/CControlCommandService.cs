@@ -35,7 +35,9 @@ namespace WelneNex.Services
             // at the moment Init is called.
             Thread.Sleep(1500);
 
-            m_thReadControl = new Thread(ThreadReadControlJob);
+            // A background thread: a card still starting when the service stops is never stopped,
+            // and its read loop must not keep the process alive.
+            m_thReadControl = new Thread(ThreadReadControlJob) { IsBackground = true };
             m_thReadControl.Start();
         }
 
