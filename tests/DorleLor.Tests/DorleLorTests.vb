@@ -24,6 +24,12 @@ Public Class DorleLorTests
 
     Shared Sub Refresh(ByVal f As Form)
         OfficeDb.Fire(f, "btnRefresh_Click")
+        WaitForReport(f)
+    End Sub
+
+    ' Choosing a person or hiding a slip already refreshes the report; a second refresh while its
+    ' worker runs would rebuild the query the worker is about to read.
+    Shared Sub WaitForReport(ByVal f As Form)
         Dim t As DateTime = Now.AddSeconds(20)
         While OfficeDb.Ctl(Of DataGridView)(f, "dgRep").DataSource Is Nothing And Now < t
             Application.DoEvents()
@@ -54,7 +60,7 @@ Public Class DorleLorTests
         Catch ex As ArgumentOutOfRangeException
             ' Mono's grid repaints the edited cell after the handler has rebound the grid.
         End Try
-        Refresh(f)
+        WaitForReport(f)
         Assert.Equal("True", New DalteZa.clsGenaral().GeneralQuery_asM(0, cs, "select bAccHidden M from tblIMS_PersonnelStrap where iId=3"))
         Assert.Equal({"2,200", "2"}, {"lblSalarySum", "lblCount"}.Select(Function(n) OfficeDb.Ctl(Of Label)(f, n).Text))
         f.Dispose()
@@ -69,7 +75,7 @@ Public Class DorleLorTests
         Assert.Single(OfficeDb.WithForms(Sub() OfficeDb.Fire(f, "btnRefresh_Click")))
         Dim cmb As ComboBox = OfficeDb.Ctl(Of ComboBox)(f, "cmbUCd")
         cmb.SelectedItem = "2"
-        Refresh(f)
+        WaitForReport(f)
         Assert.Equal("2,200", OfficeDb.Ctl(Of Label)(f, "lblSalarySum").Text)
         f.Dispose()
     End Sub

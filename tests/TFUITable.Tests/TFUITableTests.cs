@@ -82,5 +82,7 @@ public class TFUITableTests
             Thread.Sleep(50);
         }
         Assert.Equal(new[] { "Id", "1", "2" }, File.ReadAllLines(strPath));
+        // OK closes the report window, as its user does; left open, the exporter's finalizer closes it at exit.
+        ((Button)frmWait.Controls.Find("btnOK", true)[0]).PerformClick();
     }
 }
