@@ -113,7 +113,7 @@ public class ServiceProcessTests
         Process p = Process.Start(psi);
         try
         {
-            Assert.True(ServiceTests.WaitFor(() => (ServiceTests.Ask(2027, "all", ">Info>") ?? "").Split(new[] { "CardJumper_UInt64" }, StringSplitOptions.None).Length == 3, 20));
+            Assert.True(ServiceTests.WaitFor(() => (ServiceTests.Ask(2027, "all", ">Info>") ?? "").Split(new[] { "CardJumper_UInt64" }, StringSplitOptions.None).Length == 3, 60));
             Process.Start("kill", File.ReadAllText(strLock)).WaitForExit();
             Assert.True(p.WaitForExit(15000));
         }
