@@ -113,7 +113,13 @@ public class ServiceProcessTests
         Process p = Process.Start(psi);
         try
         {
-            Assert.True(ServiceTests.WaitFor(() => (ServiceTests.Ask(2027, "all", ">Info>") ?? "").Split(new[] { "CardJumper_UInt64" }, StringSplitOptions.None).Length == 3, 60));
+            // Until a card is listed with its channels, after its firmware download (the answer's
+            // first read holds the first card); one listed before it has none.
+            Assert.True(ServiceTests.WaitFor(() =>
+            {
+                string info = ServiceTests.Ask(2027, "all", ">Info>") ?? "";
+                return info.Split(new[] { "CardJumper_UInt64" }, StringSplitOptions.None).Length >= 3 && !info.Contains("\"ReadChannelList\":[]");
+            }, 60));
             Process.Start("kill", File.ReadAllText(strLock)).WaitForExit();
             Assert.True(p.WaitForExit(15000));
         }
