@@ -58,8 +58,13 @@ namespace DirectXWrapper
                 device.SetCooperativeLevel(Handle, CooperativeLevel.Normal);
                 CaptureDevicesCollection captureDevicesCollection = new
                     CaptureDevicesCollection();
-                DeviceInformation captureDevice = captureDevicesCollection[0];
-                capture = new Capture(captureDevice.DriverGuid);
+                try
+                {
+                    DeviceInformation captureDevice = captureDevicesCollection[0];
+                    capture = new Capture(captureDevice.DriverGuid);
+                }
+                catch (Exception ce)
+                { Debug.Print(ce.Message); }
                 short channels = schannels;
                 short bitPerSample = iBitPerSapmle;
                 int samplesPerSecond = isamplesPerSecond;
@@ -156,9 +161,9 @@ namespace DirectXWrapper
             {
                 // Write data
                 playbackBuffer.Write(iStart, byteDecodedData, LockFlag.None);
-                // The offset only ever grows and is never wrapped. It stays valid while total
-                // bytes written since Play stay under the 24,000,000-byte buffer.
-                iStart += byteDecodedData.Length;
+                // The offset wraps at the end of the buffer, so it always stays within the
+                // 24,000,000-byte buffer.
+                iStart = (iStart + byteDecodedData.Length) % bufferSize;
 
 
 
