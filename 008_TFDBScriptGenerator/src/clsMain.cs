@@ -168,11 +168,20 @@ namespace TFDBScriptGenerator
             CreateWaitWindow();
         }
         /// <summary>
-        /// Closing the window from the finalizer runs on the finalizer thread, not the UI thread.
+        /// The finalizer posts the window close to the window's own UI thread.
         /// </summary>
         ~clsMain()
         {
-            CloseWaitWindow();
+            if (m_bShowReportingForm && m_frmReport != null && !m_frmReport.IsDisposed && m_frmReport.IsHandleCreated)
+            {
+                try
+                {
+                    m_frmReport.BeginInvoke(new Action(CloseWaitWindow));
+                }
+                catch (InvalidOperationException)
+                {
+                }
+            }
         }
         #endregion
         /// <summary>
