@@ -59,9 +59,12 @@ namespace DirectXWrapper {
 
 
                 CaptureDevicesCollection colKS = new CaptureDevicesCollection();
-                // Index 0 is the first capture device; this throws when none is present.
-                DeviceInformation di = colKS[0];
-                capture = new Capture(di.DriverGuid);
+                // Index 0 is the first capture device; capture stays null when none is present.
+                if (colKS.Count > 0)
+                {
+                    DeviceInformation di = colKS[0];
+                    capture = new Capture(di.DriverGuid);
+                }
 
                 Int16 channels = schannels;
                 Int16 bitsPerSample = iBitPerSapmle;
@@ -143,7 +146,7 @@ namespace DirectXWrapper {
             {
                 ((Buffer)playbackBuffer).Write(iStart, byteDecodedData, LockFlag.None);
 
-                iStart += byteDecodedData.Length;
+                iStart = (iStart + byteDecodedData.Length) % bufferSize;
                 // Leaves the caller's array empty once it has been written.
                 Array.Resize(ref byteDecodedData, 0);
 
