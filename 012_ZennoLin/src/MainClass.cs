@@ -885,7 +885,7 @@ namespace ZennoLin
             listReturn = listReturn.Union(listChildren, sListComparer).ToList();
             for (int iLoop = 0; iLoop < listChildren.Count; iLoop++)
             {
-                listReturn = listReturn.Union(VirtualOf(strTableName, listChildren[iLoop].m_strId), sListComparer).ToList();
+                listReturn = listReturn.Union(VirtualsOf(strTableName, listChildren[iLoop].m_strId), sListComparer).ToList();
             }
             return listReturn;
         }
@@ -905,7 +905,7 @@ namespace ZennoLin
             listReturn = listReturn.Union(listChildren, sListComparer).ToList();
             for (int iLoop = 0; iLoop < listChildren.Count; iLoop++)
             {
-                listReturn = listReturn.Union(VirtualOf_Green(strTableName, listChildren[iLoop].m_strId), sListComparer).ToList();
+                listReturn = listReturn.Union(VirtualsOf_Green(strTableName, listChildren[iLoop].m_strId), sListComparer).ToList();
             }
             return listReturn;
         }
@@ -925,7 +925,7 @@ namespace ZennoLin
             listReturn = listReturn.Union(listChildren, sListComparer).ToList();
             for (int iLoop = 0; iLoop < listChildren.Count; iLoop++)
             {
-                listReturn = listReturn.Union(VirtualOf_Gold(strTableName, listChildren[iLoop].m_strId), sListComparer).ToList();
+                listReturn = listReturn.Union(VirtualsOf_Gold(strTableName, listChildren[iLoop].m_strId), sListComparer).ToList();
             }
             return listReturn;
         }
