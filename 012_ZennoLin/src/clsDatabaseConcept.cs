@@ -32,7 +32,8 @@ namespace ZennoLin
         /// </summary>
         ~clsDatabaseConcept()
         {
-            m_TFMng.Close();
+            if (m_TFMng != null)
+                m_TFMng.Close();
         }
         private List<clsSharedColumnTelsaFrameWork_CacheRow> GetAllDatabases()
         {
