@@ -22,7 +22,7 @@ public class MdcDetectionWrapper
 			{
 				unsafe
 				{
-					byte[] bFileName = System.Text.Encoding.ASCII.GetBytes(fileName);
+					byte[] bFileName = System.Text.Encoding.ASCII.GetBytes(fileName + "\0");
 					fixed (byte* ParaPath = bFileName)
 					{
 						NorvivexMDC.NorvivexMDCDetection ptrDllForm = new NorvivexMDC.NorvivexMDCDetection();
