@@ -126,7 +126,7 @@ namespace TFUITools
 
         string GetShowColumnValue(string strDatabaseName, string strTableName, string strColumnPKName, string strColumnShowName, string strPKValue)
         {
-            string strScript = "select " + strColumnShowName + " from " + strTableName + " where " + strColumnPKName + " = " + strPKValue;
+            string strScript = "select " + strColumnShowName + " from " + strTableName + " where " + strColumnPKName + " = " + SqlLiteral(strPKValue);
 
             System.Data.DataTable dt = new System.Data.DataTable();
             string strOutput = "";
@@ -179,7 +179,7 @@ namespace TFUITools
         {
             string strOutput = "";
             System.Data.DataSet ds = new System.Data.DataSet();
-            string strScript = "select * from " + strTableName + " where " + strColumnName + "=" + strValue;
+            string strScript = "select * from " + strTableName + " where " + strColumnName + "=" + SqlLiteral(strValue);
             BRADATEC.clsGeneralTools.FillDataSet(m_strConnectionString, strScript, ref ds, ref strOutput, strDatabaseName);
             try
             {
@@ -189,6 +189,18 @@ namespace TFUITools
             {
                 return null;
             }
+        }
+
+        internal static string SqlLiteral(string strValue)
+        {
+            string strBody = strValue.StartsWith("N'") ? strValue.Substring(1) : strValue;
+            if (strBody.Length >= 2 && strBody.StartsWith("'") && strBody.EndsWith("'")
+                && strBody.Substring(1, strBody.Length - 2).Replace("''", "").IndexOf('\'') < 0)
+                return strValue;
+            decimal d;
+            if (decimal.TryParse(strValue, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, out d))
+                return strValue;
+            return "'" + strValue.Replace("'", "''") + "'";
         }
 
         void GetPKColumn(string strTableId, ref string strPKColumnName, ref string strPKColumnId)
