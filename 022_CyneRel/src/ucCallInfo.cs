@@ -30,14 +30,14 @@ namespace CyneRel
             if (strWhereCondition.ToLower().Contains("or"))
             {
                 int iPos = strWhereCondition.ToLower().IndexOf("or");
-                chBoxWhere.Text = strWhereCondition.Substring(0, (iPos + 3)) + "...";
+                chBoxWhere.Text = strWhereCondition.Substring(0, Math.Min(iPos + 3, strWhereCondition.Length)) + "...";
             }
             else if (strWhereCondition.ToLower().Contains("and"))
             {
                 // Example: for "a=1 and b=2", "and" is at index 4, Substring(0, 8) is "a=1 and ",
                 // and the label reads "a=1 and ...".
                 int iPos = strWhereCondition.ToLower().IndexOf("and");
-                chBoxWhere.Text = strWhereCondition.Substring(0, (iPos + 4)) + "...";
+                chBoxWhere.Text = strWhereCondition.Substring(0, Math.Min(iPos + 4, strWhereCondition.Length)) + "...";
             }
             else
             {
@@ -1142,6 +1142,7 @@ namespace CyneRel
 
         private void btnCoMatched_Click(object sender, EventArgs e)
         {
+            m_bQueryCallInfoCammCenterMapper = false;
             // The Co buttons work on OfflineChannel whatever table is selected, but the checkbox
             // condition is still appended.
             txtBoxQuery.Text = "SELECT Name, CallCenterCo" + Environment.NewLine +
@@ -1153,6 +1154,7 @@ namespace CyneRel
 
         private void btnCoNoMatched_Click(object sender, EventArgs e)
         {
+            m_bQueryCallInfoCammCenterMapper = false;
             txtBoxQuery.Text = "SELECT Name, CallCenterCo" + Environment.NewLine +
                                "FROM [dbo].[OfflineChannel]" + Environment.NewLine +
                                "WHERE CallCenterCo is Null";
