@@ -290,9 +290,10 @@ namespace Telsa4CallCenterDecoder
                 }
                 else
                 {
-                    // When the window spans midnight, dates and times are compared independently.
-                    // In the example the times run from 235920 to 40, a range no row can satisfy.
-                    strDate += string.Format(" (StartDate >= {0} and StartDate <= {1}) ", iDateOffset1, iDateOffset2);
+                    // When the window spans midnight, the first and last dates are each bounded by
+                    // their own time, and any date between them matches whole.
+                    strDate += string.Format(" ((StartDate = {0} and StartTime >= {1}) or (StartDate > {0} and StartDate < {2}) or (StartDate = {2} and StartTime <= {3})) ", iDateOffset1, iTimeOffset1, iDateOffset2, iTimeOffset2);
+                    return strDate;
                 }
             }
             else
@@ -364,12 +365,14 @@ namespace Telsa4CallCenterDecoder
             }
 
             string strCmd = "select MessageID, Ext, CallNumber, CallerID from [dbo].[" + SqlName(strTableNam) + "] where ";
-            // When the call type has neither "Outgoing" nor "Incoming", no direction clause is
-            // added and the following " and " directly follows "where".
+            // When the call type has neither "Outgoing" nor "Incoming", any direction is
+            // accepted.
             if (ct.m_strCallType.Contains("Outgoing"))
                 strCmd += " Direction=1 ";
             else if (ct.m_strCallType.Contains("Incoming"))
                 strCmd += " Direction=0 ";
+            else
+                strCmd += " 1=1 ";
             string strDate = GetTimeInWhere(ct.m_iStartSaveDataGregorian, ct.m_iStartSaveTime, ct.m_iDuration);
             if (strDate.Length != 0)
             {
