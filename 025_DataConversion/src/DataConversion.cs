@@ -118,14 +118,15 @@ namespace DataConversion
             }
         }
         /// <summary>
-        /// The MP3 is converted straight to 8 kHz A-law in one conversion stream.
+        /// The MP3 is converted to 8 kHz 16-bit PCM first, then to 8 kHz A-law.
         /// </summary>
         public static TDataConversionDLLRetVal ConvertMp3ToAlaw(string inputMp3File, string outputFile, int channels)
         {
             try
             {
                 using (var reader = new Mp3FileReader(inputMp3File))
-                using (var conversionStream = new WaveFormatConversionStream(WaveFormat.CreateALawFormat(8000, channels), reader))
+                using (var pcmStream = new WaveFormatConversionStream(new WaveFormat(8000, 16, channels), reader))
+                using (var conversionStream = new WaveFormatConversionStream(WaveFormat.CreateALawFormat(8000, channels), pcmStream))
                 {
                     WaveFileWriter.CreateWaveFile(outputFile, conversionStream);
                 }
@@ -220,11 +221,11 @@ namespace DataConversion
                 //8000  - sample rate - 4 bytes
                 Buffer.BlockCopy(BitConverter.GetBytes(8000), 0, header, 24, 4);
 
-                //8000  - byte per second - 4 bytes
-                Buffer.BlockCopy(BitConverter.GetBytes(8000), 0, header, 28, 4);
+                //8000 per channel  - byte per second - 4 bytes
+                Buffer.BlockCopy(BitConverter.GetBytes(8000 * nChannels), 0, header, 28, 4);
 
-                //1  - Block Align - 2 bytes
-                Buffer.BlockCopy(BitConverter.GetBytes(1), 0, header, 32, 2);
+                //1 per channel  - Block Align - 2 bytes
+                Buffer.BlockCopy(BitConverter.GetBytes(nChannels), 0, header, 32, 2);
 
                 //8  - bits per sample, followed by a zero extra size
                 Buffer.BlockCopy(BitConverter.GetBytes(8), 0, header, 34, 4);
