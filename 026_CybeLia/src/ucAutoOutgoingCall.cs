@@ -337,7 +337,7 @@ namespace CybeLia
                     }
                     else
                     {
-                        dgvOutgoingSetting.Rows[dgvOutgoingSetting.Rows.Count - 1].Cells[iColumnIndex].Value = list[i].m_strStrValue;
+                        dgvOutgoingSetting.Rows[dgvOutgoingSetting.Rows.Count - 1].Cells[iColumnIndex].Value = (list[i].m_strStrValue == null) ? "" : list[i].m_strStrValue;
                     }
                 }
             }
