@@ -90,16 +90,15 @@ namespace JalvoVex
                         {
                             int iDiffMin = 0;
                             // A message younger than 5 minutes may not have its call record
-                            // written yet, so the thread sleeps for the message's age in minutes
-                            // before searching. For example, a message 3 minutes old gives
-                            // iDiffMin 3, a 180000 ms sleep. A message stamped in the future gives
-                            // a negative value, which makes Thread.Sleep throw, and the catch
-                            // below drops the message.
+                            // written yet, so the thread sleeps for the minutes remaining until
+                            // the message is 5 minutes old before searching. For example, a
+                            // message 3 minutes old gives iDiffMin 3, a 120000 ms sleep. A message
+                            // stamped in the future waits until 5 minutes past its stamp.
                             if (IsEarlierThan5Minut(dmsg.m_dmsg.m_iStartDate, dmsg.m_dmsg.m_iStartTime, ref iDiffMin) == true)
                             {
                                 iContinueEarlierThanCntr++;
-                                svrNorvivexCallCenterPhsicalLayer.m_Log.AddReportLog(string.Format("Now : {0}, Msg Time : {1}, earlier than 5 minuts, ", DateTime.Now.ToString(), dmsg.m_dmsg.m_iStartDate) + "WaitCntr= " + iContinueEarlierThanCntr.ToString() + " Sleep for " + iDiffMin.ToString() + " minutes.", 1, 3);
-                                Thread.Sleep(iDiffMin * 60 * 1000);
+                                svrNorvivexCallCenterPhsicalLayer.m_Log.AddReportLog(string.Format("Now : {0}, Msg Time : {1}, earlier than 5 minuts, ", DateTime.Now.ToString(), dmsg.m_dmsg.m_iStartDate) + "WaitCntr= " + iContinueEarlierThanCntr.ToString() + " Sleep for " + (5 - iDiffMin).ToString() + " minutes.", 1, 3);
+                                Thread.Sleep((5 - iDiffMin) * 60 * 1000);
                             }
 
                             // An empty Co cannot be matched to any channel, so the message is
@@ -127,7 +126,7 @@ namespace JalvoVex
                                     {
                                         strNumberForSearch = dmsg.m_dmsg.m_strCallNumber;
                                     }
-                                    m_Db.SearchInCallInfo(ref iRecorderServer, ref iCardId, ref iChannelId, strNumberForSearch, bIncomming, dmsg.m_dmsg.m_iStartDate.ToString(), dmsg.m_dmsg.m_iStartTime.ToString());
+                                    m_Db.SearchInCallInfo(ref iRecorderServer, ref iCardId, ref iChannelId, strNumberForSearch, bIncomming, dmsg.m_dmsg.m_iStartDate.ToString(), dmsg.m_dmsg.m_iStartTime.ToString("D6"));
                                     
                                     // SearchInCallInfo leaves all three ids at 0 unless exactly
                                     // one call record matched, so zero here means no match or an
@@ -185,16 +184,16 @@ namespace JalvoVex
             }
         }
         /// <summary>
-        /// Dates are expected as yyyyMMdd and times as HHmmss in integer form. Because of the int
-        /// form, a time before 10:00 has only 5 digits and fails the length check. Malformed or
-        /// invalid values return false, so such messages are kept.
+        /// Dates are expected as yyyyMMdd and times as HHmmss in integer form; a time before 10:00
+        /// is padded back to 6 digits. Malformed or invalid values return false, so such messages
+        /// are kept.
         /// </summary>
         bool IsOlderThan1Hour(int iDate, int iTime)
         {
             try
             {
                 string strDate = iDate.ToString();
-                string strTime = iTime.ToString();
+                string strTime = iTime.ToString("D6");
 
                 {
                     if (strDate.Length == 8 && strTime.Length == 6)
@@ -223,7 +222,7 @@ namespace JalvoVex
             try
             {
                 string strDate = iDate.ToString();
-                string strTime = iTime.ToString();
+                string strTime = iTime.ToString("D6");
                 if (strDate.Length == 8 && strTime.Length == 6)
                 {
                     DateTime MsgDateTime = new DateTime(Convert.ToInt32(strDate.Substring(0, 4)), Convert.ToInt32(strDate.Substring(4, 2)), Convert.ToInt32(strDate.Substring(6, 2)), Convert.ToInt32(strTime.Substring(0, 2)), Convert.ToInt32(strTime.Substring(2, 2)), Convert.ToInt32(strTime.Substring(4, 2)));
@@ -242,8 +241,8 @@ namespace JalvoVex
             return false;
         }
         /// <summary>
-        /// The worker thread sees this flag only between messages, so it may finish a sleep of up
-        /// to iDiffMin minutes before it stops.
+        /// The worker thread sees this flag only between messages, so it may finish its current
+        /// wait before it stops.
         /// </summary>
         public void Close()
         {
