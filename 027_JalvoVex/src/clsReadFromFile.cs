@@ -140,7 +140,14 @@ namespace JalvoVex
                         // The pause comes before the delete, so an empty directory stays in place
                         // for 10 s before it is removed.
                         Thread.Sleep(10000);
-                        Directory.Delete(strDirectory);
+                        try
+                        {
+                            Directory.Delete(strDirectory);
+                        }
+                        catch (IOException)
+                        {
+                            // Not empty any more; the next pass reads it.
+                        }
                         continue;
                     }
                     // third we have day , like \2018\4\10
@@ -154,7 +161,14 @@ namespace JalvoVex
                         if (strDayDirectory.Count() == 0)
                         {
                             Thread.Sleep(10000);
-                            Directory.Delete(strMonthDir);
+                            try
+                            {
+                                Directory.Delete(strMonthDir);
+                            }
+                            catch (IOException)
+                            {
+                                // Not empty any more; the next pass reads it.
+                            }
                             continue;
                         }
                         foreach (string strDayDir in strDayDirectory)
@@ -168,7 +182,14 @@ namespace JalvoVex
                             if (strFiles.Count() == 0)
                             {
                                 Thread.Sleep(10000);
-                                Directory.Delete(strDayDir);
+                                try
+                                {
+                                    Directory.Delete(strDayDir);
+                                }
+                                catch (IOException)
+                                {
+                                    // Not empty any more; the next pass reads it.
+                                }
                                 continue;
                             }
 
@@ -251,6 +272,7 @@ namespace JalvoVex
         /// </summary>
         void DecodeV7(string strDate, string strFileName)
         {
+            StreamReader sr = null;
             try
             {
                 // A folder name that is not numeric throws here, before the file is opened, so the
@@ -259,7 +281,7 @@ namespace JalvoVex
                 svrTelsaCallCenterPhsicalLayer.m_Log.AddReportLog(string.Format("Date : {0}", iDate),
                                                            PELRAVELLog.clsLog.REPORT, PELRAVELLog.clsLog.LEVEL_THREE);
 
-                StreamReader sr = new StreamReader(strFileName);
+                sr = new StreamReader(strFileName);
                 // Checking m_bContinu per line lets Close stop inside a long file. The loop then
                 // ends normally and the code below still runs.
                 while (!sr.EndOfStream && m_bContinu)
@@ -306,12 +328,24 @@ namespace JalvoVex
 
                 // The file is deleted only after the loop ends. If an exception occurs mid-file,
                 // the file stays, and the next pass reads it again from its first line.
-                sr.Close();
-                File.Delete(strFileName);
+                // If Close stopped the loop early, only the unread lines are kept in the file.
+                if (sr.EndOfStream)
+                {
+                    sr.Close();
+                    File.Delete(strFileName);
+                }
+                else
+                {
+                    string strRest = sr.ReadToEnd();
+                    sr.Close();
+                    File.WriteAllText(strFileName, strRest);
+                }
 
             }
             catch (Exception ex)
             {
+                if (sr != null)
+                    sr.Close();
                 svrTelsaCallCenterPhsicalLayer.m_Log.AddExceptionLog("Read File : " + strFileName + ". ex: " + ex.Message,
                                                                         PELRAVELLog.clsLog.REPORT, PELRAVELLog.clsLog.LEVEL_THREE);
             }
