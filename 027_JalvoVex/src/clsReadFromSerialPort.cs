@@ -87,7 +87,7 @@ namespace JalvoVex
             switch (iStopBit)
             {
                 case 0:
-                    m_SerialPort.StopBits = System.IO.Ports.StopBits.None;
+                    m_SerialPort.StopBits = System.IO.Ports.StopBits.One;
                     break;
                 case 1:
                     m_SerialPort.StopBits = System.IO.Ports.StopBits.One;
@@ -232,12 +232,14 @@ namespace JalvoVex
                     {
                         svrTelsaCallCenterPhsicalLayer.m_Log.AddReportLog("Port is closed, Try to open ...",
                                                                            PELRAVELLog.clsLog.REPORT, PELRAVELLog.clsLog.LEVEL_THREE);
-                        OpenPort();
+                        if (OpenPort())
+                            break;
                     }
                 }
                 catch (Exception err)
                 {
                     svrTelsaCallCenterPhsicalLayer.m_Log.AddExceptionLog(err.Message, PELRAVELLog.clsLog.REPORT, PELRAVELLog.clsLog.LEVEL_THREE);
+                    strLine = "";
                     // The pause stops a failing port from spinning this loop at full speed.
                     Thread.Sleep(1000);
                 }
