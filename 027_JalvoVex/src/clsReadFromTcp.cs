@@ -25,14 +25,14 @@ namespace JalvoVex
         System.Timers.Timer m_timerLastReceived = new System.Timers.Timer();
         public bool IsOpen()
         {
-            return m_TcpClient.IsConnected;
+            return m_TcpClient != null && m_TcpClient.IsConnected;
         }
 
         public clsReadFromTcp()
         {
             m_CallCenterDecoderEngine = new clsMain(svrTelsaCallCenterPhsicalLayer.m_Log, svrTelsaCallCenterPhsicalLayer.m_strConnectionString);
-            // 600000 ms is 10 minutes. The timer is started only after the first decoded record,
-            // so the watchdog is idle until then.
+            // 600000 ms is 10 minutes. The timer is started after the first decoded record,
+            // or when a connection attempt fails, so the watchdog is idle until then.
             m_timerLastReceived.Interval = 600000;
             m_timerLastReceived.Elapsed += new ElapsedEventHandler(M_timerLastReceived_Elapsed);
         }
@@ -41,7 +41,7 @@ namespace JalvoVex
         {
             svrTelsaCallCenterPhsicalLayer.m_Log.AddReportLog("No recevied more than 10 minutes --> restart tcp",
                                                                             clsLog.REPORT, clsLog.LEVEL_THREE);
-            if (m_TcpClient.IsConnected)
+            if (m_TcpClient != null && m_TcpClient.IsConnected)
                 svrTelsaCallCenterPhsicalLayer.m_Log.AddReportLog(m_strIP + " : is connected", clsLog.REPORT, clsLog.LEVEL_THREE);
             else
                 svrTelsaCallCenterPhsicalLayer.m_Log.AddReportLog(m_strIP + " : is disconnected, try to reconnect", clsLog.REPORT, clsLog.LEVEL_THREE);
@@ -50,6 +50,7 @@ namespace JalvoVex
             Stop(false);
             m_TcpClient = null;
             Start();
+            m_ReadFromFile = new clsReadFromFile("TcpIp", m_strPhysicalLayerId, m_strIP);
 
 
         }
@@ -99,10 +100,15 @@ namespace JalvoVex
                 m_TcpClient.SendMsg("SMDR");
                 svrTelsaCallCenterPhsicalLayer.m_Log.AddReportLog("Tcp on port " + m_iPort + " > Send : SMDR", clsLog.REPORT,
                                                                                         clsLog.LEVEL_THREE);
+                // The client only logs a failed connect, so an unreachable exchange is retried by
+                // the watchdog.
+                if (!m_TcpClient.IsConnected)
+                    m_timerLastReceived.Start();
             }
             catch (Exception err)
             {
                 svrTelsaCallCenterPhsicalLayer.m_Log.AddExceptionLog(err.Message, clsLog.REPORT, clsLog.LEVEL_THREE);
+                m_timerLastReceived.Start();
             }
         }
 
