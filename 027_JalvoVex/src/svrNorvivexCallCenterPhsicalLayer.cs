@@ -521,9 +521,9 @@ namespace JalvoVex
                     for (int i = 0; i < Count; i++)
                     {
 
+                        // Each pending call moves to the called extension; it stays in the list once.
                         clsDecodedMsgInfo tempmsg = m_listDecodedMsgs[i];
                         tempmsg.m_dmsg.m_strExt = msgInfo.m_dmsg.m_strCallNumber;
-                        m_listDecodedMsgs.Add(tempmsg);
                         m_TcpDecodedMessageReporter.SendMsgToAllAuthenticationClient(MakeDecodedMsgString(tempmsg));
                     }
                 }
