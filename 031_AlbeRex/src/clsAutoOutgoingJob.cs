@@ -294,7 +294,7 @@ namespace AlbeRex
             List<clsSetting_TFGeneralSetting.clsSchedulingToCall> list = clsMain.m_generalSetting.ReadSchedulingToCall(m_strChannelTF_Id);
 
             bool bEntered = false;
-            while (!bEntered)
+            while (!bEntered && m_bContinue)
             {
                 int iNow = DateTime.Now.Hour * 100 + DateTime.Now.Minute;
 
@@ -345,6 +345,8 @@ namespace AlbeRex
             int iCounter = 0;
             while (!bFinished)
             {
+                if (!m_bContinue)
+                    m_jobState = eSenarioState.OnHook;
                 switch (m_jobState)
                 {
                     case eSenarioState.WaitForHookStatus:
@@ -471,8 +473,8 @@ namespace AlbeRex
             After
         }
 
-        private static eLastNumberState m_LastNumberState = eLastNumberState.None;
-        private static string m_strLastNumber = "";
+        private eLastNumberState m_LastNumberState = eLastNumberState.None;
+        private string m_strLastNumber = "";
         #endregion
     }
 }
