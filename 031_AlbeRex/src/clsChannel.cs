@@ -61,7 +61,7 @@ namespace AlbeRex
 
         public void SetHookStatus(bool bOnHook)
         {
-            ((clsAutoOutgoingJob)m_job).SetHookStatus(bOnHook);
+            (m_job as clsAutoOutgoingJob)?.SetHookStatus(bOnHook);
         }
 
         private void ClsChannel_m_evtSendPacket(string strPacket)
