@@ -143,7 +143,7 @@ namespace AlbeRex
             if (m_strRecorderName != "" && m_iChannelCount != 0)
             {
                 bool bAllChannelEnd = true;
-                for (int i = 0; i < m_iChannelCount - 1 && bAllChannelEnd; i++)
+                for (int i = 0; i < m_iChannelCount && bAllChannelEnd; i++)
                 {
                     bool bChannelEnd = true;
                     while (bChannelEnd)
