@@ -33,13 +33,14 @@ namespace AlbeRex
         public void Stop()
         {
             m_bContiue = false;
-            foreach (var item in m_listChannel)
+            foreach (var item in m_listChannel.ToList())
             {
                 item.Stop();
             }
         }
 
         System.Timers.Timer m_timerInit = new System.Timers.Timer();
+        private System.Threading.Thread m_thJob;
         private void Init()
         {
             LanriLio.CMsgPacket msgPacket = new LanriLio.CMsgPacket(
@@ -108,8 +109,11 @@ namespace AlbeRex
                             m_listChannel.Add(channel);
                             channel.m_evtSendPacket += Ch_m_evtSendPacket;
                             m_timerInit.Stop();
-                            System.Threading.Thread m_thJob = new System.Threading.Thread(Manage);
-                            m_thJob.Start();
+                            if (m_thJob == null)
+                            {
+                                m_thJob = new System.Threading.Thread(Manage);
+                                m_thJob.Start();
+                            }
                         }                        
                     }
                     
