@@ -36,8 +36,8 @@ namespace ValvaFen
             clsMain.g_LogMng.AddReportLog("Start Delete Old Tables thread...", (sbyte)MSILog.clsLog.MessageTypes.TRACE, (Int64)MSILog.clsLog.MessageDestination.FILE_CONSOLE);
             bool bDeleteDB = GetSettingDeleteDB();
             // Nothing runs until the enable setting reads exactly 1. The setting is polled every
-            // 20 seconds, and Stop has no effect during this wait.
-            while (bDeleteDB == false)
+            // 20 seconds, and Stop ends this wait at the next poll.
+            while (bDeleteDB == false && m_bContinu)
             {
                 clsMain.g_LogMng.AddReportLog("No setting to delete tables. ", (sbyte)MSILog.clsLog.MessageTypes.TRACE, (Int64)MSILog.clsLog.MessageDestination.FILE_CONSOLE);
                 System.Threading.Thread.Sleep(20000);
@@ -130,6 +130,7 @@ namespace ValvaFen
                 }
                 catch (Exception ex)
                 {
+                    clsMain.g_LogMng.AddExceptionLog("ex in Delete Old Tables, ex:" + ex.Message);
                 }
             }
         }
@@ -230,9 +231,10 @@ namespace ValvaFen
             string[] lstTable = strTableName.Split('_');
             if (lstTable.Length == 2)
             {
-                // A non-numeric suffix throws here. The exception is absorbed by the loop's catch,
-                // which also abandons the rest of that pass.
-                int iTableDate = Convert.ToInt32(lstTable[1]);
+                // A non-numeric suffix is treated as not due, so the rest of the pass still runs.
+                int iTableDate;
+                if (!Int32.TryParse(lstTable[1], out iTableDate))
+                    return false;
                 if (iTableDate < iDateForDelete)
                     return true;
                 return false;
