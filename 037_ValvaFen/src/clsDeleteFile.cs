@@ -35,7 +35,8 @@ namespace ValvaFen
         {
             clsMain.g_LogMng.AddReportLog("Start Delete Old Physical Files thread...", (sbyte)MSILog.clsLog.MessageTypes.TRACE, (Int64)MSILog.clsLog.MessageDestination.FILE_CONSOLE);
 
-            // The month count is read once, and 0 leaves the loop idling in one-second steps.
+            // The month count is read here, and 0 leaves the loop idling in one-second steps
+            // before it is read again.
             int iMonthForSetting = GetSettingMonth();
             clsMain.g_LogMng.AddReportLog("Delete Old Physical Files Setting : " + iMonthForSetting, (sbyte)MSILog.clsLog.MessageTypes.TRACE, (Int64)MSILog.clsLog.MessageDestination.FILE_CONSOLE);
 
@@ -50,6 +51,7 @@ namespace ValvaFen
                         {
                             System.Threading.Thread.Sleep(1000);
                         }
+                        iMonthForSetting = GetSettingMonth();
                     }
                     else
                     {
@@ -103,6 +105,11 @@ namespace ValvaFen
                 }
                 catch (Exception ex)
                 {
+                    clsMain.g_LogMng.AddExceptionLog(ex.Message);
+                    for (int i = 0; i < 10 && m_bContinu; i++)
+                    {
+                        System.Threading.Thread.Sleep(1000);
+                    }
                 }
             }
         }
@@ -115,6 +122,7 @@ namespace ValvaFen
             }
             catch (Exception ex)
             {
+                clsMain.g_LogMng.AddExceptionLog(ex.Message);
                 return 0;
             }
         }
@@ -200,8 +208,8 @@ namespace ValvaFen
 
         /// <summary>
         /// Looks up the settings sequence for the location, then reads the server address, path and
-        /// password stored under that sequence. An empty lookup result throws at Rows[0], which the
-        /// loop's catch absorbs, ending the pass.
+        /// password stored under that sequence. An empty lookup result returns false, leaving the row
+        /// for a later pass.
         /// </summary>
         bool ConnectToBackupServer(string strLocationId)
         {
@@ -214,6 +222,8 @@ namespace ValvaFen
             string strError = "";
             if (clsGeneralTools.FillDataTable(m_strConnectionString, strQueryDeleteLocation, out dt, out strError))
             {
+                if (dt.Rows.Count == 0)
+                    return false;
                 int iSequence = Convert.ToInt32(dt.Rows[0]["Sequence"]);
                 DraleDor.clsGeneralSetting Key = new DraleDor.clsGeneralSetting(m_strConnectionString);
                 string sIPAddress_Backup_Server = Key.GetStrValue_WithoutEncription("c0f6217f-e097-432b-ab6f-12260e7c6b7d", iSequence);
@@ -268,7 +278,9 @@ namespace ValvaFen
             string[] lstTable = strTableName.Split('_');
             if (lstTable.Length == 2)
             {
-                int iTableDate = Convert.ToInt32(lstTable[1]);
+                int iTableDate;
+                if (!int.TryParse(lstTable[1], out iTableDate))
+                    return false;
                 // Uses <=, so the cut-off month itself is included. The table drop, by contrast,
                 // waits until that month falls strictly before the cut-off.
                 if (iTableDate <= iDateForDelete)
