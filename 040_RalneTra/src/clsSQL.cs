@@ -173,9 +173,9 @@ namespace RalneTra
                     string strTel10  = Filter(arrFiltering, ds.Tables[0].Rows[iIndex]["chTel10"].ToString());
                     string strMobile = Filter(arrFiltering, ds.Tables[0].Rows[iIndex]["chMobile"].ToString());
                     
-                    // The fax branch stores the filtered length and number, while the other
-                    // columns below store the raw column text. Later comparisons and the
-                    // percentage therefore see different forms for fax and non-fax columns.
+                    // Every branch stores the filtered length. The fax branch stores the
+                    // filtered number, while the other columns below store the raw column text,
+                    // so the percentage sees different forms for fax and non-fax columns.
                     if ((strFax.Contains(strNumbers) ||
                          strNumbers.Contains(strFax)) &&
                         strFax.Length < minFax.m_iFeildLen && strFax.Length != 0)
@@ -193,12 +193,9 @@ namespace RalneTra
                          strNumbers.Contains(strTel1)) &&
                         strTel1.Length < minTel1.m_iFeildLen && strTel1.Length != 0)
                     {
-                        // Here the stored length is that of the unfiltered column, so a number
-                        // whose prefix was filtered away records a longer length than the value
-                        // the condition tested.
                         minTel1.m_iId        = Convert.ToInt32(ds.Tables[0].Rows[iIndex]["iId"]);
                         minTel1.m_strId      = ds.Tables[0].Rows[iIndex]["TF_Id"].ToString();
-                        minTel1.m_iFeildLen  = ds.Tables[0].Rows[iIndex]["chTel1"].ToString().Length;
+                        minTel1.m_iFeildLen  = strTel1.Length;
                         minTel1.m_strNumber  = ds.Tables[0].Rows[iIndex]["chTel1"].ToString();
                         minTel1.m_ePhoneType = enumPhoneType.eTel;
                     }
@@ -208,7 +205,7 @@ namespace RalneTra
                     {
                         minTel2.m_iId        = Convert.ToInt32(ds.Tables[0].Rows[iIndex]["iId"]);
                         minTel2.m_strId      = ds.Tables[0].Rows[iIndex]["TF_Id"].ToString();
-                        minTel2.m_iFeildLen  = ds.Tables[0].Rows[iIndex]["chTel2"].ToString().Length;
+                        minTel2.m_iFeildLen  = strTel2.Length;
                         minTel2.m_strNumber  = ds.Tables[0].Rows[iIndex]["chTel2"].ToString();
                         minTel2.m_ePhoneType = enumPhoneType.eTel;
                     }
@@ -218,7 +215,7 @@ namespace RalneTra
                     {
                         minTel3.m_iId        = Convert.ToInt32(ds.Tables[0].Rows[iIndex]["iId"]);
                         minTel3.m_strId      = ds.Tables[0].Rows[iIndex]["TF_Id"].ToString();
-                        minTel3.m_iFeildLen  = ds.Tables[0].Rows[iIndex]["chTel3"].ToString().Length;
+                        minTel3.m_iFeildLen  = strTel3.Length;
                         minTel3.m_strNumber  = ds.Tables[0].Rows[iIndex]["chTel3"].ToString();
                         minTel3.m_ePhoneType = enumPhoneType.eTel;
                     }
@@ -228,7 +225,7 @@ namespace RalneTra
                     {
                         minTel4.m_iId        = Convert.ToInt32(ds.Tables[0].Rows[iIndex]["iId"]);
                         minTel4.m_strId      = ds.Tables[0].Rows[iIndex]["TF_Id"].ToString();
-                        minTel4.m_iFeildLen  = ds.Tables[0].Rows[iIndex]["chTel4"].ToString().Length;
+                        minTel4.m_iFeildLen  = strTel4.Length;
                         minTel4.m_strNumber  = ds.Tables[0].Rows[iIndex]["chTel4"].ToString();
                         minTel4.m_ePhoneType = enumPhoneType.eTel;
                     }
@@ -238,7 +235,7 @@ namespace RalneTra
                     {
                         minTel5.m_iId        = Convert.ToInt32(ds.Tables[0].Rows[iIndex]["iId"]);
                         minTel5.m_strId      = ds.Tables[0].Rows[iIndex]["TF_Id"].ToString();
-                        minTel5.m_iFeildLen  = ds.Tables[0].Rows[iIndex]["chTel5"].ToString().Length;
+                        minTel5.m_iFeildLen  = strTel5.Length;
                         minTel5.m_strNumber  = ds.Tables[0].Rows[iIndex]["chTel5"].ToString();
                         minTel5.m_ePhoneType = enumPhoneType.eTel;
                     }
@@ -248,7 +245,7 @@ namespace RalneTra
                     {
                         minTel6.m_iId        = Convert.ToInt32(ds.Tables[0].Rows[iIndex]["iId"]);
                         minTel6.m_strId      = ds.Tables[0].Rows[iIndex]["TF_Id"].ToString();
-                        minTel6.m_iFeildLen  = ds.Tables[0].Rows[iIndex]["chTel6"].ToString().Length;
+                        minTel6.m_iFeildLen  = strTel6.Length;
                         minTel6.m_strNumber  = ds.Tables[0].Rows[iIndex]["chTel6"].ToString();
                         minTel6.m_ePhoneType = enumPhoneType.eTel;
                     }
@@ -258,7 +255,7 @@ namespace RalneTra
                     {
                         minTel7.m_iId        = Convert.ToInt32(ds.Tables[0].Rows[iIndex]["iId"]);
                         minTel7.m_strId      = ds.Tables[0].Rows[iIndex]["TF_Id"].ToString();
-                        minTel7.m_iFeildLen  = ds.Tables[0].Rows[iIndex]["chTel7"].ToString().Length;
+                        minTel7.m_iFeildLen  = strTel7.Length;
                         minTel7.m_strNumber  = ds.Tables[0].Rows[iIndex]["chTel7"].ToString();
                         minTel7.m_ePhoneType = enumPhoneType.eTel;
                     }
@@ -268,7 +265,7 @@ namespace RalneTra
                     {
                         minTel8.m_iId        = Convert.ToInt32(ds.Tables[0].Rows[iIndex]["iId"]);
                         minTel8.m_strId      = ds.Tables[0].Rows[iIndex]["TF_Id"].ToString();
-                        minTel8.m_iFeildLen  = ds.Tables[0].Rows[iIndex]["chTel8"].ToString().Length;
+                        minTel8.m_iFeildLen  = strTel8.Length;
                         minTel8.m_strNumber  = ds.Tables[0].Rows[iIndex]["chTel8"].ToString();
                         minTel8.m_ePhoneType = enumPhoneType.eTel;
                     }
@@ -278,7 +275,7 @@ namespace RalneTra
                     {
                         minTel9.m_iId        = Convert.ToInt32(ds.Tables[0].Rows[iIndex]["iId"]);
                         minTel9.m_strId      = ds.Tables[0].Rows[iIndex]["TF_Id"].ToString();
-                        minTel9.m_iFeildLen  = ds.Tables[0].Rows[iIndex]["chTel9"].ToString().Length;
+                        minTel9.m_iFeildLen  = strTel9.Length;
                         minTel9.m_strNumber  = ds.Tables[0].Rows[iIndex]["chTel9"].ToString();
                         minTel9.m_ePhoneType = enumPhoneType.eTel;
                     }
@@ -288,7 +285,7 @@ namespace RalneTra
                     {
                         minTel10.m_iId        = Convert.ToInt32(ds.Tables[0].Rows[iIndex]["iId"]);
                         minTel10.m_strId      = ds.Tables[0].Rows[iIndex]["TF_Id"].ToString();
-                        minTel10.m_iFeildLen  = ds.Tables[0].Rows[iIndex]["chTel10"].ToString().Length;
+                        minTel10.m_iFeildLen  = strTel10.Length;
                         minTel10.m_strNumber  = ds.Tables[0].Rows[iIndex]["chTel10"].ToString();
                         minTel10.m_ePhoneType = enumPhoneType.eTel;
                     }
@@ -298,7 +295,7 @@ namespace RalneTra
                     {
                         minMobile.m_iId        = Convert.ToInt32(ds.Tables[0].Rows[iIndex]["iId"]);
                         minMobile.m_strId      = ds.Tables[0].Rows[iIndex]["TF_Id"].ToString();
-                        minMobile.m_iFeildLen  = ds.Tables[0].Rows[iIndex]["chMobile"].ToString().Length;
+                        minMobile.m_iFeildLen  = strMobile.Length;
                         minMobile.m_strNumber  = ds.Tables[0].Rows[iIndex]["chMobile"].ToString();
                         minMobile.m_ePhoneType = enumPhoneType.eMob;
                     }
