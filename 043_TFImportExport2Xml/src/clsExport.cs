@@ -58,6 +58,9 @@ namespace TFImportExport2Xml
         }
 
         List<clsTable> m_arrTables = new List<clsTable>();
+        private readonly object m_oJobLock = new object();
+        HashSet<string> m_setVisitedDown = new HashSet<string>();
+        HashSet<string> m_setVisitedUp = new HashSet<string>();
         class clsTable
         {
             public string m_strDatabaseName = "";
@@ -86,7 +89,18 @@ namespace TFImportExport2Xml
         /// </summary>
         ~clsExport()
         {
-            CloseWaitWindow();
+            frmWaitAndReport frm = m_frmReport;
+            if (m_bShowReportingForm && frm != null && !frm.IsDisposed && frm.IsHandleCreated)
+            {
+                try
+                {
+                    frm.BeginInvoke(new MethodInvoker(CloseWaitWindow));
+                }
+                catch (InvalidOperationException)
+                {
+                    // The window was closed in the meantime.
+                }
+            }
         }
 
         /// <summary>
@@ -135,21 +149,63 @@ namespace TFImportExport2Xml
         {
             // The window is started and finished around the job so its list shows this run's
             // messages.
-            StartWaitWindow("Export Tables");
-            Job_ExportListOfTables(strConnectionString, strDatabaseId, listTables, bTmpFile, strDirectory);
-            StopWaitWindow();
+            lock (m_oJobLock)
+            {
+                m_arrTables.Clear();
+                StartWaitWindow("Export Tables");
+                try
+                {
+                    Job_ExportListOfTables(strConnectionString, strDatabaseId, listTables, bTmpFile, strDirectory);
+                }
+                catch (Exception ex)
+                {
+                    RaisedLog(eLogType.Error, ex.Message);
+                }
+                finally
+                {
+                    StopWaitWindow();
+                }
+            }
         }
         private void thJob_ExportListOfTables(string strConnectionString, string strDatabaseId, List<string> listTableIds, bool bTmpFile, string strDirectory)
         {
-            StartWaitWindow("Export Tables");
-            Job_ExportListOfTables(strConnectionString, strDatabaseId, listTableIds, bTmpFile, strDirectory);
-            StopWaitWindow();
+            lock (m_oJobLock)
+            {
+                m_arrTables.Clear();
+                StartWaitWindow("Export Tables");
+                try
+                {
+                    Job_ExportListOfTables(strConnectionString, strDatabaseId, listTableIds, bTmpFile, strDirectory);
+                }
+                catch (Exception ex)
+                {
+                    RaisedLog(eLogType.Error, ex.Message);
+                }
+                finally
+                {
+                    StopWaitWindow();
+                }
+            }
         }
         private void thJob_ExportListOfRows(string strConnectionString, string strTableIdInTF, List<string> listPKValueInTable, bool bTmpFile, string strDirectory)
         {
-            StartWaitWindow("Export Selected Rows");
-            Job_ExportListOfRows(strConnectionString, strTableIdInTF, listPKValueInTable, bTmpFile, strDirectory);
-            StopWaitWindow();
+            lock (m_oJobLock)
+            {
+                m_arrTables.Clear();
+                StartWaitWindow("Export Selected Rows");
+                try
+                {
+                    Job_ExportListOfRows(strConnectionString, strTableIdInTF, listPKValueInTable, bTmpFile, strDirectory);
+                }
+                catch (Exception ex)
+                {
+                    RaisedLog(eLogType.Error, ex.Message);
+                }
+                finally
+                {
+                    StopWaitWindow();
+                }
+            }
         }
 
         private void Job_ExportListOfTables(string strConnectionString, string strDatabaseId, List<clsSharedColumnTelsaFrameWork_CacheRow> listTables, bool bTmpFile, string strDirectory)
@@ -179,7 +235,13 @@ namespace TFImportExport2Xml
                 clsTable tmp = new clsTable(strDatabaseName, listTables[t].m_strId, listTables[t].m_strData);
                 // The cache row's data is used directly as the table name, without a schema prefix
                 // or brackets.
+                strOutMassge = "";
                 clsGeneralTools.FillDataTable(strConnectionString, "select * from " + tmp.m_strName, ref tmp.m_dt, ref strOutMassge, strDatabaseName);
+                if (!string.IsNullOrEmpty(strOutMassge))
+                {
+                    RaisedLog(eLogType.Error, tmp.m_strName + " : " + strOutMassge);
+                    continue;
+                }
                 m_arrTables.Add(tmp);
 
                 // The count is 1-based, so the first table logged is number 1.
@@ -212,7 +274,13 @@ namespace TFImportExport2Xml
                 // Fill the DataTable from original sql table
                 clsTable tmp = new clsTable(strDatabaseName, listTableIds[t], m_TFMng.GetData(listTableIds[t]));
                 // The name is wrapped in [dbo].[...], unlike the overload that takes cache rows.
+                strOutMassge = "";
                 clsGeneralTools.FillDataTable(strConnectionString, "select * from [dbo].[" + tmp.m_strName + "]", ref tmp.m_dt, ref strOutMassge, strDatabaseName);
+                if (!string.IsNullOrEmpty(strOutMassge))
+                {
+                    RaisedLog(eLogType.Error, tmp.m_strName + " : " + strOutMassge);
+                    continue;
+                }
                 m_arrTables.Add(tmp);
 
                 RaisedLog(eLogType.Success, (t + 1).ToString() + " table is found for exporting : " + tmp.m_strName);
@@ -223,6 +291,8 @@ namespace TFImportExport2Xml
         private void Job_ExportListOfRows(string strConnectionString, string strTableIdInTF, List<string> listPKValueInTable, bool bTmpFile, string strDirectory)
         {
             m_iRowCounterExported = 0;
+            m_setVisitedDown.Clear();
+            m_setVisitedUp.Clear();
             m_TFMng = new clsTFMng(strConnectionString);
             m_DBMng = new clsTelsaFramWork(strConnectionString);
             m_TFDB = new clsDatabaseConcept(strConnectionString);
@@ -254,6 +324,8 @@ namespace TFImportExport2Xml
         /*Down the column.*/
         private void fDown(string strConnectionString, string strDatabaseName, string strTableId, string strPKColumnId, string strPKColumnName, string strValue)
         {
+            if (!m_setVisitedDown.Add(strTableId + "|" + strValue))
+                return;
             clsTable tmp;
             tmp = AddTable(strDatabaseName, strTableId);
 
@@ -292,6 +364,8 @@ namespace TFImportExport2Xml
         /*Up the column */
         private void fUp(string strConnectionString, string strDatabaseName, string strTableId, string strPKColumnId, string strPKColumnName, string strValue)
         {
+            if (!m_setVisitedUp.Add(strTableId + "|" + strValue))
+                return;
             clsTable tmp;
             tmp=AddTable(strDatabaseName, strTableId);
 
