@@ -80,6 +80,10 @@ namespace TFImportExport2Xml
                 
 
                 clsGeneralTools.FillDataTable(strConnectionString, "select * from [dbo]." + QuoteName(m_strTableName), ref m_dtSql,ref strEx);
+                if (!string.IsNullOrEmpty(strEx))
+                {
+                    throw new Exception(strEx);
+                }
                 // These three fills use the same empty-key query, so each list starts empty but
                 // with the same columns as m_dtSql. That lets ImportRow copy whole rows into it.
                 clsGeneralTools.FillDataTable(strConnectionString, "select * from [dbo]." + QuoteName(m_strTableName) + " where " + QuoteName(m_strPKColumnName) + " is null", ref m_dtUpdateBefore,ref strEx);
@@ -281,11 +285,18 @@ namespace TFImportExport2Xml
             }
             for (int i = 0; i < listTableName.Count; i++)
             {
-                string strSchemaFile = clsXml.GetTelsaXmlSchmaFilePath(strDatabaseName, listTableName[i], bTmpFile);
-                // An exception here escapes the loop, so the enable pass never runs and foreign
-                // keys stay disabled.
-                Import(strConnectionString, strSchemaFile, bShowUpdateDialog,bUpdateTable );
-                RaisedLog(eLogType.Success, (i + 1) + " table is imported : " + listTableName[i]);
+                // Each table is wrapped in its own try, so one failing table does not stop the
+                // rest or skip re-enabling the foreign keys.
+                try
+                {
+                    string strSchemaFile = clsXml.GetTelsaXmlSchmaFilePath(strDatabaseName, listTableName[i], bTmpFile);
+                    Import(strConnectionString, strSchemaFile, bShowUpdateDialog,bUpdateTable );
+                    RaisedLog(eLogType.Success, (i + 1) + " table is imported : " + listTableName[i]);
+                }
+                catch (Exception ex)
+                {
+                    m_LogMng.AddExceptionLog(ex.Message);
+                }
             }
             for (int i = 0; i < listTableName.Count; i++)
             {
@@ -519,9 +530,9 @@ namespace TFImportExport2Xml
             {
                 if (ColTypeIsNumeric(dt.Columns[iCol]))
                 {
-                    // ToString uses the thread's current culture, so a decimal may be written with
-                    // a comma separator, for example 1,5.
-                    return dt.Rows[iRow][iCol].ToString();
+                    // The invariant culture is used, so a decimal is always written with a dot
+                    // separator, for example 1.5.
+                    return Convert.ToString(dt.Rows[iRow][iCol], System.Globalization.CultureInfo.InvariantCulture);
                 }
                 else if(ColTypeIsBoolean(dt.Columns[iCol]))
                 {
@@ -529,6 +540,10 @@ namespace TFImportExport2Xml
                 }
                 else
                 {
+                    if (dt.Rows[iRow][iCol] is DateTime)
+                    {
+                        return "'" + ((DateTime)dt.Rows[iRow][iCol]).ToString("yyyy-MM-ddTHH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) + "'";
+                    }
                     return "'" + dt.Rows[iRow][iCol].ToString().Replace("'", "''") + "'";
                 }
             }
