@@ -171,8 +171,10 @@ namespace NorlaTor
                 //get pcm16 file
                 String strRaw16FilePath = strAlawPath.Remove(strAlawPath.Length - 3, 3) + "out";
 
-                // There is no try/catch on this branch, so an exception from the encoder or a
-                // delete ends the worker thread.
+                // An exception from the encoder or a delete is logged and the call counts as
+                // failed.
+                try
+                {
                 DataConversion.TDataConversionDLLRetVal eRetval = DataConversion.WaveConverter.ConvertPcm16ToMp3(strRaw16FilePath, strMp3Path, "", "", "", "", "");
                 switch (eRetval)
                 {
@@ -201,6 +203,12 @@ namespace NorlaTor
                     default:
                         clsMain.g_LogMng.AddReportLog("Error in converted to Mp3 : Unknown.", 1, 3);
                         return false;
+                }
+                }
+                catch (Exception ex)
+                {
+                    clsMain.g_LogMng.AddReportLog("ex in OnMp3Conversion, ex : " + ex.Message, 1, 3);
+                    return false;
                 }
             }
         }
