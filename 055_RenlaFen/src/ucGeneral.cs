@@ -346,7 +346,7 @@ namespace RenlaFen
 
         private void txtBoxTelsaServerServiceMachineName_TextChanged(object sender, EventArgs e)
         {
-            txtBoxTelsaServerServiceMachineUsername.Text = txtBoxTelsaServerServiceMachineName.Text + "\\" + txtBoxTelsaServerServiceMachineUsername.Text;
+            txtBoxTelsaServerServiceMachineUsername.Text = txtBoxTelsaServerServiceMachineName.Text + "\\" + txtBoxTelsaServerServiceMachineUsername.Text.Substring(txtBoxTelsaServerServiceMachineUsername.Text.LastIndexOf('\\') + 1);
         }
         #endregion
 
