@@ -48,6 +48,11 @@ namespace QuateDor
             {
                 result = dtTables.AsEnumerable().Select(row => row["name"].ToString()).ToList();
             }
+            else
+            {
+                clsMain.m_LogMng.AddErrorLog("Error in reading call info tables: " + strErrMsg, 1, 3);
+                result = null;
+            }
 
             return result;
         }
@@ -57,6 +62,11 @@ namespace QuateDor
             while (m_bContinue)
             {
                 List<string> listTbls = GetAllCallInfoTables();
+                if (listTbls == null)
+                {
+                    System.Threading.Thread.Sleep(5000);
+                    continue;
+                }
 
 
                 for (int iCounter = 0; iCounter < listTbls.Count; iCounter++)
@@ -75,6 +85,8 @@ namespace QuateDor
                     if (strMatchedtTableNam == null)
                     {
                         m_listEncryptor[iCounter].StopJob();
+                        m_listEncryptor.RemoveAt(iCounter);
+                        iCounter--;
                     }
                 }
                 System.Threading.Thread.Sleep(5000);
