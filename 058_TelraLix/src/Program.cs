@@ -268,6 +268,10 @@ namespace TelraLix
         {
             try
             {
+                if (!Directory.Exists(strDir))
+                {
+                    return false;
+                }
                 String[] iArrayFiles = Directory.GetFiles(strDir);
                 String[] iArrayDirs = Directory.GetDirectories(strDir);
                 // A tmp folder with no files but some subfolders counts as an update.
@@ -285,8 +289,8 @@ namespace TelraLix
             }
             catch(Exception ex)
             {
-                // If listing tmp throws, for example because it does not exist, the exception is
-                // logged and the method falls through to return true.
+                // If listing tmp throws, the exception is logged and the method falls through to
+                // return true.
                 m_log.AddExceptionLog(ex.Message, 1);
             }
             return true;
