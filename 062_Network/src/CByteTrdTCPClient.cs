@@ -313,8 +313,6 @@ namespace Network
         /// </summary>
         private void ThreadProc()
         {
-            Terminated = false;
-
             while (!Terminated)
             {
                 // The address is captured per attempt, so OnDisconnected reports the server this
