@@ -80,6 +80,7 @@ namespace Network
             {
                 var sendBytes = Encoding.UTF8.GetBytes(sendCommand);
 
+                _waitEvent.Reset();
                 _senderUdpClient.Send(sendBytes, sendBytes.Length, new IPEndPoint(IPAddress.Broadcast, _serverPort));
                 // The return value says only that the send worked; whether an accepted reply came
                 // in time is in responseReceived.
@@ -124,7 +125,17 @@ namespace Network
                 var isAccepted = false;
 
                 if (OnDataReceived != null)
-                    OnDataReceived(receivedIpEndPoint, receiveString, out isAccepted);
+                {
+                    try
+                    {
+                        OnDataReceived(receivedIpEndPoint, receiveString, out isAccepted);
+                    }
+                    catch (Exception ex)
+                    {
+                        LastErrorMessage = CGeneralDef.GetExceptionMessage(ex);
+                        isAccepted = false;
+                    }
+                }
 
                 if (isAccepted)
                     _waitEvent.Set();
