@@ -22,14 +22,14 @@ namespace Network
             byte[] headerbuffer = new byte[40]; // 20바이트 + 20바이트로 CN(Client Name) 을 담을 버퍼
             byte[] result = new byte[bufsize + 40];
 
-            // Padding to 20 characters lets GetBytes below always read exactly 20 characters. For
+            // Padding to 20 characters gives WriteField below at least 20 characters to read. For
             // example, "AB" becomes "AB" plus 18 spaces, and only the first 20 characters of a
             // longer name are used.
             Sender = Sender.PadRight(20, ' ');
             Receiver = Receiver.PadRight(20, ' ');
 
-            var convertBytes = System.Text.Encoding.UTF8.GetBytes(Sender, 0, 20, headerbuffer, 0);
-            convertBytes = System.Text.Encoding.UTF8.GetBytes(Receiver, 0, 20, headerbuffer, 20);
+            WriteField(Sender, headerbuffer, 0);
+            WriteField(Receiver, headerbuffer, 20);
 
             Array.Copy(headerbuffer, 0, result, 0, 40);
             // Only the first bufsize bytes of buf are copied, so the result is always bufsize + 40
@@ -37,6 +37,16 @@ namespace Network
             Array.Copy(buf, 0, result, 40, bufsize);
 
             return result;
+        }
+
+        private static void WriteField(string name, byte[] dest, int offset)
+        {
+            int count = Math.Min(name.Length, 20);
+            while (count > 0 && System.Text.Encoding.UTF8.GetByteCount(name.Substring(0, count)) > 20)
+                count--;
+            int written = System.Text.Encoding.UTF8.GetBytes(name, 0, count, dest, offset);
+            for (int i = written; i < 20; i++)
+                dest[offset + i] = (byte)' ';
         }
     }
 }
