@@ -56,10 +56,9 @@ namespace BelteLix
                         for (int iRow = 0; iRow < dt.Rows.Count; iRow++)
                         {
                             RalneTra.clsMain PhoneBookClass = new RalneTra.clsMain();
-                            // Convert.ToBoolean on the text of the value throws if IsInternal is
-                            // DBNull, because its text is then empty. The catch then drops the
-                            // rest of this batch.
-                            bool bIsInternal = Convert.ToBoolean(dt.Rows[iRow]["IsInternal"].ToString());
+                            // A DBNull IsInternal is read as false, because Convert.ToBoolean
+                            // would throw on its empty text.
+                            bool bIsInternal = dt.Rows[iRow]["IsInternal"] != DBNull.Value && Convert.ToBoolean(dt.Rows[iRow]["IsInternal"].ToString());
 
                             string strNumber = "";
                             string strComplement = "";
