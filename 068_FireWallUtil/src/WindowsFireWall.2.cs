@@ -16,6 +16,7 @@ namespace FireWallUtil
                 oSQLServer = (SQLServer)Activator.CreateInstance(tSqlServer);
                 // LoginSecure makes DMO sign in with the calling Windows account.
                 oSQLServer.LoginSecure = true;
+                oSQLServer.Connect("(local)", "", "");
 
                 // If Windows-only mode is already set, return without restarting the service.
                 if (oSQLServer.IntegratedSecurity.SecurityMode == SQLDMO_SECURITY_TYPE.SQLDMOSecurity_Integrated)

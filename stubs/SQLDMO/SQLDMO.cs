@@ -13,6 +13,7 @@ namespace SQLDMO
     {
         bool LoginSecure { get; set; }
         IntegratedSecurity IntegratedSecurity { get; }
+        void Connect(object ServerName, object Login, object Password);
     }
 
     [ProgId("SQLDMO.SQLServer")]
@@ -22,6 +23,7 @@ namespace SQLDMO
 
         public bool LoginSecure { get; set; }
         public IntegratedSecurity IntegratedSecurity => this;
+        public void Connect(object ServerName, object Login, object Password) { }
         public SQLDMO_SECURITY_TYPE SecurityMode { get => s_mode; set => s_mode = value; }
     }
 }
