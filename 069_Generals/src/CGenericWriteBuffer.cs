@@ -83,6 +83,7 @@ namespace Generals {
 			var result = false;
 			try {
 				Position = 0;
+				FIsFirstRound = true;
 				if (MaxBufferSize > 0) {
 					MaxBufSize = MaxBufferSize;
 					LstReadBuffers.Clear();
@@ -103,6 +104,7 @@ namespace Generals {
 		// resets the write position pointer of the write buffer
 		public void Reset() {
 			Position = 0;
+			FIsFirstRound = true;
 		}
 
 		// This function is used to determine if already
