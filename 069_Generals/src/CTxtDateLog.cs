@@ -85,6 +85,7 @@ namespace Generals
                 if (CheckAndOpenLogFile())
                 {
                     _trdDeleteLog = new Thread(TrdDeleteLogProc);
+                    _trdDeleteLog.IsBackground = true;
                     _trdDeleteLog.Start();
                     return true;
                 }
