@@ -63,7 +63,7 @@ namespace Generals
                 _lockObject = new object();
                 _fullFilename = filename;
                 _filename = Path.GetFileNameWithoutExtension(_fullFilename);
-                _filePath = Path.GetDirectoryName(_fullFilename);
+                _filePath = Path.GetDirectoryName(Path.GetFullPath(_fullFilename));
                 // The return value is ignored; when the scan fails writing starts at whatever
                 // indices the fields already hold.
                 GetMinMaxFileIndexs(ref _minFileIndex, ref _currentFileIndex);
@@ -149,12 +149,12 @@ namespace Generals
             bool b = false;
             try
             {
-                _currentFileSize = 0;
-                _currentFileIndex++;
-                _currentFilename = _filePath + "\\" + _filename + "_" + _currentFileIndex.ToString() + ".txt";
-                _writer.Close();
+                _currentFilename = _filePath + "\\" + _filename + "_" + (_currentFileIndex + 1).ToString() + ".txt";
+                if (_writer != null) _writer.Close();
                 _writer = null;
                 _writer = new StreamWriter(_currentFilename, true);
+                _currentFileIndex++;
+                _currentFileSize = 0;
                 int i = 0;
                 // -1 means no numbered files existed at Init; index 1 becomes the oldest.
                 if (_minFileIndex == -1)
