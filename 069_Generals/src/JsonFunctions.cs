@@ -24,9 +24,9 @@ namespace Generals
                 {
                     // child node
                     var o = (JObject)property.Value;
-                    // The nested node's text is the last key of the inner object, not this
-                    // property's key; an empty inner object gives a blank node.
+                    // The nested node's text is this property's key.
                     treeNode = Json2Tree(o);
+                    treeNode.Text = property.Key;
                     treeTitle.Nodes.Add(treeNode);
                 }
                 else if (property.Value.Type.ToString() == "Array")
