@@ -90,16 +90,18 @@ namespace BRADATEC
             else
             {
                 string strNewConnectionString = "";
+                bool blnCatalogSet = false;
                 string[] arrStrSetting = strOldConnectionString.Split(';');
                 foreach (string strSetting in arrStrSetting)
                 {
                     if (strSetting.Trim().Length == 0) continue;
                     else
                     {
-                        // Any setting containing "initial" is replaced, matched
-                        // case-insensitively; a string with no such setting gets no catalog added.
-                        if (strSetting.ToLower().Contains("initial"))
+                        // Any setting containing "initial" or keyed "Database" is replaced, matched
+                        // case-insensitively; a string with no such setting gets the catalog appended.
+                        if (strSetting.ToLower().Contains("initial") || strSetting.Split('=')[0].Trim().ToLower() == "database")
                         {
+                            blnCatalogSet = true;
                             // For master the catalog setting is dropped rather than rewritten, so
                             // the login's default database applies.
                             if (strNewDatabase.ToLower() == "master")
@@ -116,6 +118,10 @@ namespace BRADATEC
                             strNewConnectionString = strNewConnectionString + strSetting + ";";
                         }
                     }
+                }
+                if (!blnCatalogSet && strNewDatabase.ToLower() != "master")
+                {
+                    strNewConnectionString = strNewConnectionString + "Initial Catalog=" + strNewDatabase + ";";
                 }
                 return strNewConnectionString;
             }
