@@ -117,7 +117,7 @@ namespace BRADATEC
             System.Text.StringBuilder sDefault = new System.Text.StringBuilder();
             // A null or empty DefaultConstraint.Text adds no default clause. The text is placed
             // inside the parentheses exactly as it is.
-            if (c.DefaultConstraint.Text != null)
+            if (c.DefaultConstraint != null && c.DefaultConstraint.Text != null)
                 if (c.DefaultConstraint.Text.Length != 0)
                 {
                     sDefault.AppendFormat("CONSTRAINT [DF_{1}_{2}] DEFAULT ({3}) {0}", Environment.NewLine,strTableName,c.Name, c.DefaultConstraint.Text);
@@ -149,7 +149,7 @@ namespace BRADATEC
         public static string GenerateAlterTableAddColumnWithDefaultScript_FromSMO(Column c, string strTableName)
         {
             System.Text.StringBuilder sDefault = new System.Text.StringBuilder();
-            if (c.DefaultConstraint.Text != null)
+            if (c.DefaultConstraint != null && c.DefaultConstraint.Text != null)
                 if (c.DefaultConstraint.Text.Length != 0)
                 {
                     sDefault.AppendFormat("CONSTRAINT [DF_{1}_{2}] DEFAULT ({3}) {0}", Environment.NewLine, strTableName, c.Name, c.DefaultConstraint.Text);
@@ -552,7 +552,7 @@ namespace BRADATEC
             System.Text.StringBuilder sDEFAULT = new System.Text.StringBuilder();
             for (int i = 0; i < t.Columns.Count; i++)
             {
-                if (t.Columns[i].DefaultConstraint.Name != "" && t.Columns[i].DefaultConstraint.Name != null)
+                if (t.Columns[i].DefaultConstraint != null && t.Columns[i].DefaultConstraint.Name != "" && t.Columns[i].DefaultConstraint.Name != null)
                 {
 
                     System.Text.StringBuilder s = new System.Text.StringBuilder();
@@ -594,14 +594,14 @@ namespace BRADATEC
             System.Text.StringBuilder sDEFAULT = new System.Text.StringBuilder();
             for (int i = 0; i < t.Columns.Count; i++)
             {
-                if (t.Columns[i].DefaultConstraint.Name != "" && t.Columns[i].DefaultConstraint.Name != null)
+                if (t.Columns[i].DefaultConstraint != null && t.Columns[i].DefaultConstraint.Name != "" && t.Columns[i].DefaultConstraint.Name != null)
                 {
 
                     System.Text.StringBuilder s = new System.Text.StringBuilder();
-                    // The name in the existence check is compared with the brackets included,
-                    // '[DF_t_c]', while the DROP uses the bracketed identifier. The default text
+                    // The name in the existence check is compared without brackets, 'DF_t_c',
+                    // while the DROP uses the bracketed identifier. The default text
                     // is passed as an argument but the format string never reads it.
-                    s.AppendFormat("IF EXISTS (SELECT name FROM sys.objects  WHERE name = '[DF_{1}_{2}]'    AND type = 'D')   DROP DEFAULT [DF_{1}_{2}]; {0} ",
+                    s.AppendFormat("IF EXISTS (SELECT name FROM sys.objects  WHERE name = 'DF_{1}_{2}'    AND type = 'D')   ALTER TABLE [{1}] DROP CONSTRAINT [DF_{1}_{2}]; {0} ",
                                    Environment.NewLine, t.Name, t.Columns[i].Name, t.Columns[i].DefaultConstraint.Text);
                     s.AppendFormat("GO{0}", Environment.NewLine);
                     sDEFAULT.Append(s.ToString());
@@ -619,7 +619,7 @@ namespace BRADATEC
                 {
 
                     System.Text.StringBuilder s = new System.Text.StringBuilder();
-                    s.AppendFormat("IF EXISTS (SELECT name FROM sys.objects  WHERE name = '[DF_{1}_{2}]'    AND type = 'D')   DROP DEFAULT [DF_{1}_{2}]; {0} ",
+                    s.AppendFormat("IF EXISTS (SELECT name FROM sys.objects  WHERE name = 'DF_{1}_{2}'    AND type = 'D')   ALTER TABLE [{1}] DROP CONSTRAINT [DF_{1}_{2}]; {0} ",
                                    Environment.NewLine, t.m_strName, t.m_arrColumn[i].m_strName, t.m_arrColumn[i].m_structDefault.m_strText);
                     s.AppendFormat("GO{0}", Environment.NewLine);
                     sDEFAULT.Append(s.ToString());
@@ -994,10 +994,14 @@ namespace BRADATEC
                         }
                         else
                         {
-                            // Values are taken from ToString, so dates and decimals are formatted
-                            // with the current culture. Single quotes are doubled before quoting.
+                            // Values are taken from ToString, so dates are formatted with the
+                            // current culture; numbers use the invariant culture and binary values
+                            // are written as hex literals. Single quotes are doubled before quoting.
                             // For example, O'Neil becomes 'O''Neil'.
-                            string strTmp = dtbl.Rows[i][t.m_arrColumn[c].m_strName].ToString();
+                            object objVal = dtbl.Rows[i][t.m_arrColumn[c].m_strName];
+                            string strTmp = objVal is byte[] ? "0x" + BitConverter.ToString((byte[])objVal).Replace("-", "")
+                                          : objVal is decimal || objVal is double || objVal is float ? Convert.ToString(objVal, System.Globalization.CultureInfo.InvariantCulture)
+                                          : objVal.ToString();
                             strTmp = strTmp.Replace("'","''");
                             if (t.m_arrColumn[c].m_structDataType.m_strName == "Bit")
                             {
@@ -1008,7 +1012,7 @@ namespace BRADATEC
 
                             // Whether a value is wrapped in quotes depends only on
                             // ValueNeedSemiColom. Types that return false are written unquoted,
-                            // exactly as ToString produced them.
+                            // exactly as converted above.
                             strValues = strValues + (strValues.Length == 0 ? "" : ", ") + (ValueNeedSemiColom(t.m_arrColumn[c].m_structDataType) ? "'" + strTmp + "'" : strTmp);
                         }
 
@@ -1063,7 +1067,7 @@ namespace BRADATEC
                 case "VarChar": return true;   
                 case "VarCharMax": return true;   
                 case "Variant": return false;
-                case "Xml": return false;    
+                case "Xml": return true;    
                 default: return false;  
             }
         }
