@@ -392,7 +392,7 @@ namespace DraleDor
         public const string c_JalvoVex_CallCenterHandshakeId = "67589098-c9a5-449d-a22f-c956f387dd2c";
         public const string c_JalvoVex_CallCenterParityId = "950939d4-da2b-41c0-9f68-56d6837cca45";
         public const string c_JalvoVex_CallCenterStopBitId = "77e505f8-b8c3-4306-89be-f0dfff67d649";
-        public const string c_JalvoVex_CallCenterRtsId = "464e5f23-b5ae-41f4-aa55-f6df71e8f149C";
+        public const string c_JalvoVex_CallCenterRtsId = "464e5f23-b5ae-41f4-aa55-f6df71e8f149";
         public const string c_JalvoVex_CallCenterDtrId = "99f02f49-500d-4d2b-9a03-88d272b7e8f4";
         public const string c_JalvoVex_CallCenterTcpIsActiveId = "f878b3b0-d4c4-4ec4-9d56-3c521e2ee6d5";
         public const string c_JalvoVex_CallCenterTcpPortNumberId = "8550bf24-628a-424e-b763-570ff662b617";
