@@ -4,6 +4,7 @@ using System.Linq;
 using BRADATEC;
 using System.Data.SqlClient;
 using System.Data;
+using System.Globalization;
 
 namespace DraleDor
 {
@@ -171,9 +172,9 @@ namespace DraleDor
             #endregion
             #region creationdate column
             strInsertColumn += ((strInsertColumn.Length > 0) ? ", " : "") + structColumnName.cCreationDate; 
-            // The creation date is the local time, sent as the text DateTime.ToString produces for
-            // the current culture.
-            strInsertValue += ((strInsertValue.Length > 0) ? ", " : "") + "'" + DateTime.Now.ToString() + "'";
+            // The creation date is the local time, sent as culture-independent text in the
+            // yyyyMMdd HH:mm:ss form.
+            strInsertValue += ((strInsertValue.Length > 0) ? ", " : "") + "'" + DateTime.Now.ToString("yyyyMMdd HH:mm:ss", CultureInfo.InvariantCulture) + "'";
             #endregion
 
             #region issen column
@@ -267,7 +268,7 @@ namespace DraleDor
         public bool IsSeen(string strId, ref string strLog)
         {
             string strCommand = " update " + c_TableName +
-                              " set " + structColumnName.cIsSeen + "=1, " + structColumnName.cSeenDate + "='" + DateTime.Now.ToString() + "'" +
+                              " set " + structColumnName.cIsSeen + "=1, " + structColumnName.cSeenDate + "='" + DateTime.Now.ToString("yyyyMMdd HH:mm:ss", CultureInfo.InvariantCulture) + "'" +
                               " where " + structColumnName.cId + "='" + SqlEscape(strId) + "'";
             return clsGeneralTools.ExecuteCommand(m_strConnectionString, strCommand, ref strLog);
         }
@@ -279,7 +280,7 @@ namespace DraleDor
         public bool IsDone(string strId, ref string strLog)
         {
             string strCommand = " update " + c_TableName +
-                              " set " + structColumnName.cIsDone + "=1, " + structColumnName.cDoneDate + "='" + DateTime.Now.ToString() + "'" +
+                              " set " + structColumnName.cIsDone + "=1, " + structColumnName.cDoneDate + "='" + DateTime.Now.ToString("yyyyMMdd HH:mm:ss", CultureInfo.InvariantCulture) + "'" +
                               " where " + structColumnName.cId + "='" + SqlEscape(strId) + "'";
             return clsGeneralTools.ExecuteCommand(m_strConnectionString, strCommand, ref strLog);
         }
