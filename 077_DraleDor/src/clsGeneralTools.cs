@@ -48,18 +48,21 @@ namespace DraleDor
                  if (strResult.Length > 0)
                      strResult += " UNION ALL " + System.Environment.NewLine;
 
-                 // The first space-separated word containing "offlinecallinfo" is taken as the
-                 // table name to swap; a name joined to other text without a space is swapped as
+                 // The first space-separated word after FROM containing "offlinecallinfo" is taken
+                 // as the table name to swap; a name joined to other text without a space is swapped as
                  // the whole word.
                  var strWords = strQuery.Split(' ');
                  string strOld = "";
+                 bool bFrom = false;
                  foreach (var str in strWords)
                  {
-                     if (str.ToLower().Contains("offlinecallinfo"))
+                     if (bFrom && str.ToLower().Contains("offlinecallinfo"))
                      {
                          strOld = str.ToLower();
                          break;
                      }
+                     if (str.ToLower().Split('\n', '\r', '\t').Contains("from"))
+                         bFrom = true;
                  }
                  // The whole query is lower-cased before replacing, so literals in strQuery lose
                  // their case. If no word matched, strOld is empty and String.Replace throws.
@@ -87,13 +90,16 @@ namespace DraleDor
 
                 var strWords = strQuery.Split(' ');
                 string strOld = "";
+                bool bFrom = false;
                 foreach (var str in strWords)
                 {
-                    if (str.ToLower().Contains("callcentermessage"))
+                    if (bFrom && str.ToLower().Contains("callcentermessage"))
                     {
                         strOld = str.ToLower();
                         break;
                     }
+                    if (str.ToLower().Split('\n', '\r', '\t').Contains("from"))
+                        bFrom = true;
                 }
                 string strNew = strQuery.ToLower().Replace(strOld.ToLower(), strTable);
                 strResult += strNew;
