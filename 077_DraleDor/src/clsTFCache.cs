@@ -167,7 +167,7 @@ namespace DraleDor
                     }
                 }
             }
-            catch { }
+            catch { eStatus = enumCommandInCache.eNotExist; }
             
             return list;           
         }
