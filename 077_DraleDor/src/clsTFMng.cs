@@ -36,8 +36,10 @@ namespace DraleDor
         {
             string strError = "";
             clsTelsaFramWork.clsRow TFData = new clsTelsaFramWork.clsRow();
-            // strError is filled by the call but dropped, so only m_strData reaches the caller.
+            // strError is filled by the call and raised when set; otherwise m_strData reaches the caller.
             TFData = m_DBTFMng.GetRow(strTableName, strId, ref strError);
+            if (!string.IsNullOrEmpty(strError) || TFData == null)
+                throw new System.InvalidOperationException(strError);
             return TFData.m_strData;
         }
 
