@@ -82,9 +82,9 @@ namespace LanriLio
         {
             List<string> listLine = File.ReadLines(strFile).ToList();
 
-            // Only the last ten lines are checked; a file with fewer than ten lines makes the
-            // index negative and throws.
-            for (int i = 0; i < 10; i++)
+            // Only the last ten lines are checked; a file with fewer than ten lines checks
+            // every line.
+            for (int i = 0; i < 10 && i < listLine.Count(); i++)
             {
                 if (listLine[listLine.Count() - 1 - i].StartsWith("Telsa64"))
                     return true;
@@ -101,7 +101,7 @@ namespace LanriLio
             List<string> listLine = File.ReadLines(strFile).ToList();
             int iCountIndex = 0;
             bool bFoundSign = false;
-            for (int i = 0; i < 10; i++)
+            for (int i = 0; i < 10 && i < listLine.Count(); i++)
             {
                 if (listLine[listLine.Count() - 1 - i].StartsWith("Telsa64"))
                 {
