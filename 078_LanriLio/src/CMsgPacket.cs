@@ -699,6 +699,7 @@ namespace LanriLio
                     {
                         iLenghtFieldIndex = binaryPacket.Count;
                         binaryPacket.Add((Byte)0);
+                        bLenght = 0;
 
                         while (iValueListIndex < m_listData.Count)
                         {
@@ -711,7 +712,7 @@ namespace LanriLio
                         }
 
                         binaryPacket[iLenghtFieldIndex] = bLenght;
-                        previousData = m_listData[iValueListIndex - 1];
+                        if (iValueListIndex > 0) previousData = m_listData[iValueListIndex - 1];
                     }
                     else
                     {
@@ -1100,6 +1101,7 @@ namespace LanriLio
                 }
                 catch (Exception ex)
                 {
+                    m_bValid = false;
 #if!PocketPC
                     if (log != null)
                     {
