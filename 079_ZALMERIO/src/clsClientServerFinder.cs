@@ -51,8 +51,8 @@ namespace ZALMERIO
         }
 
         /// <summary>
-        /// Matching upper-cases the message but not m_strServerName, so a server name with
-        /// lower-case letters never matches; the Replace calls also work on the original-case text.
+        /// Matching upper-cases both the message and m_strServerName; the Replace calls work on the
+        /// original-case text.
         /// </summary>
         private void M_udpReceiver_m_eventReceived(string strMsg)
         {
@@ -63,7 +63,7 @@ namespace ZALMERIO
                 string[] strSplited = strMsg.Split('|');
                 if (strSplited.Length == 2)
                 {
-                    if (strSplited[0].ToUpper().StartsWith(m_strServerName + ":") == true)
+                    if (strSplited[0].ToUpper().StartsWith(m_strServerName.ToUpper() + ":") == true)
                     {
                         // Passes the text after "NAME:" (the server's machine name) plus the
                         // argument; Replace removes every occurrence, not only the prefix.
@@ -73,7 +73,7 @@ namespace ZALMERIO
             }
             else
             {
-                if (strMsg.ToUpper().StartsWith(m_strServerName + ":") == true)
+                if (strMsg.ToUpper().StartsWith(m_strServerName.ToUpper() + ":") == true)
                 {
                     m_eventFindServerName?.Invoke(strMsg.Replace(m_strServerName + ":", ""));
                 }
