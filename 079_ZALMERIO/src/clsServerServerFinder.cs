@@ -66,7 +66,7 @@ namespace ZALMERIO
         private void M_udpReceiver_m_eventReceived(string strMsg)
         {
             //클라이언트에서 GET SERVER? 명령이 들어오를 검출한다.
-            if (strMsg.ToUpper() == "GET " + m_strServerName + "?")
+            if (strMsg.ToUpper() == ("GET " + m_strServerName + "?").ToUpper())
             {
                 //m_strArgument가 있으면 함께 보내준다.
                 if (m_strArgument == "")
