@@ -68,9 +68,12 @@ namespace TelteZo
                     {
                         if (dataGridViewXComments.Rows[CRow.Index].Cells[1].Value.ToString() != "")
                         {
-                            // True only for the last real row. For example, with 4 real rows Count
-                            // is 5 and this matches the row at index 3.
-                            if ((dataGridViewXComments.Rows.Count - 1) == (CRow.Index + 1))
+                            // True only for the last real row when it has no ID yet. For example,
+                            // with 4 real rows Count is 5 and this can match only the row at index 3.
+                            if ((dataGridViewXComments.Rows.Count - 1) == (CRow.Index + 1) &&
+                                (CRow.Cells["iDDataGridViewTextBoxColumn"].Value == null ||
+                                 CRow.Cells["iDDataGridViewTextBoxColumn"].Value == DBNull.Value ||
+                                 CRow.Cells["iDDataGridViewTextBoxColumn"].Value.ToString() == ""))
                             {
                                 // The candidate ID is the ID of the previous row plus one. If the
                                 // previous row holds ID 12, the lookup checks ID 13.
@@ -85,7 +88,10 @@ namespace TelteZo
                                     // A blank or DBNull in any of the three flags resets all three
                                     // to false, so the bool casts below do not see a non-bool
                                     // value.
-                                    if (CRow.Cells["ChkSellDataGridViewCheckBoxColumn"].Value.ToString() == "" ||
+                                    if (CRow.Cells["ChkSellDataGridViewCheckBoxColumn"].Value == null ||
+                                        CRow.Cells["ChkPreDataGridViewCheckBoxColumn"].Value == null ||
+                                        CRow.Cells["ChkSooryDataGridViewCheckBoxColumn"].Value == null ||
+                                        CRow.Cells["ChkSellDataGridViewCheckBoxColumn"].Value.ToString() == "" ||
                                         CRow.Cells["ChkPreDataGridViewCheckBoxColumn"].Value.ToString() == "" ||
                                         CRow.Cells["ChkSooryDataGridViewCheckBoxColumn"].Value.ToString() == "" ||
                                         CRow.Cells["ChkSellDataGridViewCheckBoxColumn"].Value == DBNull.Value ||
@@ -129,9 +135,9 @@ namespace TelteZo
                                         exec.Parameters.AddWithValue("@Comment", CRow.Cells[1].Value);
                                         exec.ExecuteNonQuery();
                                     }
-                                    catch
+                                    catch (Exception ex)
                                     {
-
+                                        MessageBox.Show(ex.Message);
                                     }
                                 }
 
@@ -147,7 +153,10 @@ namespace TelteZo
 
                             // This step runs for every non-empty row, including one that was just
                             // inserted, so each such row also receives an update by iIdCur.
-                            if (CRow.Cells["ChkSellDataGridViewCheckBoxColumn"].Value.ToString() == "" ||
+                            if (CRow.Cells["ChkSellDataGridViewCheckBoxColumn"].Value == null ||
+                                CRow.Cells["ChkPreDataGridViewCheckBoxColumn"].Value == null ||
+                                CRow.Cells["ChkSooryDataGridViewCheckBoxColumn"].Value == null ||
+                                CRow.Cells["ChkSellDataGridViewCheckBoxColumn"].Value.ToString() == "" ||
                                 CRow.Cells["ChkPreDataGridViewCheckBoxColumn"].Value.ToString() == "" ||
                                 CRow.Cells["ChkSooryDataGridViewCheckBoxColumn"].Value.ToString() == "" ||
                                 CRow.Cells["ChkSellDataGridViewCheckBoxColumn"].Value == DBNull.Value ||
@@ -184,22 +193,21 @@ namespace TelteZo
                                 exec.Parameters.AddWithValue("@Comment", CRow.Cells[1].Value);
                                 exec.ExecuteNonQuery();
                             }
-                            catch
+                            catch (Exception ex)
                             {
-
+                                MessageBox.Show(ex.Message);
                             }
                         }
                     }
                 }
 
-                // The message appears even when individual inserts or updates were skipped,
-                // because their exceptions are swallowed.
+                // The message appears even when individual inserts or updates failed; each such
+                // failure has already been reported.
                 MessageBox.Show("Save Finished");
             }
             catch (Exception ex)
             {
-
-
+                MessageBox.Show(ex.Message);
             }
             
             }
