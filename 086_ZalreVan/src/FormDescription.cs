@@ -165,13 +165,14 @@ namespace ZalreVan
                     catch { }
                 }
                 //Load comment from Cust Return
+                tblTemp = new DataTable();
                 for (int i = 0; i < FormSellFacture.globalForm.dataGridViewXReturn.Rows.Count; i++)
                 {
                     try
                     {
 
-                        // Return rows share tblTemp and restart i at 0, so row i here points at
-                        // rows already filled by the sell loop.
+                        // Return rows fill a fresh tblTemp and restart i at 0, so row i here points
+                        // at the return product's row.
                         System.Data.SqlClient.SqlDataAdapter adapt = new System.Data.SqlClient.SqlDataAdapter("select * from tblIMS_GroupComponentProduct where chName=@chName",clsGlobal.g_strConnectionString);                        
                         adapt.SelectCommand.Parameters.AddWithValue("@chName", FormSellFacture.globalForm.dataGridViewXReturn.Rows[i].Cells[0].Value.ToString());
                         adapt.Fill(tblTemp);
@@ -214,9 +215,8 @@ namespace ZalreVan
                 System.Data.SqlClient.SqlDataAdapter adapt = new System.Data.SqlClient.SqlDataAdapter("select [DynamicCommentIDs],Comments from tblSTORE_SellFacture where FactureNO= @FactureNO",clsGlobal.g_strConnectionString);
                 adapt.SelectCommand.Parameters.AddWithValue("@FactureNO", FormSellFacture.globalForm.textBoxXFactureNO.Text);
                 adapt.Fill(tblDescIDs);
-                // Holds up to 20 IDs; a 21st ID throws IndexOutOfRangeException, and unused slots
-                // stay 0 and are skipped below.
-                decimal[] temp = new decimal[20];
+                // Holds one slot per stored ID; unused slots stay 0 and are skipped below.
+                decimal[] temp = new decimal[tblDescIDs.Rows[0].ItemArray[0].ToString().Split(',').Length];
                 string strReader="";
                 int iCounter = 0;
                 string strReaderLine = tblDescIDs.Rows[0].ItemArray[0].ToString();
