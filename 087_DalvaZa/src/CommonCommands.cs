@@ -381,7 +381,7 @@ namespace DalvaZa
         public static bool getFunc(decimal PID)
         {
             DataTable dataTable = new DataTable("table0");
-            new SqlDataAdapter("select MAX(id) from tblSTORE_SellFacturesDetails where ParentFactureID= " + PID, strConnection).Fill(dataTable);
+            new SqlDataAdapter("select * from tblSTORE_SellFacturesDetails where id = (select MAX(id) from tblSTORE_SellFacturesDetails where ParentFactureID= " + PID + ")", strConnection).Fill(dataTable);
             dataTable.Rows[0].ItemArray[0x11] = false;
             return (bool) dataTable.Rows[0].ItemArray[0x11];
         }
