@@ -13,7 +13,8 @@ namespace DalvaZa
             bool flag = false;
             try
             {
-                SqlConnection connection = new SqlConnection(connName);
+                using (SqlConnection connection = new SqlConnection(connName))
+                {
                 SqlCommand command = new SqlCommand {
                     Connection = connection,
                     CommandType = CommandType.Text,
@@ -23,10 +24,14 @@ namespace DalvaZa
                 connection.Open();
                 // Any matching row counts as success; the id must match exactly and a null
                 // password is compared as an empty string.
-                if (command.ExecuteReader().HasRows)
+                using (SqlDataReader reader = command.ExecuteReader())
                 {
-                    flag = true;
-                    return flag;
+                    if (reader.HasRows)
+                    {
+                        flag = true;
+                        return flag;
+                    }
+                }
                 }
             }
             finally
