@@ -9,9 +9,11 @@ namespace NordaVex
         public static bool ValidateUserPassword(string connName, int User, string Pass)
         {
             bool Result = false;
+            SqlConnection con = null;
+            SqlDataReader dr = null;
             try
             {
-                SqlConnection con = new SqlConnection(connName);
+                con = new SqlConnection(connName);
                 SqlCommand cmd = new SqlCommand();
                 cmd.CommandType = System.Data.CommandType.Text;
                 cmd.CommandText = "select Id,Password from [user] where [Id]=@Id and [Password]=@Password";
@@ -19,7 +21,7 @@ namespace NordaVex
                 cmd.Parameters.AddWithValue("@Password", Pass ?? "");
                 con.Open();
                 cmd.Connection = con;
-                SqlDataReader dr = cmd.ExecuteReader();
+                dr = cmd.ExecuteReader();
                 if (dr.HasRows)
                 {
                     Result = true;
@@ -28,6 +30,8 @@ namespace NordaVex
             }
             finally
             {
+                if (dr != null) dr.Dispose();
+                if (con != null) con.Dispose();
             }
             return Result;
         }
