@@ -53,9 +53,8 @@ namespace GarveRen
 
         private void buttonXSave_Click(object sender, EventArgs e)
         {
-            bool Chk1 = false, Chk2 = false;
-            int ID = 0, idCounter = 0;
-            DataTable dt = new DataTable();
+            bool Chk1 = false, Chk2 = false, bSaveError = false;
+            int ID = 0;
             System.Data.SqlClient.SqlConnection db = new System.Data.SqlClient.SqlConnection(con);
             db.Open();
             System.Data.SqlClient.SqlCommand cmd = db.CreateCommand();
@@ -65,51 +64,46 @@ namespace GarveRen
                 {
                     if (dataGridViewXIOType.Rows[row.Index].Cells[1].Value.ToString() != "")
                     {
-                        if (dataGridViewXIOType.Rows.Count - 1 == row.Index + 1)//newrow
+                        if (row.Cells["ColumnID"].Value == null || row.Cells["ColumnID"].Value == DBNull.Value)//newrow
                         {
-                            ID = idCounter + 1;
-                            SqlDataAdapter sqldata = new SqlDataAdapter("SELECT * FROM tblSTORE_DynamicStoreIO where ID=" + ID + "", con);
-                            sqldata.Fill(dt);
-                            if (dt.Rows.Count == 0)
+                            ID = 0;
+                            if (row.Cells["ColumnIO"].Value != null)
                             {
-                                if (row.Cells["ColumnIO"].Value != null)
+                                if (row.Cells["ColumnIsRelated"].Value != null)
                                 {
-                                    if (row.Cells["ColumnIsRelated"].Value != null)
+                                    if (row.Cells["ColumnIO"].Value.ToString() == "" || row.Cells["ColumnIsRelated"].Value.ToString() == "" || row.Cells["ColumnIO"].Value == DBNull.Value || row.Cells["ColumnIsRelated"].Value == DBNull.Value)
                                     {
-                                        if (row.Cells["ColumnIO"].Value.ToString() == "" || row.Cells["ColumnIsRelated"].Value.ToString() == "" || row.Cells["ColumnIO"].Value == DBNull.Value || row.Cells["ColumnIsRelated"].Value == DBNull.Value)
-                                        {
-                                            row.Cells["ColumnIO"].Value = false;
-                                            row.Cells["ColumnIsRelated"].Value = false;
-                                        }
+                                        row.Cells["ColumnIO"].Value = false;
+                                        row.Cells["ColumnIsRelated"].Value = false;
                                     }
                                 }
-                                if (row.Cells["ColumnIO"].Value == null)
-                                    Chk1 = false;
-                                else
-                                    Chk1 = true;
-                                if (row.Cells["ColumnIsRelated"].Value == null)
-                                    Chk2 = false;
-                                else
-                                    Chk2 = true;
-                                try
-                                {
-                                    String strFtype = row.Cells["ColumnFType"].Value.ToString();
-                                    strFtype = strFtype.Replace('ی', 'ي');
-                                    row.Cells["ColumnFType"].Value = strFtype;
-                                    cmd.Parameters.Clear();
-                                    cmd.CommandText = "Insert into tblSTORE_DynamicStoreIO ([FType],[IO],[IsRelated]) values( @FType , @IO, @IsRelated)";
-                                    cmd.Parameters.AddWithValue("@FType", row.Cells[1].Value);
-                                    cmd.Parameters.AddWithValue("@IO", Chk1);
-                                    cmd.Parameters.AddWithValue("@IsRelated", Chk2);
-                                    cmd.ExecuteNonQuery();
-                                }
-                                catch { }
                             }
+                            if (row.Cells["ColumnIO"].Value == null)
+                                Chk1 = false;
+                            else
+                                Chk1 = true;
+                            if (row.Cells["ColumnIsRelated"].Value == null)
+                                Chk2 = false;
+                            else
+                                Chk2 = true;
+                            try
+                            {
+                                String strFtype = row.Cells["ColumnFType"].Value.ToString();
+                                strFtype = strFtype.Replace('ی', 'ي');
+                                row.Cells["ColumnFType"].Value = strFtype;
+                                cmd.Parameters.Clear();
+                                cmd.CommandText = "Insert into tblSTORE_DynamicStoreIO ([FType],[IO],[IsRelated]) values( @FType , @IO, @IsRelated); SELECT CAST(SCOPE_IDENTITY() AS int)";
+                                cmd.Parameters.AddWithValue("@FType", row.Cells[1].Value);
+                                cmd.Parameters.AddWithValue("@IO", Chk1);
+                                cmd.Parameters.AddWithValue("@IsRelated", Chk2);
+                                ID = Convert.ToInt32(cmd.ExecuteScalar());
+                                row.Cells["ColumnID"].Value = ID;
+                            }
+                            catch { bSaveError = true; }
                         }
                         else
                         {
                             ID = Convert.ToInt16(dataGridViewXIOType.Rows[row.Index].Cells["ColumnID"].Value);
-                            idCounter = ID;
                         }
                         if (row.Cells["ColumnIO"].Value != null)
                         {
@@ -149,11 +143,11 @@ namespace GarveRen
                             cmd.Parameters.AddWithValue("@ID", ID);
                             cmd.ExecuteNonQuery();
                         }
-                        catch { }
+                        catch { bSaveError = true; }
                     }
                 }
             }
-            MessageBoxEx.Show("Save Finished");
+            MessageBoxEx.Show(bSaveError ? "Save Failed" : "Save Finished");
 
         }
 
@@ -163,7 +157,7 @@ namespace GarveRen
             DialogResult dr2 = MessageBoxEx.Show("Are you sure?", "", MessageBoxButtons.YesNo, MessageBoxIcon.Warning);
             if (dr2 == DialogResult.Yes)
             {
-                iID = Convert.ToInt16(dataGridViewXIOType.SelectedRows[0].Cells[0].Value);
+                iID = Convert.ToInt16((dataGridViewXIOType.SelectedRows.Count > 0 ? dataGridViewXIOType.SelectedRows[0] : dataGridViewXIOType.CurrentRow).Cells[0].Value);
                 try
                 {
                     System.Data.SqlClient.SqlConnection db = new System.Data.SqlClient.SqlConnection(con);
