@@ -30,24 +30,32 @@ namespace GarveRen
         public static bool validateuserPassword(string connName,int User,string Pass)
         {
             bool ReturnValue = false;
+            System.Data.SqlClient.SqlConnection db = null;
+            System.Data.SqlClient.SqlCommand cmd = null;
+            System.Data.SqlClient.SqlDataReader dr = null;
             try
             {
-                System.Data.SqlClient.SqlConnection db = new System.Data.SqlClient.SqlConnection(connName);
-                System.Data.SqlClient.SqlCommand cmd = new System.Data.SqlClient.SqlCommand();
+                db = new System.Data.SqlClient.SqlConnection(connName);
+                cmd = new System.Data.SqlClient.SqlCommand();
                 cmd.CommandType = System.Data.CommandType.Text;
                 cmd.CommandText = "select Id,Password from [user] where [Id]=@Id and [Password]=@Password";
                 cmd.Parameters.AddWithValue("@Id", User);
                 cmd.Parameters.AddWithValue("@Password", (object)Pass ?? "");
                 db.Open();
                 cmd.Connection = db;
-                System.Data.SqlClient.SqlDataReader dr = cmd.ExecuteReader();
+                dr = cmd.ExecuteReader();
                 if (dr.HasRows == true)
                 {
                     ReturnValue = true;
                     return ReturnValue;
                 }
             }
-            finally { }
+            finally
+            {
+                if (dr != null) dr.Dispose();
+                if (cmd != null) cmd.Dispose();
+                if (db != null) db.Dispose();
+            }
             return ReturnValue;
         }
     }
