@@ -87,8 +87,8 @@ namespace ValdaLin
                     }
                     clsAsteriskCallInfo retVal = new clsAsteriskCallInfo(strCallDate, strDuration, strSrc, strDst, strdContext, strDisposition, strChannel);
 
-                    if (bOk)
-                        DeleteRow(strServerName, strUsername, strPassword, strUniqueId);
+                    if (bOk && !DeleteRow(strServerName, strUsername, strPassword, strUniqueId))
+                        return null;
 
                     return retVal;
                 }
@@ -179,7 +179,7 @@ namespace ValdaLin
 
                     TransferOptions transferOptions = new TransferOptions();
                     transferOptions.OverwriteMode = OverwriteMode.Overwrite;
-                    session.GetFiles(strRemotePath, strLocalPath, true, transferOptions);
+                    session.GetFiles(strRemotePath, strLocalPath, true, transferOptions).Check();
                     clsMain.g_LogMng.AddReportLog("Get Files", 1, 3);
 
                     session.Close();

@@ -26,6 +26,18 @@ namespace WinSCP
         public OverwriteMode OverwriteMode { get; set; }
     }
 
+    public class TransferOperationResult
+    {
+        private readonly Exception m_failure;
+
+        internal TransferOperationResult(Exception failure) { m_failure = failure; }
+
+        public void Check()
+        {
+            if (m_failure != null) throw m_failure;
+        }
+    }
+
     public class Session : IDisposable
     {
         private BaseClient m_client;
@@ -40,16 +52,25 @@ namespace WinSCP
         }
 
         /// <summary>Downloads the remote file to localPath (into it, when it is a folder), overwriting, then
-        /// removes the remote file when remove is set.</summary>
-        public void GetFiles(string remotePath, string localPath, bool remove = false, TransferOptions options = null)
+        /// removes the remote file when remove is set. As in WinSCP, a failed transfer does not throw here: it
+        /// is kept in the result, whose Check throws it.</summary>
+        public TransferOperationResult GetFiles(string remotePath, string localPath, bool remove = false, TransferOptions options = null)
         {
             SftpClient sftp = m_client as SftpClient;
             if (sftp == null) throw new InvalidOperationException("GetFiles needs an SFTP session");
             if (Directory.Exists(localPath) || localPath.EndsWith("\\") || localPath.EndsWith("/"))
                 localPath = Path.Combine(localPath, Path.GetFileName(remotePath));
-            using (FileStream fs = new FileStream(localPath, FileMode.Create))
-                sftp.DownloadFile(remotePath, fs);
-            if (remove) sftp.DeleteFile(remotePath);
+            try
+            {
+                using (FileStream fs = new FileStream(localPath, FileMode.Create))
+                    sftp.DownloadFile(remotePath, fs);
+                if (remove) sftp.DeleteFile(remotePath);
+            }
+            catch (Exception ex)
+            {
+                return new TransferOperationResult(ex);
+            }
+            return new TransferOperationResult(null);
         }
 
         public void Close()
