@@ -75,7 +75,7 @@ namespace ValdaLin
                             acpClient.SendMsg("Read Setting : ");
                             acpClient.SendMsg("   -ArchiveServerName     : " + g_Archive.m_Setting.GetArchiveServerName());
                             acpClient.SendMsg("   -ArchiveServerUsername : " + g_Archive.m_Setting.GetArchiveServerUsername());
-                            acpClient.SendMsg("   -ArchiveServerPassword : " + g_Archive.m_Setting.GetArchiveServerPassword());
+                            acpClient.SendMsg("   -ArchiveServerPassword : ********");
                             acpClient.SendMsg("   -ArchiveServerPath     : " + g_Archive.m_Setting.GetArchivePath());
                             acpClient.SendMsg("   -ArchiveserverSize     : " + g_Archive.m_Setting.GetArchiveSize().ToString());
 
