@@ -65,8 +65,18 @@ namespace ValdaLin
         {
             using (FileStream output = new FileStream(strFilePath, FileMode.Open))
             {
+                byte[] tail = new byte[Math.Max(0, output.Length - offset)];
+                output.Position = offset;
+                int read = 0;
+                while (read < tail.Length)
+                {
+                    int n = output.Read(tail, read, tail.Length - read);
+                    if (n <= 0) break;
+                    read += n;
+                }
                 output.Position = offset;
                 output.Write(extraBytes, 0, extraBytes.Length);
+                output.Write(tail, 0, read);
                 output.Close();
             }
         }
