@@ -392,9 +392,9 @@ namespace NorreMex
         public static bool getFunc(decimal PID)
         {
             DataTable dataTable = new DataTable("table0");
-            string selectCommandText = "select MAX(id) from tblSTORE_SellFacturesDetails where ParentFactureID= ";
+            string selectCommandText = "select * from tblSTORE_SellFacturesDetails where id = (select MAX(id) from tblSTORE_SellFacturesDetails where ParentFactureID= ";
             decimal num = PID;
-            new SqlDataAdapter(selectCommandText + num.ToString(), strConnection).Fill(dataTable);
+            new SqlDataAdapter(selectCommandText + num.ToString() + ")", strConnection).Fill(dataTable);
             dataTable.Rows[0].ItemArray[17] = false;
             return (bool) dataTable.Rows[0].ItemArray[17];
         }
