@@ -198,7 +198,7 @@ namespace NorreMex
         {
 
         }
-        private void SaveINITable()
+        private void SaveINITable(SqlCommand sqlcommand)
         {
             DataTable tblIni = new DataTable("tblSTORE_iniFactures");
             SqlDataAdapter my = new SqlDataAdapter("SELECT * FROM [tblSTORE_iniFactures] WHERE [FactureName] = 'Finance'", con);
@@ -207,32 +207,28 @@ namespace NorreMex
             {
 
 
-                SqlConnection myConnection = new SqlConnection(con);
                 SqlCommand myCommand = new SqlCommand();
 
                 myCommand.CommandType = System.Data.CommandType.Text;
                 myCommand.CommandText = "INSERT INTO [dbo].[tblSTORE_iniFactures] ([FactureName], [SellerName], [LastNO]) VALUES ('Finance', '' , @LastNO)";
                 myCommand.Parameters.AddWithValue("@LastNO", textBoxXFactureNO.Text);
 
-                myCommand.Connection = myConnection;
-                myConnection.Open();
+                myCommand.Connection = sqlcommand.Connection;
+                myCommand.Transaction = sqlcommand.Transaction;
                 myCommand.ExecuteNonQuery();
-                myConnection.Close();
             }
             else
             {
 
-                SqlConnection myConnection = new SqlConnection(con);
                 SqlCommand myCommand = new SqlCommand();
 
                 myCommand.CommandType = System.Data.CommandType.Text;
                 myCommand.CommandText = "UPDATE [dbo].[tblSTORE_iniFactures] SET [LastNO]= @LastNO WHERE [FactureName]='Finance'";
                 myCommand.Parameters.AddWithValue("@LastNO", textBoxXFactureNO.Text);
 
-                myCommand.Connection = myConnection;
-                myConnection.Open();
+                myCommand.Connection = sqlcommand.Connection;
+                myCommand.Transaction = sqlcommand.Transaction;
                 myCommand.ExecuteNonQuery();
-                myConnection.Close();
 
             }
         }
@@ -309,7 +305,7 @@ namespace NorreMex
                 {
                    
                     SaveFactue("rowInsert",command);
-                    SaveINITable();
+                    SaveINITable(command);
 
                     tran.Commit();
 
@@ -518,19 +514,18 @@ namespace NorreMex
         {
             string createTime, LastEditDate;
             int reltd = 0;
-            SqlConnection myConnection = new SqlConnection(con);
             SqlCommand myCommand = new SqlCommand();
             myCommand.CommandType = System.Data.CommandType.Text;
             myCommand.CommandText = globalStrQuery;
 
-            myCommand.Connection = myConnection;
-            myConnection.Open();
+            myCommand.Connection = sqlcommand.Connection;
+            myCommand.Transaction = sqlcommand.Transaction;
             myCommand.ExecuteNonQuery();
-            myConnection.Close();
 
             DataTable tbltransformer = new DataTable("tblSTORE_FinanceForm");
+            myCommand.CommandText = "select @@IDENTITY";
             SqlDataAdapter stocktransformer =
-                new SqlDataAdapter("select MAX(FormID) from tblSTORE_FinanceForm", myConnection);
+                new SqlDataAdapter(myCommand);
             stocktransformer.Fill(tbltransformer);
 
             formid = (decimal)tbltransformer.Rows[0].ItemArray[0];
@@ -661,10 +656,9 @@ namespace NorreMex
                                             ",TotalTransfer=@TotalTransfer,TransferID=@TransferID,BankID=@BankID,BankName=@BankName" +
                                             ",RelatedID=@RelatedID,RelatedType=@RelatedType,Comments=@Comments where FormID=@FormID";
                     AddFinanceFormParameters(myCommand, myRow, myRow.ChequeID, createTime, LastEditDate, reltd);
-                    myCommand.Connection = myConnection;
-                    myConnection.Open();
+                    myCommand.Connection = sqlcommand.Connection;
+                    myCommand.Transaction = sqlcommand.Transaction;
                     myCommand.ExecuteNonQuery();
-                    myConnection.Close();
                 }
                 else
                 {
@@ -676,11 +670,10 @@ namespace NorreMex
                         ",ChequeComm=@ChequeComm,AccountNO=@AccountNO,TotalCash=@TotalCash,TotalCheque=@TotalCheque" +
                         ",TotalTransfer=@TotalTransfer,TransferID=@TransferID,BankID=@BankID,BankName=@BankName" +
                         ",RelatedID=@RelatedID,RelatedType=@RelatedType,Comments=@Comments where FormID=@FormID";
-                    AddFinanceFormParameters(myCommand, myRow, myRow.TransferID, createTime, LastEditDate, reltd);
-                    myCommand.Connection = myConnection;
-                    myConnection.Open();
+                    AddFinanceFormParameters(myCommand, myRow, myRow.ChequeID, createTime, LastEditDate, reltd);
+                    myCommand.Connection = sqlcommand.Connection;
+                    myCommand.Transaction = sqlcommand.Transaction;
                     myCommand.ExecuteNonQuery();
-                    myConnection.Close();
                 }
             }
             string tmpCmdText = sqlcommand.CommandText;
@@ -713,7 +706,7 @@ namespace NorreMex
 
                 myRow.IsDone = false;
                 myRow.IsDeleted = false;
-                myRow.CallType = CallFrom;
+                myRow.CallType = checkBoxXInput.Checked ? "Input" : "OutPut";
                 myRow.FactureNO = Convert.ToDecimal(textBoxXFactureNO.Text);
                 tabdilTarikh1 = faDatePickerDate.SelectedDateTime.ToString();
                 if (tabdilTarikh1.Contains("ب.ظ"))
@@ -777,7 +770,7 @@ namespace NorreMex
                 myRow.BankName = comboBoxExBank.Text;
                 try
                 {
-                    myRow.RelatedID = Convert.ToDecimal(comboBoxExRelatedFactures.SelectedItem);
+                    myRow.RelatedID = Convert.ToDecimal(comboBoxExRelatedFactures.Text);
                 }
                 catch { }
                 myRow.RelatedType = ((DevComponents.Editors.ComboItem)comboBoxExRelatedTo.SelectedItem).Text;
@@ -984,6 +977,8 @@ namespace NorreMex
                     " select distinct(p.FactureNo),p.Title,p.SellerName,p.TotalPrice,p.IsPre  FROM tblSTORE_SellFacture as p inner join tblSTORE_FinanceForm as a on p.PurchaserCPID=a.CPID where PurchaserCPID=  '" +
                     cpid.ToString() + "'", con);
             elctr7.Fill(combo);
+            if (myForeignDataset.Tables.Contains("FinanceAndSell"))
+                myForeignDataset.Tables.Remove("FinanceAndSell");
             myForeignDataset.Tables.Add(combo);
 
             for (int i = 0; i < myForeignDataset.Tables["FinanceAndSell"].Rows.Count; i++)

@@ -660,7 +660,7 @@ namespace SqlServer
                     r.Rows.Add(row);
                 }
                 for (int k = 0; k < decl.Length; k++) r.Columns[k] = Column(rd.GetName(k), decl[k], r.Rows.Select(x => x[k]).Where(x => x != null).ToList());
-                if (decl.Length == 1 && sql.Contains("FROM sqlite_sequence")) { r.Columns[0].Kind = 'm'; r.Columns[0].Size = 0; } // IDENT_CURRENT is numeric(38,0)
+                if (decl.Length == 1 && (sql.Contains("FROM sqlite_sequence") || rd.GetName(0) == "last_insert_rowid()")) { r.Columns[0].Kind = 'm'; r.Columns[0].Size = 0; } // IDENT_CURRENT, @@IDENTITY and SCOPE_IDENTITY() are numeric(38,0)
                 if (r.Columns.Any(c => c.Kind == 'i')) // a numeric IDENTITY column (and its MAX/MIN) answers numeric, as SQL Server's does
                 {
                     var numeric = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
