@@ -13,9 +13,11 @@ namespace NorreMex
         public static bool ValidateUserPassword(string connName, int User, string Pass)
         {
             bool flag = false;
+            SqlConnection connection = null;
+            SqlDataReader reader = null;
             try
             {
-                SqlConnection connection = new SqlConnection(connName);
+                connection = new SqlConnection(connName);
                 SqlCommand command = new SqlCommand();
                 command.Connection = connection;
                 command.CommandType = CommandType.Text;
@@ -30,7 +32,7 @@ namespace NorreMex
                     command.Parameters.AddWithValue("@Password", Pass);
                 }
                 connection.Open();
-                SqlDataReader reader = command.ExecuteReader();
+                reader = command.ExecuteReader();
                 // One matching row is enough; its columns are never read.
                 if (reader.HasRows)
                 {
@@ -39,6 +41,14 @@ namespace NorreMex
             }
             finally
             {
+                if (reader != null)
+                {
+                    reader.Dispose();
+                }
+                if (connection != null)
+                {
+                    connection.Dispose();
+                }
             }
             return flag;
         }
