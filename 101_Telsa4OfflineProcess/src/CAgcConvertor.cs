@@ -150,10 +150,10 @@ namespace Telsa4OfflineProcess
                 return 0;
             short max = list.Max(d => d.m_iValue);
             short min = list.Min(d => d.m_iValue);
-            if (Math.Abs(max) < Math.Abs(min))
-                return 32767 / Math.Abs(min);
+            if (Math.Abs((int)max) < Math.Abs((int)min))
+                return 32767 / Math.Abs((int)min);
             else
-                return 32767 / Math.Abs(max);
+                return 32767 / Math.Abs((int)max);
         }
         #endregion
 
