@@ -80,6 +80,8 @@ namespace Telsa4OfflineProcess
                         {
                             m_listProcess[i].StopJob();
                             m_LogMng.AddReportLog("Stop process on " + m_listProcess[i].m_strTableName + " table");
+                            m_listProcess.RemoveAt(i);
+                            i--;
                         }
                     }
                     Thread.Sleep(5000);
