@@ -373,6 +373,7 @@ namespace Telsa4OfflineProcess
                                 }
                                 else
                                 {
+                                    DeleteFile(strPcmOutPath);
                                     if (!ci.m_bMp3OutputSetting)
                                         clsMain.m_LogMng.AddReportLog("No mp3 setting", Log.m_iHighDetail, Log.m_iAllLayer);
                                     if (ci.m_bHasFaxDetectionSetting)
