@@ -222,6 +222,8 @@ namespace Telsa4OfflineProcess
         {
             // The caller's dMin receives the mean of the window averages, not their minimum.
             double dMin = 0;
+            if (AvgArrayList.Count == 0)
+                return false;
             double dVar = CalculateVarians(AvgArrayList, ref dMin);
             // A second is silent when its window averages vary little (standard deviation under 5)
             // and their mean is below 65.
@@ -278,7 +280,6 @@ namespace Telsa4OfflineProcess
                 stream.Close();
 
                 decimal Window = Math.Floor(Convert.ToDecimal(nReadedBytes / (m_nWinSize * 2)));
-                Window -= 1;
 
                 decimal dCntSec = Math.Floor(Convert.ToDecimal(nReadedBytes / 16)); //1 Sec = 1000 ms
                 List<int> ListOfInt32Values = new List<int>();
@@ -314,9 +315,10 @@ namespace Telsa4OfflineProcess
             Wcnt = 0;
             if (nESec != 0)
             {
+                int nPartial = IntArrayList.Count % (8000 / m_nWinSize);
                 while (Wcnt < nESec * (8000 / m_nWinSize))
                 {
-                    IntArrayList.RemoveAt(IntArrayList.Count - 1);
+                    IntArrayList.RemoveAt(IntArrayList.Count - 1 - nPartial);
                     Wcnt++;
                 }
             }
@@ -344,14 +346,16 @@ namespace Telsa4OfflineProcess
                 Arr_Byte[i] = ByteArrayOfAllFiles[i];
             }
 
-            // The file is deleted before the new data is written. If the write fails, the original
-            // is lost.
-            File.Delete(strPcm);
-
-            FileInfo fileInf = new FileInfo(strPcm);
-            FileStream stream = fileInf.OpenWrite();
+            // The new data is written to a temporary file first, which then takes the place of
+            // the original.
+            string strTmp = strPcm + ".tmp";
+            FileInfo fileInf = new FileInfo(strTmp);
+            FileStream stream = fileInf.Create();
             stream.Write(Arr_Byte, 0, cnt);
             stream.Close();
+
+            File.Delete(strPcm);
+            File.Move(strTmp, strPcm);
         }
 
     }
