@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Text.RegularExpressions;
+using System.Globalization;
 using MSILog;
 
 namespace VelraTor
@@ -128,8 +129,11 @@ namespace VelraTor
                     if (iStart < strRawMessage.Length && iEnd < strRawMessage.Length)
                     {
                         if (pat.m_arrFormat[i].m_iStart == -1)
+                        {
                             while (strRawMessage[iStart] == ' ' && iStart < strRawMessage.Length - 2)
                                 iStart++;
+                            iEnd = iStart + 1;
+                        }
                         else
                         {
                             iStart = pat.m_arrFormat[i].m_iStart;
@@ -422,6 +426,16 @@ namespace VelraTor
             iMin = iMin / 100;
             int iTotalSec = iHour * 60 * 60 + iMin * 60 + iSec;
             iTotalSec = iTotalSec - dmsg.m_iDuration;
+            while (iTotalSec < 0)
+            {
+                iTotalSec += 24 * 60 * 60;
+                DateTime dtDate;
+                if (DateTime.TryParseExact(dmsg.m_iStartDate.ToString(), "yyyyMMdd", CultureInfo.InvariantCulture, DateTimeStyles.None, out dtDate))
+                {
+                    dtDate = dtDate.AddDays(-1);
+                    dmsg.m_iStartDate = dtDate.Year * 10000 + dtDate.Month * 100 + dtDate.Day;
+                }
+            }
             iHour = iTotalSec / 3600;
             iMin = iTotalSec % 3600;
             int iTempMin = iMin / 60;
