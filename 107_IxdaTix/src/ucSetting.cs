@@ -31,6 +31,7 @@ namespace IxdaTix
         {
             // Clearing first keeps tab index i in step with arrPhysicalLayer[i] below.
             this.tcDecoder.TabPages.Clear();
+            this.m_arrDecoders.Clear();
             System.Collections.ObjectModel.Collection<string> arrPhysicalLayer = new System.Collections.ObjectModel.Collection<string>();
             arrPhysicalLayer = clsGlobal.g_Database.GetPhysiacalLayerTable();
             for (int i = 0; i < arrPhysicalLayer.Count; i++)
