@@ -828,19 +828,19 @@ namespace SelleNor
                 }
                 if (dType == ucCallReport.eDateType.eMonth)
                 {
-                    // An entry without exactly one slash adds nothing for this item. The " or "
-                    // was already added, though, so the entry should have the right form.
+                    // An entry without exactly one slash adds a condition that matches nothing,
+                    // so the " or " already added still joins a complete term.
                     string[] tmp = strKeys[i].Split('/');
                     if (tmp.Length == 2)
                     {
-                        // The year and month are each passed through Convert.ToInt32, so a
-                        // non-numeric part throws here instead of becoming NULL.
-                        int iYear = Convert.ToInt32(tmp[0].Trim());
-                        int iMonth = Convert.ToInt32(tmp[1].Trim());
+                        // A non-numeric year or month makes the joined value NULL, which matches
+                        // nothing.
                         // The parts are joined as text, so the month must be zero-padded.
                         // "1402/05" gives 140205, while "1402/5" gives 14025.
                         strFinal += " StartSaveDatePersian / 100 = " + ToNumberLiteral(tmp[0].Trim() + tmp[1].Trim()) + " ";
                     }
+                    else
+                        strFinal += " 1 = 0 ";
                 }
                 if (dType == ucCallReport.eDateType.eDay)
                 {
@@ -851,6 +851,8 @@ namespace SelleNor
                         // so month and day each need two digits.
                         strFinal += " StartSaveDatePersian = " + ToNumberLiteral(tmp[0].Trim() + tmp[1].Trim() + tmp[2].Trim()) + " ";
                     }
+                    else
+                        strFinal += " 1 = 0 ";
                 }
             }
             strFinal = "(" + strFinal + ")";
@@ -977,7 +979,7 @@ namespace SelleNor
                 }
                 else
                 {
-                    // A channel entry without exactly one '-' adds nothing for this item.
+                    // A channel entry without exactly one '-' adds a condition that matches nothing.
                     string[] tmp = strKeys[i].Trim().Split('-');
                     if (tmp.Length == 2)
                     {
@@ -986,6 +988,8 @@ namespace SelleNor
                         // channel number on two cards is summed into one row.
                         strFinal += " card.CardNum = " + ToNumberLiteral(tmp[0]) + " and channel.ChannelNum =" + ToNumberLiteral(tmp[1]);
                     }
+                    else
+                        strFinal += " 1 = 0 ";
                 }
             }
             strFinal = "(" + strFinal + ")";
