@@ -80,7 +80,7 @@ namespace BeltaTia
         private void Job()
         {
             string strLog = "";
-            while (!m_Sql.CheckConnectionString(ref strLog))
+            while (m_bContinue && !m_Sql.CheckConnectionString(ref strLog))
             {
                 m_Log.AddLog("Connection String not correct : " + strLog);
                 Thread.Sleep(4000);
