@@ -186,6 +186,7 @@ namespace BeltaTia
                 {
                     bRet &= UpdateCallInfo(strCallInfoId, strFaxId, iFaxStatus, strProtocol, ref strLog);
                 }
+                else bRet = false;
             }
             return bRet;
         }
