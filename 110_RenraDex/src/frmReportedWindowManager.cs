@@ -93,7 +93,7 @@ namespace RenraDex
         }
         private void frmReportedWindowManager_FormClosing(object sender, FormClosingEventArgs e)
         {
-            for (int i = 0; i < m_listReportedWindow.Count(); i++)
+            for (int i = m_listReportedWindow.Count() - 1; i >= 0; i--)
             {
                 m_listReportedWindow[i].Close();
             }
