@@ -69,6 +69,11 @@ namespace RenraDex
             cmbBoxIndexName.SelectedIndex = 0;
         }
 
+        private static string SqlQuote(string strValue)
+        {
+            return strValue.Replace("'", "''");
+        }
+
         private void CreateSearchQuery()
         {
             string strWhere = "";
@@ -77,7 +82,7 @@ namespace RenraDex
             {
                 if (strWhere.Length > 0) strWhere += " and ";
 
-                strWhere += " ServerName = '" + txtBoxServerName.Text + "' ";
+                strWhere += " ServerName = '" + SqlQuote(txtBoxServerName.Text) + "' ";
             }
 
             if (cmbBoxSender.SelectedIndex > 0)
@@ -121,14 +126,14 @@ namespace RenraDex
                 {
                     if (strWhere.Length > 0) strWhere += " and ";
 
-                    strWhere += " IndexValue = '" + txtBoxIndexValue.Text + "' ";
+                    strWhere += " IndexValue = '" + SqlQuote(txtBoxIndexValue.Text) + "' ";
                 }
 
                 if (txtBoxCardJumper.Text.Length > 0)
                 {
                     if (strWhere.Length > 0) strWhere += " and ";
 
-                    strWhere += " CardJumper = '" + txtBoxCardJumper.Text + "' ";
+                    strWhere += " CardJumper = '" + SqlQuote(txtBoxCardJumper.Text) + "' ";
                 }
             }
             else
@@ -137,14 +142,14 @@ namespace RenraDex
                 {
                     if (strWhere.Length > 0) strWhere += " and ";
 
-                    strWhere += " BinaryPacket like '%" + txtBoxBinaryPacket.Text + "%' ";
+                    strWhere += " BinaryPacket like '%" + SqlQuote(txtBoxBinaryPacket.Text) + "%' ";
                 }
 
                 if (txtBoxTextPacket.Text.Length > 0)
                 {
                     if (strWhere.Length > 0) strWhere += " and ";
 
-                    strWhere += " TextPacket like '%" + txtBoxTextPacket.Text + "%' ";
+                    strWhere += " TextPacket like '%" + SqlQuote(txtBoxTextPacket.Text) + "%' ";
                 }
             }
 
