@@ -76,7 +76,9 @@ namespace RenraDex
             if (m_ucBitFieldDataList != null)
             {
                 m_ucBitFieldDataList.Dispose();
+                m_ucBitFieldDataList = null;
             }
+            timer1.Enabled = false;
         }
         /// <summary>
         /// Returns null when there is nothing to send. If any bit entry is null, the text box value
@@ -147,12 +149,19 @@ namespace RenraDex
         }
         private void timer1_Tick(object sender, EventArgs e)
         {
-            CDataStructure data = this.GetData();
-            if (data != null)
+            try
             {
-                // Shows the value as hex, e.g. "26" becomes "0x1A". Text typed as "0x1A" makes the
-                // same round trip and stays unchanged.
-                txtBoxValue.Text = "0x" + Convert.ToInt32(data.m_strValue).ToString("X");
+                CDataStructure data = this.GetData();
+                if (data != null)
+                {
+                    // Shows the value as hex, e.g. "26" becomes "0x1A". Text typed as "0x1A" makes the
+                    // same round trip and stays unchanged.
+                    txtBoxValue.Text = "0x" + Convert.ToInt32(data.m_strValue).ToString("X");
+                }
+            }
+            catch (FormatException)
+            {
+                // Incomplete or non-numeric text is left as typed until it parses.
             }
         }
     }
