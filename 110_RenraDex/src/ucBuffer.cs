@@ -380,6 +380,7 @@ namespace RenraDex
                             T.Tag = m_XmlGroupSubjects.GroupList[0].SubjectList[i];
                             T.Click += new EventHandler(Subject_Click);
                             T.Text = m_XmlGroupSubjects.GroupList[0].SubjectList[i].Name;
+                            T.Name = "Set_Ui_ForSpecificFuction";
                             m_Nq.Add(T);
                         }
 
@@ -574,7 +575,7 @@ namespace RenraDex
             if (!cm.Text.Contains("?"))
             {
                 var subject1 = subject.ClientSendNonQuestionFunctionsList.FirstOrDefault(d => d.Name == "Set_Ui_SendMessage");
-                if (subject1 != null)
+                if (subject1 != null && cm.Name != "Set_Ui_ForSpecificFuction")
                 {
                     // The dialog is needed when there is more than one field, or a single field
                     // with no valid values. A single field with valid values is sent from the
@@ -604,7 +605,7 @@ namespace RenraDex
                 }
 
                 var subject2 = subject.ClientSendNonQuestionFunctionsList.FirstOrDefault(d => d.Name == "Set_Ui_ForSpecificFuction");
-                if (subject2 != null)
+                if (subject2 != null && cm.Name == "Set_Ui_ForSpecificFuction")
                 {
                     // Unlike the SendMessage packet, this one passes false for both the packet's
                     // last argument and the two event flags.
