@@ -512,7 +512,7 @@ namespace RenraDex
                     for (int i = 0; i < m_listPng.Count; i++)
                     {
                         int iX = pnlPngUI.Width;
-                        pnlPngUI.Size = new Size(this.Width+50, this.Height);
+                        pnlPngUI.Size = new Size(iX+50, this.Height);
                         m_listPng[i].Location = new Point(iX, 0);
                         pnlPngUI.Controls.Add(m_listPng[i]);
                     }
@@ -900,7 +900,7 @@ namespace RenraDex
                             }
                         }
                         // A subject with both command functions gets two menu entries with the
-                        // same text.
+                        // same text; the Name tells Subject_Click which one was picked.
                         function = m_XmlGroupSubjects.GroupList[0].SubjectList[i].ClientSendNonQuestionFunctionsList.FirstOrDefault(d => d.Name == "Set_Ui_ForSpecificFuction");
                         if (function != null)
                         {
@@ -908,6 +908,7 @@ namespace RenraDex
                             m.Tag = m_XmlGroupSubjects.GroupList[0].SubjectList[i];
                             m.Click += new System.EventHandler(this.Subject_Click);
                             m.Text = m_XmlGroupSubjects.GroupList[0].SubjectList[i].Name;
+                            m.Name = "Set_Ui_ForSpecificFuction";
                             listNQ.Add(m);
                         }
                     }
@@ -1024,7 +1025,7 @@ namespace RenraDex
             {
               
                 FunctionsModel function = s.ClientSendNonQuestionFunctionsList.FirstOrDefault(d => d.Name == "Set_Ui_SendMessage");
-                if (function != null)
+                if (function != null && it.Name != "Set_Ui_ForSpecificFuction")
                 {
                     // Input is requested when there is more than one field, or a single field
                     // without fixed values. A subject without data fields sends an empty list.
@@ -1045,9 +1046,8 @@ namespace RenraDex
                     CMsgPacket p = new CMsgPacket(null, CMsgPacket.eTypeProject.Telsa, CMsgPacket.eTypeProject.Telsa, m_XmlGroupSubjects.GroupList, CTFConst.m_GroupCode_TelsaRecorder, s.Code, m_JsonCardModel.CardJumper_UInt64, -1, false, l, true);
                     m_eventDynamicCommand?.Invoke(p, m_JsonCardModel.CardJumper_UInt64, true, true);
                 }
-                // This check is independent of the one above, so one click can send two packets.
-                function = s.ClientSendQuestionFunctionsList.FirstOrDefault(d => d.Name == "Set_Ui_ForSpecificFuction");
-                if (function != null)
+                function = s.ClientSendNonQuestionFunctionsList.FirstOrDefault(d => d.Name == "Set_Ui_ForSpecificFuction");
+                if (function != null && it.Name == "Set_Ui_ForSpecificFuction")
                 {
 
                     CMsgPacket p = new CMsgPacket(null, CMsgPacket.eTypeProject.Telsa, CMsgPacket.eTypeProject.Telsa, m_XmlGroupSubjects.GroupList, CTFConst.m_GroupCode_TelsaRecorder, s.Code, m_JsonCardModel.CardJumper_UInt64, -1, false, l, false);
