@@ -208,6 +208,7 @@ namespace RenraDex
                     if (cmbBoxValueName.Text.ToLower().StartsWith("0x") && cmbBoxValueName.Text.Length >= 2)
                     {
                         cmbBoxValueName.Text = "";
+                        e.SuppressKeyPress = true;
                         MessageBox.Show("wrong format");
                     }
                 }
@@ -221,6 +222,7 @@ namespace RenraDex
                     // Letters typed with Shift land here too, since KeyData includes the modifier
                     // bits and so falls outside A–F.
                     cmbBoxValueName.Text = "";
+                    e.SuppressKeyPress = true;
                     MessageBox.Show("wrong format");
                 }
             }
@@ -232,6 +234,7 @@ namespace RenraDex
                 // Only digits from the main row or the number pad pass for non-hex, non-CHAR
                 // types.
                 cmbBoxValueName.Text = "";
+                e.SuppressKeyPress = true;
                 MessageBox.Show("wrong format");
             }
         }
