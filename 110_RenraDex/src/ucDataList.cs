@@ -90,9 +90,9 @@ namespace RenraDex
                         this.Controls.Add(bitfieldData);
                         // The new control is already last, so Count - 2 is the preceding
                         // collection, and its last control drives this one. A conditional entry
-                        // therefore needs another entry before it. The manager is not stored; the
+                        // with no entry before it gets no source. The manager is not stored; the
                         // source's event subscription keeps it reachable.
-                        clsComboManager csm = new clsComboManager(GetPreviousData(m_listControl[m_listControl.Count - 2]), bitfieldData.GetLastControl());
+                        clsComboManager csm = new clsComboManager(m_listControl.Count > 1 ? GetPreviousData(m_listControl[m_listControl.Count - 2]) : null, bitfieldData.GetLastControl());
                     }
                     else if (dm.BitFieldList.Count > 0)
                     {
@@ -121,7 +121,7 @@ namespace RenraDex
                         this.Controls.Add(cvdv);
                         // Same pairing as for conditional bit fields: the preceding collection's
                         // last control is the source.
-                        clsComboManager csm = new clsComboManager(GetPreviousData(m_listControl[m_listControl.Count - 2]), cvdv.GetLastControl());
+                        clsComboManager csm = new clsComboManager(m_listControl.Count > 1 ? GetPreviousData(m_listControl[m_listControl.Count - 2]) : null, cvdv.GetLastControl());
                     }
                     else
                     {
@@ -248,6 +248,10 @@ namespace RenraDex
                 {
                     listCurData.Add(listData[i]);
                     i++;
+                }
+                if (dm.DataType.Name.ToUpper() == "BITFIELD_8" && dm.ConditionalBitFieldList.Count == 0 && dm.BitFieldList.Count == 0)
+                {
+                    continue;
                 }
                 // Assumes the control at iControlIndex was built for this model.
                 if (m_listControl[iControlIndex] is ucNormalDataCollection)
