@@ -69,8 +69,9 @@ namespace RenraDex
 
         public CDataStructure GetData()
         {
-            // The box text is returned as is under the model's name.
-            return new CDataStructure(m_dataModel.Name, txtBoxBrows.Text, "", null);
+            // The box text is returned under the model's name; a choice name is returned as its value.
+            ValidDataModel vdm = m_dataModel.ValidDataList.FirstOrDefault(d => d.Name == txtBoxBrows.Text);
+            return new CDataStructure(m_dataModel.Name, vdm != null ? vdm.Value : txtBoxBrows.Text, "", null);
         }
 
         public void SetData(CDataStructure data)
