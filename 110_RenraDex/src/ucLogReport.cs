@@ -325,9 +325,9 @@ namespace RenraDex
         {
             try
             {
-                StreamReader sr = new StreamReader(strFilePath);
-                // Setting Checked here raises CheckedChanged, and those handlers write the config
-                // file.
+                // The file is read whole first: setting Checked here raises CheckedChanged, and
+                // those handlers write the config file.
+                StringReader sr = new StringReader(File.ReadAllText(strFilePath));
                 for (int count = 0; count < 9; count++)
                 {
                     // If the file ends early, ReadLine returns null, Split throws and the catch
@@ -446,7 +446,7 @@ namespace RenraDex
                                                                     ToolStripMenuItem tabMenu2 = (ToolStripMenuItem)Group.DropDownItems[3];
                                                                     for (int subc = 0; subc < tabMenu2.DropDownItems.Count; subc++)
                                                                     {
-                                                                        if (tabMenu2.DropDownItems[subc].Tag.ToString() == aGroup[0] + strSubc)
+                                                                        if (tabMenu2.DropDownItems[subc].Tag.ToString() == strSubc)
                                                                         {
                                                                             ((ToolStripMenuItem)tabMenu2.DropDownItems[subc]).Checked = true;
                                                                         }
@@ -466,7 +466,7 @@ namespace RenraDex
                                                                     ToolStripMenuItem tabMenu4 = (ToolStripMenuItem)Group.DropDownItems[5];
                                                                     for (int subc = 0; subc < tabMenu4.DropDownItems.Count; subc++)
                                                                     {
-                                                                        if (tabMenu4.DropDownItems[subc].Tag.ToString() == aGroup[0] + strSubc)
+                                                                        if (tabMenu4.DropDownItems[subc].Tag.ToString() == strSubc)
                                                                         {
                                                                             ((ToolStripMenuItem)tabMenu4.DropDownItems[subc]).Checked = true;
                                                                         }
@@ -476,7 +476,7 @@ namespace RenraDex
                                                                     ToolStripMenuItem tabMenu5 = (ToolStripMenuItem)Group.DropDownItems[6];
                                                                     for (int subc = 0; subc < tabMenu5.DropDownItems.Count; subc++)
                                                                     {
-                                                                        if (tabMenu5.DropDownItems[subc].Tag.ToString() == aGroup[0] + strSubc)
+                                                                        if (tabMenu5.DropDownItems[subc].Tag.ToString() == strSubc)
                                                                         {
                                                                             ((ToolStripMenuItem)tabMenu5.DropDownItems[subc]).Checked = true;
                                                                         }
@@ -486,7 +486,7 @@ namespace RenraDex
                                                                     ToolStripMenuItem tabMenu6 = (ToolStripMenuItem)Group.DropDownItems[7];
                                                                     for (int subc = 0; subc < tabMenu6.DropDownItems.Count; subc++)
                                                                     {
-                                                                        if (tabMenu6.DropDownItems[subc].Tag.ToString() == aGroup[0] + strSubc)
+                                                                        if (tabMenu6.DropDownItems[subc].Tag.ToString() == strSubc)
                                                                         {
                                                                             ((ToolStripMenuItem)tabMenu6.DropDownItems[subc]).Checked = true;
                                                                         }
@@ -496,7 +496,7 @@ namespace RenraDex
                                                                     ToolStripMenuItem tabMenu7 = (ToolStripMenuItem)Group.DropDownItems[8];
                                                                     for (int subc = 0; subc < tabMenu7.DropDownItems.Count; subc++)
                                                                     {
-                                                                        if (tabMenu7.DropDownItems[subc].Tag.ToString() == aGroup[0] + strSubc)
+                                                                        if (tabMenu7.DropDownItems[subc].Tag.ToString() == strSubc)
                                                                         {
                                                                             ((ToolStripMenuItem)tabMenu7.DropDownItems[subc]).Checked = true;
                                                                         }
@@ -506,7 +506,7 @@ namespace RenraDex
                                                                     ToolStripMenuItem tabMenu8 = (ToolStripMenuItem)Group.DropDownItems[9];
                                                                     for (int subc = 0; subc < tabMenu8.DropDownItems.Count; subc++)
                                                                     {
-                                                                        if (tabMenu8.DropDownItems[subc].Tag.ToString() == aGroup[0] + strSubc)
+                                                                        if (tabMenu8.DropDownItems[subc].Tag.ToString() == strSubc)
                                                                         {
                                                                             ((ToolStripMenuItem)tabMenu8.DropDownItems[subc]).Checked = true;
                                                                         }
@@ -659,7 +659,7 @@ namespace RenraDex
                                     strSubc += (((ToolStripMenuItem)mmCard.DropDownItems[subcIndex]).Tag?.ToString());
                                 }
                             }
-                            strGroup += strSubc;
+                            strGroup += (strSubc.Length > 0 && !strGroup.EndsWith(">") ? "&" : "") + strSubc;
 
                             ToolStripMenuItem mmChannel = (ToolStripMenuItem)Group.DropDownItems[4];
                             strSubc = "";
@@ -671,7 +671,7 @@ namespace RenraDex
                                     strSubc += (((ToolStripMenuItem)mmChannel.DropDownItems[subcIndex]).Tag?.ToString());
                                 }
                             }
-                            strGroup += strSubc;
+                            strGroup += (strSubc.Length > 0 && !strGroup.EndsWith(">") ? "&" : "") + strSubc;
 
                             ToolStripMenuItem mmWVChannel = (ToolStripMenuItem)Group.DropDownItems[5];
                             strSubc = "";
@@ -683,7 +683,7 @@ namespace RenraDex
                                     strSubc += (((ToolStripMenuItem)mmWVChannel.DropDownItems[subcIndex]).Tag?.ToString());
                                 }
                             }
-                            strGroup += strSubc;
+                            strGroup += (strSubc.Length > 0 && !strGroup.EndsWith(">") ? "&" : "") + strSubc;
 
                             ToolStripMenuItem mmRDChannel = (ToolStripMenuItem)Group.DropDownItems[6];
                             strSubc = "";
@@ -695,7 +695,7 @@ namespace RenraDex
                                     strSubc += (((ToolStripMenuItem)mmRDChannel.DropDownItems[subcIndex]).Tag?.ToString());
                                 }
                             }
-                            strGroup += strSubc;
+                            strGroup += (strSubc.Length > 0 && !strGroup.EndsWith(">") ? "&" : "") + strSubc;
 
                             ToolStripMenuItem mmWDChannel = (ToolStripMenuItem)Group.DropDownItems[7];
                             strSubc = "";
@@ -707,7 +707,7 @@ namespace RenraDex
                                     strSubc += (((ToolStripMenuItem)mmWDChannel.DropDownItems[subcIndex]).Tag?.ToString());
                                 }
                             }
-                            strGroup += strSubc;
+                            strGroup += (strSubc.Length > 0 && !strGroup.EndsWith(">") ? "&" : "") + strSubc;
 
                             ToolStripMenuItem mmRDBuf = (ToolStripMenuItem)Group.DropDownItems[8];
                             strSubc = "";
@@ -719,7 +719,7 @@ namespace RenraDex
                                     strSubc += (((ToolStripMenuItem)mmRDBuf.DropDownItems[subcIndex]).Tag?.ToString());
                                 }
                             }
-                            strGroup += strSubc;
+                            strGroup += (strSubc.Length > 0 && !strGroup.EndsWith(">") ? "&" : "") + strSubc;
 
                             ToolStripMenuItem mmWDBuf = (ToolStripMenuItem)Group.DropDownItems[9];
                             strSubc = "";
@@ -731,7 +731,7 @@ namespace RenraDex
                                     strSubc += (((ToolStripMenuItem)mmWDBuf.DropDownItems[subcIndex]).Tag?.ToString());
                                 }
                             }
-                            strGroup += strSubc;
+                            strGroup += (strSubc.Length > 0 && !strGroup.EndsWith(">") ? "&" : "") + strSubc;
                         }
                     }
                     sw.WriteLine("FilteredGroup:" + strGroup);
@@ -1008,6 +1008,7 @@ namespace RenraDex
             {
                 lvPacketLog.Items.Clear();
             }
+            btnRefresh_Click(this, EventArgs.Empty);
         }
 
         /// <summary>
@@ -1353,14 +1354,14 @@ namespace RenraDex
         bool bBeforKeywasControl = false;
         private void lvLog_KeyUp(object sender, KeyEventArgs e)
         {
-            // Ctrl is tracked through the previous KeyUp, not through e.Control, so a copy happens
-            // only when the key released just before C was Ctrl. The flag is shared by all three
+            // Ctrl is detected through e.Control or through the previous KeyUp, so a copy also
+            // happens when the key released just before C was Ctrl. The flag is shared by all three
             // lists.
-            if (bBeforKeywasControl == true && e.KeyCode == Keys.C)
+            if ((bBeforKeywasControl == true || e.Control) && e.KeyCode == Keys.C)
             {
                 CopySelectedValuesToClipboard_Log();
             }
-            else if (bBeforKeywasControl == true && e.KeyCode == Keys.A)
+            else if ((bBeforKeywasControl == true || e.Control) && e.KeyCode == Keys.A)
             {
                 SelectAllRows(lvLog);
             }
@@ -1376,11 +1377,11 @@ namespace RenraDex
 
         private void lvMessage_KeyUp(object sender, KeyEventArgs e)
         {
-            if (bBeforKeywasControl == true && e.KeyCode == Keys.C)
+            if ((bBeforKeywasControl == true || e.Control) && e.KeyCode == Keys.C)
             {
                 CopySelectedValuesToClipboard_Msg();
             }
-            else if (bBeforKeywasControl == true && e.KeyCode == Keys.A)
+            else if ((bBeforKeywasControl == true || e.Control) && e.KeyCode == Keys.A)
             {
                 SelectAllRows(lvMessage);
             }
@@ -1396,11 +1397,11 @@ namespace RenraDex
 
         private void lvPacketLog_KeyUp(object sender, KeyEventArgs e)
         {
-            if (bBeforKeywasControl == true && e.KeyCode == Keys.C)
+            if ((bBeforKeywasControl == true || e.Control) && e.KeyCode == Keys.C)
             {
                 CopySelectedValuesToClipboard_Packet();
             }
-            else if (bBeforKeywasControl == true && e.KeyCode == Keys.A)
+            else if ((bBeforKeywasControl == true || e.Control) && e.KeyCode == Keys.A)
             {
                 SelectAllRows(lvPacketLog);
             }
@@ -1456,8 +1457,8 @@ namespace RenraDex
                         if (lvLog.Items[i].SubItems[j].Text.ToLower().Contains(txtBoxSearch.Text.ToLower()))
                         {
                             lvLog.Items[i].ForeColor = Color.Red;
-                            // Stores row positions as they were at search time; clearing or adding
-                            // rows later does not update them.
+                            // Stores row positions as they were at search time; adding rows later
+                            // does not update them, and Clear discards them.
                             m_listSearchedIndex.Add(i);
                             break;
                         }
