@@ -118,8 +118,8 @@ namespace RenraDex
             }
             // The drop down is rebuilt from the model, so editing a group does not add its items
             // twice.
+            RemoveEditModeItems(btnGroup);
             btnGroup.DropDownItems.Clear();
-            m_listMenuInEditMode.Clear();
             foreach (ShortcutModel sh in g.ShortcutList)
             {
                 ToolStripMenuItem menu = new ToolStripMenuItem();
@@ -231,6 +231,21 @@ namespace RenraDex
         }
 
         
+        /// <summary>
+        /// Remove record items belonging to one group from the edit mode list
+        /// </summary>
+        /// <param name="btnGroup"></param>
+        private void RemoveEditModeItems(ToolStripItem btnGroup)
+        {
+            for (int i = m_listMenuInEditMode.Count - 1; i >= 0; i--)
+            {
+                for (ToolStripItem p = m_listMenuInEditMode[i].OwnerItem; p != null; p = p.OwnerItem)
+                {
+                    if (p == btnGroup) { m_listMenuInEditMode.RemoveAt(i); break; }
+                }
+            }
+        }
+
         /// <summary>
         /// Chọn group đang được click
         /// </summary>
