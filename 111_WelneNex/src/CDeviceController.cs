@@ -767,6 +767,8 @@ namespace WelneNex
         {
             try
             {
+                timerSearchCard.Stop();
+                timerIOCheck.Stop();
                 _Alarm.Close();
                 CMainControl.AddReportLog("DeviceController Stopping", 1);
                 // The worker checks this flag between 100 ms sleeps, so it exits shortly after.
