@@ -83,6 +83,7 @@ namespace WelneNex
             // only restart the 5-second wait while no flash or end has happened.
             if (m_Setting.m_listNumberAssign.FirstOrDefault(d => d.m_strSymbol == strNumber) != null)
             {
+                m_timer.Stop();
                 m_State = EState.HookFlash;
                 m_evtHookFlash?.Invoke(this, strNumber);
             }
