@@ -128,15 +128,18 @@ namespace WelneNex
                     {
                         bool bValidPacket = true;
                         listPackets.Add(CreatePacketListForAllIndex(packet));
-                        for (int i = 0; i < listPacket.Count; i++)
+                        int iPos = listPacket.IndexOf(packet);
+                        if (iPos > 0) bValidPacket &= device.ControlCommandService.WriteToCard(listPacket.GetRange(0, iPos));
+                        for (int i = 0; i < listPackets[0].Count; i++)
                         {
                             List<CMsgPacket> list = new List<CMsgPacket>();
                             for (int j = 0; j < listPackets.Count; j++)
                             {
                                 list.Add(listPackets[j][i]);
                             }
-                            bValidPacket = SendToCard(device, list);
+                            bValidPacket &= SendToCard(device, list);
                         }
+                        if (iPos + 1 < listPacket.Count) bValidPacket &= SendToCard(device, listPacket.GetRange(iPos + 1, listPacket.Count - iPos - 1));
                         return bValidPacket;
                     }
                     else
@@ -395,10 +398,14 @@ namespace WelneNex
 
         private static void AddToPacketRecFromCardList_Series(CDevice device, CMsgPacket packet, ref bool bMustBeDecode)
         {
-            clsPacketRecFromCard find = m_listPacketRecFromCard.FirstOrDefault(d =>
+            clsPacketRecFromCard find;
+            lock (_LocklistPacketRecFromCard)
+            {
+                find = m_listPacketRecFromCard.FirstOrDefault(d =>
                                  d.m_Packet.m_Subject.Code == packet.m_Subject.Code &&
                                  d.m_Device.DeviceInfo.CardJumper_UInt64 == device.DeviceInfo.CardJumper_UInt64 &&
                                  d.m_Packet.m_iIndexValue == packet.m_iIndexValue);
+            }
             if (find == null)
             {
                 lock (_LocklistPacketRecFromCard)
@@ -431,10 +438,14 @@ namespace WelneNex
         }
         private static void AddToPacketRecFromCardList_Splitable(CDevice device, CMsgPacket packet, ref bool bMustBeDecode)
         {
-            clsPacketRecFromCard find = m_listPacketRecFromCard.FirstOrDefault(d =>
+            clsPacketRecFromCard find;
+            lock (_LocklistPacketRecFromCard)
+            {
+                find = m_listPacketRecFromCard.FirstOrDefault(d =>
                                  d.m_Packet.m_Subject.Code == packet.m_Subject.Code &&
                                  d.m_Device.DeviceInfo.CardJumper_UInt64 == device.DeviceInfo.CardJumper_UInt64 &&
                                  d.m_Packet.m_iIndexValue == packet.m_iIndexValue);
+            }
             if (find == null)
             {
                 lock (_LocklistPacketRecFromCard)
@@ -2498,8 +2509,12 @@ namespace WelneNex
                         {
                             iIndexValue = -1;
                         }
-                        clsPacketRecFromCard find = m_listPacketRecFromCard.FirstOrDefault(d =>
+                        clsPacketRecFromCard find;
+                        lock (_LocklistPacketRecFromCard)
+                        {
+                            find = m_listPacketRecFromCard.FirstOrDefault(d =>
                                                         d.m_Packet.m_Subject.Code == iSubjectCode && d.m_Packet.m_iIndexValue == iIndexValue);
+                        }
                         if (find != null)
                         {
                             //1400.07.07 Free lock exception
