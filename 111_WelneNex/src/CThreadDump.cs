@@ -211,7 +211,10 @@ namespace WelneNex
                 // The file name combines the card id in hex with a dashed timestamp, so repeated
                 // dumps of one card do not collide.
                 _filePath = "card-" + Device.DeviceInfo.CardJumper_UInt64.ConvertToHex() + "-" + DateTimeService.GetFullDashedDateTime() + ".bin";
-                Start(0, 1);
+                if (Start(0, 1) != CallResult.SUCESS)
+                {
+                    return CallResult.ERROR;
+                }
                 CMainControl.AddReportLog("CardJumper: " + Device.DeviceInfo.CardJumper_UInt64.ConvertToHex() + " UsbId: " + Device.DeviceInfo.UsbId + " - Device Dump Started Successfully",1);
 
                 return CallResult.SUCESS;
@@ -423,30 +426,32 @@ namespace WelneNex
                         #region Dump
                         case 1:
                             {
+                                byte[] buffer2 = new byte[BufferSize];
+                                byte[] buffer3 = new byte[BufferSize];
                                 int status1 = _rd1BufferReader.Pop(ref buffer, BufferSize);
-                                int status2 = _rd2BufferReader.Pop(ref buffer, BufferSize);
-                                int status3 = _rd3BufferReader.Pop(ref buffer, BufferSize);
+                                int status2 = _rd2BufferReader.Pop(ref buffer2, BufferSize);
+                                int status3 = _rd3BufferReader.Pop(ref buffer3, BufferSize);
 
                                 // A stream is waited for only when the device reports having it.
                                 // Absent streams never block the loop.
-                                if (Device.DeviceInfo.HasRead1 && status1 == CWriteBuffer.QUEUE_EMPTY)
+                                while (Device.DeviceInfo.HasRead1 && status1 == CWriteBuffer.QUEUE_EMPTY && !Terminated)
                                 {
                                     CMainControl.AddReportLog("In thread dump (save file) -> Read1 is empty, Sleep for 20 second",1);
                                     Thread.Sleep(20);
-                                    continue;
+                                    status1 = _rd1BufferReader.Pop(ref buffer, BufferSize);
                                 }
-                                if (Device.DeviceInfo.HasRead2 && status2 == CWriteBuffer.QUEUE_EMPTY)
+                                while (Device.DeviceInfo.HasRead2 && status2 == CWriteBuffer.QUEUE_EMPTY && !Terminated)
                                 {
                                     CMainControl.AddReportLog("In thread dump (save file) -> Read2 is empty, Sleep for 20 second",1);
                                     Thread.Sleep(20);
-                                    continue;
+                                    status2 = _rd2BufferReader.Pop(ref buffer2, BufferSize);
                                 }
 
-                                if (Device.DeviceInfo.HasRead3 && status3 == CWriteBuffer.QUEUE_EMPTY)
+                                while (Device.DeviceInfo.HasRead3 && status3 == CWriteBuffer.QUEUE_EMPTY && !Terminated)
                                 {
                                     CMainControl.AddReportLog("In thread dump (save file) -> Read3 is empty, Sleep for 20 second",1);
                                     Thread.Sleep(20);
-                                    continue;
+                                    status3 = _rd3BufferReader.Pop(ref buffer3, BufferSize);
                                 }
 
                                 // Only streams that returned QUEUE_NOERROR contribute, so the
@@ -457,11 +462,11 @@ namespace WelneNex
                                 }
                                 if (status2 == CWriteBuffer.QUEUE_NOERROR)
                                 {
-                                    listBytes.AddRange(buffer);
+                                    listBytes.AddRange(buffer2);
                                 }
                                 if (status3 == CWriteBuffer.QUEUE_NOERROR)
                                 {
-                                    listBytes.AddRange(buffer);
+                                    listBytes.AddRange(buffer3);
                                 }
                             }
                             break;
@@ -719,9 +724,16 @@ namespace WelneNex
                                     if (lStatus)
                                     {
                                         int indexR = voiceChannel.RightBufferIndex - (rightRd - 1) * 32;
-                                        // When both sides share a stream, the right side pops the
-                                        // next 4096-byte block, not the same one the left came
-                                        // from.
+                                        // When both sides share a stream, the right side is taken
+                                        // from the same 4096-byte block the left came from.
+                                        if (rightRd == leftRd)
+                                        {
+                                            Array.Copy(buffer, indexR * 128, bytes128R, 0, 128);
+                                        }
+                                        else
+                                        do
+                                        {
+                                        rStatus = true;
                                         switch (rightRd)
                                         {
                                             case 1:
@@ -767,6 +779,11 @@ namespace WelneNex
                                                 }
                                                 break;
                                         }
+                                        if (!rStatus)
+                                        {
+                                            Thread.Sleep(20);
+                                        }
+                                        } while (!rStatus && !Terminated);
 
                                     }
 
