@@ -1,5 +1,6 @@
 using LanriLio;
 using System;
+using System.Globalization;
 using System.Linq;
 using System.Timers;
 using static LanriLio.CXmlStructure;
@@ -34,7 +35,7 @@ namespace WelneNex
                 {
                     try
                     {
-                        m_iInterval = 1000 * Convert.ToDouble( findFunctionInfo.WDTimer.Name);
+                        m_iInterval = 1000 * Convert.ToDouble( findFunctionInfo.WDTimer.Name, CultureInfo.InvariantCulture);
                         m_bSentToCard = true;
                     }
                     catch { }
@@ -49,7 +50,7 @@ namespace WelneNex
                 {
                     try
                     {
-                        m_iInterval = 1000 * Convert.ToDouble(findFunctionInfo.WDTimer.Name);
+                        m_iInterval = 1000 * Convert.ToDouble(findFunctionInfo.WDTimer.Name, CultureInfo.InvariantCulture);
                         m_bSentToClient = true;
                     }
                     catch { }
