@@ -158,8 +158,7 @@ namespace WelneNex
                             for (int i = 0; i < 128; i++)
                                 res[i] = m_bHexValue;
 
-                            // Counter values 0..13 give 14 frames before the stop, and the counter
-                            // is reset only on the stopping frame.
+                            // Counter values 0..13 give 14 frames before the stop.
                             if (m_iHexSendCounter == 13)
                             {
                                 Stop();
@@ -330,6 +329,9 @@ namespace WelneNex
                         else
                         {
                             m_bIsInMiddleOfTheFile = true;
+                            m_Mode = mode;
+                            m_iIndexOfFile = 0;
+                            m_iHexSendCounter = 0;
                             m_strFilePath = strCompletePath;
                         }
                     }
@@ -394,6 +396,7 @@ namespace WelneNex
                         m_bIncValue = 0x7;
                         m_strFilePath = "";
                         m_iIndexOfFile = 0;
+                        m_iHexSendCounter = 0;
                         m_evtStopHexJob?.Invoke(m_iIndex);
                     }
                     else if (m_Mode == eMode.Once_File)
@@ -404,6 +407,7 @@ namespace WelneNex
                         {
                             // Once_File falls back to 14 frames of 0xd5, after which the Hex stop
                             // reports the end to the client and the card.
+                            m_bIsInMiddleOfTheFile = false;
                             m_Mode = eMode.Hex;
                             m_bHexValue = 0xd5;
                         }
@@ -451,6 +455,7 @@ namespace WelneNex
 
                         if (m_qOnceFile.Count == 0)
                         {
+                            m_bIsInMiddleOfTheFile = false;
                             m_Mode = eMode.Hex;
                             m_bHexValue = 0xd5;
                         }
@@ -502,6 +507,7 @@ namespace WelneNex
         private eWriteType m_writeType = eWriteType.Buffer;
 
         private List<CBufferJob> m_listJob = new List<CBufferJob>();
+        private readonly object m_objJobLock = new object();
 
         private ConcurrentQueue<CBuffToWrite> m_qReadyToWrite = new ConcurrentQueue<CBuffToWrite>();
         private ConcurrentQueue<CBuffToWrite> m_qSaveWrite = new ConcurrentQueue<CBuffToWrite>();
@@ -591,6 +597,8 @@ namespace WelneNex
         {
             // Device and write type are shared by all channels, so the latest call decides the
             // message type and target device for every stop and play report.
+            lock (m_objJobLock)
+            {
             m_device = device;
             m_writeType = type;
             // Play start goes to the card only when the channel goes from Null to working;
@@ -598,6 +606,7 @@ namespace WelneNex
             if (m_listJob[iBuffIndex].HasJob() == false)
                 SendIVRPlay(iIndex, true);
             m_listJob[iBuffIndex].Start(iIndex, mode, bHexValue, strFilePath);
+            }
             CMainControl.AddReportLog($@"Define Job, Bufferindex: {iBuffIndex}, Mode: {mode.ToString()}, HexVal: {bHexValue.ToString()}, FilePath: {strFilePath}");
         }
 
@@ -607,7 +616,8 @@ namespace WelneNex
         /// <param name="type"></param>
         public void CloseJob(int iBuffIndex)
         {
-            m_listJob[iBuffIndex].Stop();
+            lock (m_objJobLock)
+                m_listJob[iBuffIndex].Stop();
             CMainControl.AddReportLog($@"Close Job, Bufferindex: {iBuffIndex}");
         }
 
@@ -616,7 +626,8 @@ namespace WelneNex
         /// </summary>
         public void ClearJobs(int iBuffIndex)
         {
-            m_listJob[iBuffIndex].Clear();
+            lock (m_objJobLock)
+                m_listJob[iBuffIndex].Clear();
             CMainControl.AddReportLog($@"Clear Jobs, Bufferindex: {iBuffIndex}");
         }
 
@@ -750,9 +761,12 @@ namespace WelneNex
             }
             CBuffToWrite cBuffToWrite = new CBuffToWrite();
             cBuffToWrite.InitBuff(iLastIndex + 1);
-            for (int i = 0; i <= iLastIndex; i++)
+            lock (m_objJobLock)
             {
-                cBuffToWrite.SetBuff(m_listJob[i].CreateBuff(), i);
+                for (int i = 0; i <= iLastIndex; i++)
+                {
+                    cBuffToWrite.SetBuff(m_listJob[i].CreateBuff(), i);
+                }
             }
             return cBuffToWrite;
         }
