@@ -105,6 +105,10 @@ namespace WelneNex.Services
                             _device.m_msgProcessor.ProcessMessage_WithDD(buff);
                         }
                     }
+                    else
+                    {
+                        Thread.Sleep(1);
+                    }
 
                 }
                 catch (Exception ex)
@@ -483,6 +487,8 @@ namespace WelneNex.Services
             {
                 CMainControl.AddReportLog($"UsbId: {_device.DeviceInfo.UsbId} E1 Number: {e1Number} Page Number: {pageNumber} Address: {address} - E1ReadRequest Started", 1);
 
+                m_bRdCtrlIsValidToReadForThread = false;
+
                 const int MESSAGE_BUFFER_SIZE = 64;
                 var buff = new byte[MESSAGE_BUFFER_SIZE];
                 buff.Clear();
@@ -506,7 +512,8 @@ namespace WelneNex.Services
                 buff.Clear();
 
                 // A synchronous read on the same IN endpoint that the background thread also
-                // reads. The reply can be consumed by either reader.
+                // reads. The background thread is paused for this call, but a read it had
+                // already started can still consume the reply.
                 if (!ReadFromControlEndpoint(ref buff, ref bufferReadLength))
                 {
                     CMainControl.AddErrorLog($"CardJumper: {LanriLio.CGeneral.ConvertToHex(_device.DeviceInfo.CardJumper_UInt64)} - UsbId: {_device.DeviceInfo.UsbId} - Length of Buff Read From Control Endpoint Is Invalid. Length: {bufferReadLength}", 1);
@@ -534,6 +541,10 @@ namespace WelneNex.Services
             {
                 CMainControl.AddExceptionLog("E1 Read - " + ex.Message, 1);
                 return -1;
+            }
+            finally
+            {
+                m_bRdCtrlIsValidToReadForThread = true;
             }
         }
 
