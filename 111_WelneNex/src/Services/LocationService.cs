@@ -10,10 +10,10 @@ namespace WelneNex.Services
     {
         public static string GetAssemblyPath()
         {
-            var info = Path.GetDirectoryName(new System.Uri(Assembly.GetExecutingAssembly().CodeBase).AbsolutePath);
+            var info = Path.GetDirectoryName(System.Uri.UnescapeDataString(new System.Uri(Assembly.GetExecutingAssembly().CodeBase).AbsolutePath));
             if (info == null) return string.Empty;
-            // Only %20 is turned back into a space. Other escaped characters stay encoded.
-            return info.Replace("%20", " ");
+            // All escaped characters are turned back into their original form.
+            return info;
         }
     }
 }
