@@ -662,9 +662,10 @@ namespace BrabeZa
         {
             try
             {
-                // Only card and channel identify a popup; the server arguments are ignored, so
-                // equal card and channel numbers from two servers share one popup.
-                return m_listWindows.FirstOrDefault(d => d.m_iCardNum == iCard && d.m_iChannelNum == iChannel);
+                // Card, channel and recorder server id identify a popup; the names are not
+                // compared.
+                return m_listWindows.FirstOrDefault(d => d.m_iCardNum == iCard && d.m_iChannelNum == iChannel
+                && d.m_strRecordServerTF_Id == strRecordServerTF_Id);
             }
             catch
             {
