@@ -194,7 +194,10 @@ namespace BrabeZa
             // Null or empty input counts as zero seconds. SUM and AVG over no matching calls
             // return NULL, and DBNull.ToString() yields an empty string, so such a figure is shown
             // as 00:00:00.
-            int iInputSecond = string.IsNullOrEmpty(strSecond) ? 0 : Convert.ToInt32(strSecond);
+            int iInputSecond = 0;
+            // Text that is not a whole number, such as "Error", is shown as it is.
+            if (!string.IsNullOrEmpty(strSecond) && !int.TryParse(strSecond, out iInputSecond))
+                return strSecond;
             // Splits whole seconds into hours, minutes and seconds: 3725 gives 01:02:05. Hours are
             // not wrapped at 24, so 90000 gives 25:00:00, and an hour count of three digits widens
             // the text beyond the "00" pattern.
@@ -420,17 +423,19 @@ namespace BrabeZa
                 if (dtTemp.Rows.Count > 0)
                 {
                     int ieSum = 0;
+                    int ieCount = 0;
                     for (int i = 0; i < dtTemp.Rows.Count; i++)
                     {
                         if (dtTemp.Rows[i][0] != DBNull.Value)
                         {
                             ieSum += Convert.ToInt32(dtTemp.Rows[i][0].ToString());
+                            ieCount++;
                         }
                     }
                     // This is an integer average of the per-row values the combined query returns,
                     // not of individual calls. For example, rows holding 100 and 51 give 151 / 2 =
                     // 75, and integer division drops the half.
-                    int ieResult = ieSum / dtTemp.Rows.Count;
+                    int ieResult = ieCount > 0 ? ieSum / ieCount : 0;
                     return ieResult.ToString();
                 }
                 else
@@ -652,16 +657,18 @@ namespace BrabeZa
                 if (dtTemp.Rows.Count > 0)
                 {
                     int ieSum = 0;
+                    int ieCount = 0;
                     for (int i = 0; i < dtTemp.Rows.Count; i++)
                     {
                         if (dtTemp.Rows[i][0] != DBNull.Value)
                         {
                             ieSum += Convert.ToInt32(dtTemp.Rows[i][0].ToString());
+                            ieCount++;
                         }
                     }
                     // Integer average of the per-row values, as in the number variant: rows of 100
                     // and 51 give 75.
-                    int ieResult = ieSum / dtTemp.Rows.Count;
+                    int ieResult = ieCount > 0 ? ieSum / ieCount : 0;
                     return ieResult.ToString();
                 }
                 else
