@@ -71,9 +71,8 @@ namespace TaldeNor
         }
 
         /// <summary>
-        /// Reads the paths whose RecorderServerPointer equals the given server TF_Id. Unlike the
-        /// server password, a path password that fails to decrypt aborts the loop, so later paths
-        /// are dropped and the list is returned partial.
+        /// Reads the paths whose RecorderServerPointer equals the given server TF_Id. As with the
+        /// server password, a path password that fails to decrypt is kept as the raw stored text.
         /// </summary>
         private static List<ucRecorderServer.clsRecordServerPath> GetPath(string strConnectionString, string strRecordServerId)
         {
@@ -88,7 +87,15 @@ namespace TaldeNor
                     string strTFId = ds.Tables[0].Rows[i]["TF_Id"].ToString();
                     string strPath = ds.Tables[0].Rows[i]["Path"].ToString();
                     string strUserName = ds.Tables[0].Rows[i]["UserName"].ToString();
-                    string password = clsStringCipher.Decrypt(ds.Tables[0].Rows[i]["Password"].ToString(), "ENCRYPTION_KEY_PLACEHOLDER");
+                    string password = "";
+                    try
+                    {
+                        password = ds.Tables[0].Rows[i]["Password"].ToString().Length == 0 ? "" : clsStringCipher.Decrypt(ds.Tables[0].Rows[i]["Password"].ToString(), "ENCRYPTION_KEY_PLACEHOLDER");
+                    }
+                    catch
+                    {
+                        password = ds.Tables[0].Rows[i]["Password"].ToString();
+                    }
                     int iPathType = Convert.ToInt32(ds.Tables[0].Rows[i]["Type"].ToString());
                     // Only the text "1" counts as true for both flags.
                     bool bShadow = ds.Tables[0].Rows[i]["IsShadow"].ToString() == "1" ? true : false;
