@@ -292,8 +292,13 @@ namespace TaldeNor
             }
             else
             {
-                dgvRecordServerPath.Rows[iRowIndex].Cells[clsRecordServerPath.m_ColAuthenticationStatus].Value = imageList1.Images[2];
                 bResult = true;
+                if (iType == clsRecordServerPath.m_cAsteriskRecorder)
+                {
+                    string strIp = cmbIP.Text.Length > 0 ? cmbIP.Text : txtBoxRecordServerName.Text;
+                    bResult = Autentication(strIp, dgvRecordServerPath.Rows[iRowIndex].Cells[clsRecordServerPath.m_ColUserName].Value.ToString(), GetPassword(iRowIndex), iType);
+                }
+                dgvRecordServerPath.Rows[iRowIndex].Cells[clsRecordServerPath.m_ColAuthenticationStatus].Value = imageList1.Images[bResult ? 2 : 1];
             }
             Application.DoEvents();
             return bResult;
