@@ -15,6 +15,7 @@ namespace CalneNex
 
         private Thread m_thMain;
         private bool m_bContinue = true;
+        private readonly object m_lock = new object();
 
         static void Main(string[] args)
         {
@@ -39,10 +40,13 @@ namespace CalneNex
         /// </summary>
         public void Stop()
         {
-            m_bContinue = false;
-            for (int i = 0; i < m_listRecordServers.Count; i++)
+            lock (m_lock)
             {
-                m_listRecordServers[i].StopProcess();
+                m_bContinue = false;
+                for (int i = 0; i < m_listRecordServers.Count; i++)
+                {
+                    m_listRecordServers[i].StopProcess();
+                }
             }
         }
 
@@ -69,10 +73,13 @@ namespace CalneNex
                 }
             }
 
-            // This also runs after Stop ends the wait, so servers can still be started then.
-            for (int i = 0; i < m_listRecordServers.Count; i++)
+            // Servers are started only if Stop has not run.
+            lock (m_lock)
             {
-                m_listRecordServers[i].StartProcess();
+                for (int i = 0; m_bContinue && i < m_listRecordServers.Count; i++)
+                {
+                    m_listRecordServers[i].StartProcess();
+                }
             }
         }
     }
