@@ -420,6 +420,8 @@ namespace TelsaServer
                             {
                                 m_LogFile.AddReportLog("STATE --> StartProjects", 1, 3);
 
+                                m_qProjects.Clear();
+
                                 List<clsSharedColumnTelsaFrameWork_CacheRow> lstId = this.GetSubserviceExe();
                                 List<clsSharedColumnTelsaFrameWork_CacheRow> listIds = lstId.ToList();
 
