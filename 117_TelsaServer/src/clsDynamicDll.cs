@@ -35,13 +35,15 @@ namespace TelsaServer
                         object obj = Activator.CreateInstance(type);
                         MethodInfo x = type.GetMethod("OnStart");
                         // The arguments must match OnStart's parameters. Any failure here is
-                        // silently dropped by the catch below.
+                        // passed on to the caller by the catch below.
                         x.Invoke(obj, new object[] {m_strElriRixConnectionString,0,"",0});
                     }
                 }
             }
             catch (Exception)
-            { }
+            {
+                throw;
+            }
         }
        
         public string Stop()
