@@ -376,23 +376,24 @@ namespace TFExcelTools
                     if (listColumn[i].m_ColShow != null && listColumn[i].m_colFK != null)
                     {
                         string strTbl1 = "";
-                        // The alias is "t" plus the FK table's position in lstTbl: the first
-                        // distinct FK table is t0, the next t1.
+                        // The alias is "t" plus the join's position in lstTbl: the first
+                        // distinct join is t0, the next t1.
+                        string strKey = listColumn[i].m_colFK.m_strTableName + "|" + listColumn[i].m_strName + "|" + listColumn[i].m_colFK.m_strName;
                         for (int k = 0; k < lstTbl.Count; k++)
                         {
-                            if (lstTbl[k] == listColumn[i].m_colFK.m_strTableName)
+                            if (lstTbl[k] == strKey)
                             {
                                 strTbl1 = "t" + k.ToString();
                             }
                         }
                         if (strTbl1.Length == 0)
                         {
-                            lstTbl.Add(listColumn[i].m_colFK.m_strTableName);
+                            lstTbl.Add(strKey);
                             strTbl1 = "t" + (lstTbl.Count - 1).ToString();
+                            // An inner join leaves out base rows whose key has no match in the
+                            // referenced table.
+                            strTbl += " inner join [dbo].[" + EscapeName(listColumn[i].m_colFK.m_strTableName) + "] as " + strTbl1 + " on t.[" + EscapeName(listColumn[i].m_strName) + "] = " + strTbl1 + ".[" + EscapeName(listColumn[i].m_colFK.m_strName) + "]";
                         }
-                        // An inner join leaves out base rows whose key has no match in the
-                        // referenced table.
-                        strTbl += " inner join [dbo].[" + EscapeName(listColumn[i].m_colFK.m_strTableName) + "] as " + strTbl1 + " on t.[" + EscapeName(listColumn[i].m_strName) + "] = " + strTbl1 + ".[" + EscapeName(listColumn[i].m_colFK.m_strName) + "]";
                         // The output column takes the display column's name, not the base
                         // column's.
                         strCol += strTbl1 + ".[" + EscapeName(listColumn[i].m_ColShow.m_strName) + "] as [" + EscapeName(listColumn[i].m_ColShow.m_strName) + "]";
@@ -574,10 +575,10 @@ namespace TFExcelTools
                 var header = string.Join(",", columnNames.Select(name => $"\"{name}\""));
                 lines.Add(header);
 
-                // Values are formatted by string interpolation. A DBNull value becomes "" and a
-                // row of 1 and abc becomes "1","abc".
+                // Values are converted to text with any double quote doubled. A DBNull value
+                // becomes "" and a row of 1 and abc becomes "1","abc".
                 var valueLines = dt.AsEnumerable()
-                                   .Select(row => string.Join(",", row.ItemArray.Select(val => $"\"{val}\"")));
+                                   .Select(row => string.Join(",", row.ItemArray.Select(val => "\"" + Convert.ToString(val).Replace("\"", "\"\"") + "\"")));
 
                 lines.AddRange(valueLines);
                 // The whole file is built in memory first, so nothing is written if building
@@ -627,12 +628,15 @@ namespace TFExcelTools
                         // The sleeps add at least 1 ms per cell and 10 ms per row. A 100-row,
                         // 10-column grid takes at least 2 s longer.
                         Thread.Sleep(1);
-                        // Null values and image cells are written as empty fields. Other values
-                        // are written unquoted.
+                        // Null values and image cells are written as empty fields. A value with a
+                        // comma, double quote or line break is written in double quotes.
                         if (dgv.Rows[i].Cells[j].Value != null && !(dgv.Rows[i].Cells[j] is DataGridViewImageCell))
                         {
 
-                            sw.Write(dgv.Rows[i].Cells[j].Value + ",");
+                            string strValue = Convert.ToString(dgv.Rows[i].Cells[j].Value);
+                            if (strValue.IndexOfAny(new[] { ',', '"', '\r', '\n' }) >= 0)
+                                strValue = "\"" + strValue.Replace("\"", "\"\"") + "\"";
+                            sw.Write(strValue + ",");
 
                         }
                         else
