@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Data;
 using System.Linq;
+using System.Text.RegularExpressions;
 using System.Threading;
 
 namespace TFHorizontalTable
@@ -1486,10 +1487,9 @@ namespace TFHorizontalTable
                     if (listCommandId.Count == 1)
                     {
                         clsUnlimitedCommand.clsDecodedUnlimitedCommandString command2 = GetCommand(listCommandId[0].m_strId);
-                        // Here the table name is built from the relation id. The name used at
-                        // creation comes from the relation's data, so the two names match only
-                        // when the id and the data are equal.
-                        string strTableName = "HZRelationalTbl_" + listRelation[i].m_strId;
+                        // The table name is built the same way as at creation, from the
+                        // relation's data.
+                        string strTableName = CreateRelationTableNameType1(listRelation[i].m_strId, listRelation[i].m_strData);
                         string strTableUIName = listRelation[i].m_strData;
 
                         string strDeleteAll = "Delete from [" + EscapeSqlIdentifier(strTableName) + "]";
@@ -1922,9 +1922,9 @@ namespace TFHorizontalTable
 								string strPKColumnIdMaster = "";
 								string strDataColumnIdMaster = "";
 								CreateRelationalTableType2InTF(strUnlimitedCommandId, strCategoryId, strRelation2TableId, listAllRelationType2, strNodeValue, strPKColumnId, strDataColumnId, ref strTableUINameMaster, ref strPKColumnIdMaster, ref strDataColumnIdMaster,listAllRelationType1, listAllRelationType2);
-								// An FK to the master table is added only when some relation
-								// exists. With none, strTableUINameMaster would still be empty.
-								if (listAllRelationType1.Count != 0 || listAllRelationType2.Count != 0)
+								// An FK to the master table is added only when a type 2 relation
+								// exists. Without one, strTableUINameMaster would still be empty.
+								if (listAllRelationType2.Count != 0)
 									m_TFMng.InsertFKColumn(strColumnRelationId, BRADATEC.clsGeneralTools.CreateGuid(), CreateFKColumnName(strTableUINameMaster), strPKColumnIdMaster, strDataColumnIdMaster, strTableUINameMaster);
                             }
                         }
@@ -2192,8 +2192,8 @@ namespace TFHorizontalTable
 
                     // The generated script uses "GO" as a batch separator. The server does not
                     // accept that word, so the script is cut into separate commands here. The
-                    // split matches "GO" anywhere in the text, including inside a name.
-                    string[] list = strScript.Split(new string[] { "GO" }, StringSplitOptions.RemoveEmptyEntries);
+                    // split matches "GO" only as a whole word, so a longer name holding it is kept.
+                    string[] list = Regex.Split(strScript, @"\bGO\b");
                     for (int i = 0; i < list.Count(); i++)
                     {
                         string strlog = "";
@@ -2224,10 +2224,9 @@ namespace TFHorizontalTable
                         RaisedLog(eLogType.Error, "Cannot create table in sql : " + (listTableName.Count != 1 ? listUnlimitedCommandHZs[j].m_strData : listTableName[0].m_strData));
                     }
                 }
-                // The child commands are created only when at least one entry exists under the
-                // first lookup. With none, the method stops here and returns false, even though
-                // this command's own tables were created in the loop above.
-                if (listUnlimitedCommandType2InterfaceAsDetail.Count > 0)
+                // The child commands are created when this command has a table or any child
+                // entry. With neither, the method stops here and returns false.
+                if (listUnlimitedCommandHZs.Count > 0 || listUnlimitedCommandType2InterfaceAsDetail.Count > 0 || listUnlimitedCommandValidData.Count > 0 || listUnlimitedCommandType2Interface.Count > 0 || m_TFMng.FindDetailOfRelation(strUnlimitedCommandId, "f86f84ff-9ced-4658-b31c-24a8aea11b65").Count > 0)
                 {
 					for (int i = 0; i < listUnlimitedCommandValidData.Count; i++)
 					{
@@ -2478,10 +2477,9 @@ namespace TFHorizontalTable
 					flag &= (UpdateWithRelationColumn(listFKRelation, listResult[i].m_strId, strTableName, strPK, listAllRelationType1, listAllRelationType2, strUnlimitedCommandId));
                     if (strFKRefId.Length != 0)
                     {
-                        // This branch depends on listValidData, the command's valid-data commands,
-                        // not on listValidData1, which chose the insert form above. The WHERE
-                        // clause has to match whichever column the insert actually filled.
-                        if (listValidData.Count == 0)
+                        // This branch depends on listValidData1, which chose the insert form
+                        // above, so the WHERE clause matches the column the insert filled.
+                        if (listValidData1.Count == 0)
                         {
                             string strColumnRefName = CreateFKColumnName(strRefUITableName);
                             // The "is null" condition means an FK to the parent row is set only
