@@ -979,9 +979,10 @@ namespace TFHorizontalTable
             string strError = "";
 
             // Reuses the id of an existing relation of this kind when one is found, and takes a
-            // new GUID otherwise. The insert below runs in both cases. Whether a second insert
-            // with an existing id fails or duplicates depends on InsertIntoNorvivexFrameWork.
+            // new GUID otherwise. The insert below runs only when no row with that id exists yet.
             strOtherTableRelationIdId = GetIdForUnlimitedRefCommandRelation(strUnlimitedCommandId);
+            if (m_DB.GetRow(strOtherTableRelationIdId, ref strError).m_strID != "")
+                return b;
 
             b &=
                 m_DB.
