@@ -154,6 +154,18 @@ namespace TFUITable
             {
 
                 SetLogEvent("Exception : " + ex.Message, false);
+                try
+                {
+                    if (excelWorkbook != null) excelWorkbook.Close(false);
+                    excelApp.Quit();
+                }
+                catch (Exception exClose)
+                {
+                    SetLogEvent("Unable to close Excel " + exClose.Message, false);
+                }
+                if (excelWorkSheet != null) ReleaseObject(excelWorkSheet);
+                if (excelWorkbook != null) ReleaseObject(excelWorkbook);
+                ReleaseObject(excelApp);
                 return false;
             }
         }
