@@ -179,7 +179,7 @@ namespace TFUITable
                 List<DraleDor.clsSharedColumnTelsaFrameWork_CacheRow> rr3 = m_TF.MainFunc(m_arrTFInput, null);
                 if (rr3.Count != 0)
                 {
-                    List<DraleDor.clsSharedColumnTelsaFrameWork_CacheRow> rr4 = GetAllProperties(rr[0].m_strId);
+                    List<DraleDor.clsSharedColumnTelsaFrameWork_CacheRow> rr4 = GetAllProperties(rr3[0].m_strId);
                     colFKShow = ReadColumn(rr3[0].m_strId, rr1[0].m_strId, rr4, false); ;
                 }
                 else
