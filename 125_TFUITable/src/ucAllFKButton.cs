@@ -35,6 +35,10 @@ namespace TFUITable
         {
             // Clearing the list as well as the panel lets a table seen before get a new button.
             // Resetting the Y position starts the next button at the top again.
+            for (int i = 0; i < m_listButton.Count; i++)
+            {
+                m_listButton[i].m_Button.Dispose();
+            }
             m_listButton.Clear();
             m_iYLocation = 0;
             pnlFKButtons.Controls.Clear();
