@@ -153,6 +153,19 @@ public class WriteJobTests
         for (int i = 0; i < 14; i++) job.CreateBuff();
         Assert.False(job.HasJob());
     }
+
+    // A second Once_File sent while the first one's 0xd5 frames run plays at once.
+    [Fact]
+    public void OnceFileSentDuringTheSilenceAfterAnotherIsPlayed()
+    {
+        string path = Path.GetTempFileName();
+        File.WriteAllBytes(path, Enumerable.Range(0, 256).Select(i => (byte)i).ToArray());
+        var job = new CWrite.CBufferJob();
+        job.Start(0, CWrite.CBufferJob.eMode.Once_File, 0, path);
+        for (int i = 0; i < 5; i++) job.CreateBuff();
+        job.Start(0, CWrite.CBufferJob.eMode.Once_File, 0, path);
+        Assert.Equal(File.ReadAllBytes(path), job.CreateBuff().Concat(job.CreateBuff()));
+    }
 }
 
 // The service started once with one CyUSB stand-in card (its pipes report the card's structure
