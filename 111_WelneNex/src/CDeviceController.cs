@@ -99,7 +99,7 @@ namespace WelneNex
         /// Stop followed by Start resets the elapsed count, so the next scan comes a full interval
         /// after the last card was queued.
         /// </summary>
-        public void ResatrtSearchTimer()
+        public void RestartSearchTimer()
         {
             timerSearchCard.Stop();
             timerSearchCard.Start();
@@ -115,7 +115,7 @@ namespace WelneNex
             SendCardInitPacket(device.DeviceInfo.CardJumper_UInt64, Convert.ToInt32(device.DeviceInfo.UsbId), 1);
             CMainControl.AddReportLog("CardJumper: " + CGeneral.ConvertToHex(device.DeviceInfo.CardJumper_UInt64) + " UsbId: " + device.DeviceInfo.UsbId + " - Push to InitCardQueue", 1);
             m_bBreakTheSleepForPop = true;
-            ResatrtSearchTimer();
+            RestartSearchTimer();
         }
 
         /// <summary>

@@ -114,7 +114,7 @@ namespace WelneNex
 
         public void ResetSearchCardTimer()
         {
-            _deviceController.ResatrtSearchTimer();
+            _deviceController.RestartSearchTimer();
         }
 
         public static void SetAddLogFlag(bool bAddLog)
