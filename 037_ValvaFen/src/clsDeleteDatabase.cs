@@ -44,8 +44,8 @@ namespace ValvaFen
                 bDeleteDB = GetSettingDeleteDB();
             }
 
-            // The month count is read once. A value of 0 only makes the loop below idle, and the
-            // setting is not read again.
+            // The month count is read here. A value of 0 makes the loop below idle and read the
+            // setting again.
             int iMonthForSetting = GetSettingMonth();
             clsMain.g_LogMng.AddReportLog("Delete Old Tables Setting : " + iMonthForSetting, (sbyte)MSILog.clsLog.MessageTypes.TRACE, (Int64)MSILog.clsLog.MessageDestination.FILE_CONSOLE);
             while (m_bContinu)
@@ -61,6 +61,7 @@ namespace ValvaFen
                         {
                             System.Threading.Thread.Sleep(1000);
                         }
+                        iMonthForSetting = GetSettingMonth();
                     }
                     else
                     {
