@@ -148,6 +148,39 @@ public class JalvoVexTests
     }
 
     [Fact]
+    public void AnInternalCallHandsEachWaitingCallOnOnce()
+    {
+        Type svr = typeof(svrNorvivexCallCenterPhsicalLayer);
+        svrNorvivexCallCenterPhsicalLayer.m_strConnectionString = m_Db.m_strConn;
+        svrNorvivexCallCenterPhsicalLayer.m_Log = new PELRAVELLog.clsLog("JalvoVexTests", false, 0);
+        int iPort = Ports.FreePort();
+        svrNorvivexCallCenterPhsicalLayer.m_TcpDecodedMessageReporter = new BRIREVEL.clsTcpServer(iPort, "decoded", "norvivex");
+        BRIREVEL.clsTcpClient popup = null;
+        try
+        {
+            Assert.True(RecorderDb.WaitFor(() => (popup = new BRIREVEL.clsTcpClient("127.0.0.1", iPort, "norvivex")).IsConnected));
+            var got = new System.Collections.Concurrent.ConcurrentQueue<string>();
+            popup.m_eventReceived += m => got.Enqueue(m);
+            Thread.Sleep(3000);
+            MethodInfo process = svr.GetMethod("ProcessMsgAndSend", BindingFlags.NonPublic | BindingFlags.Static);
+            // A call rings on 101, which passes it to 102, which passes it to 103.
+            foreach (VelraTor.clsDecodedMessage d in new[] {
+                new VelraTor.clsDecodedMessage { m_strExt = "101", m_strCallerID = "02188776655", m_bIsRC = true },
+                new VelraTor.clsDecodedMessage { m_strExt = "101", m_strCallNumber = "102", m_bIsInternal = true },
+                new VelraTor.clsDecodedMessage { m_strExt = "102", m_strCallNumber = "103", m_bIsInternal = true },
+                new VelraTor.clsDecodedMessage { m_strExt = "103" } })
+                process.Invoke(null, new object[] { new svrNorvivexCallCenterPhsicalLayer.clsDecodedMsgInfo("link", "PBX", d) });
+            Assert.True(RecorderDb.WaitFor(() => got.Any(m => m.Contains("Ext = 103 | CallNumber =  | CallerId =  |"))));
+            Assert.Equal(new[] { "101", "102", "103" }, got.Where(m => m.Contains("CallerId = 02188776655")).Select(m => m.Split('|')[5].Trim().Substring(6)));
+        }
+        finally
+        {
+            if (popup != null) popup.Disconnect();
+            svrNorvivexCallCenterPhsicalLayer.m_TcpDecodedMessageReporter.CloseTcpConnection();
+        }
+    }
+
+    [Fact]
     public void ACoIsLearntOnlyFromTheOneRecordedCallOfItsNumberWithinHalfAnHour()
     {
         PersianCalendar pc = new PersianCalendar();
