@@ -66,6 +66,15 @@ public class RalneTraTests
     }
 
     [Fact]
+    public void ANumberStoredWithThePrefixBeatsALongerNumberOfTheSameContact()
+    {
+        Exec("insert into tblIMS_CompanyPerson (TF_Id, iId, chPFName, chName, bDelete, chFax, chTel1, chMobile) values ('p4', 4, '', 'Depot', 0, '', '0098215559876', '21555987601')");
+        Assert.True(Find("215559876", out string strName, out int iPercent, out enumPhoneType eType));
+        Assert.Equal("Depot", strName);
+        Assert.Equal(enumPhoneType.Tel, eType);
+    }
+
+    [Fact]
     public void SeveralMatchingPeopleOrNoneGiveNoCaller()
     {
         Assert.False(Find("09129999999", out _, out _, out _));
