@@ -193,7 +193,7 @@ namespace ValvaFen
                 // A failed query is logged and returns an empty list, so that pass simply deletes
                 // nothing.
                 return (from DataRow d in dt.Rows
-                        select d.Field<string>("TABLE_NAME")).ToList(); ;
+                        select d.Field<string>("TABLE_NAME")).ToList();
             }
             else
             {
@@ -212,7 +212,7 @@ namespace ValvaFen
             if (clsGeneralTools.FillDataTable(m_strConnectionString, strQuery, out dt, out strError))
             {
                 return (from DataRow d in dt.Rows
-                        select d.Field<string>("TABLE_NAME")).ToList(); ;
+                        select d.Field<string>("TABLE_NAME")).ToList();
             }
             else
             {

@@ -178,7 +178,7 @@ namespace ValvaFen
             if (clsGeneralTools.FillDataTable(m_strConnectionString, strQuery, out dt, out strError))
             {
                 return (from DataRow d in dt.Rows
-                        select d.Field<string>("TABLE_NAME")).ToList(); ;
+                        select d.Field<string>("TABLE_NAME")).ToList();
             }
             else
             {
@@ -197,7 +197,7 @@ namespace ValvaFen
             if (clsGeneralTools.FillDataTable(m_strConnectionString, strQuery, out dt, out strError))
             {
                 return (from DataRow d in dt.Rows
-                        select d.Field<string>("TABLE_NAME")).ToList(); ;
+                        select d.Field<string>("TABLE_NAME")).ToList();
             }
             else
             {

@@ -137,7 +137,7 @@ namespace ValvaFen
             if (clsGeneralTools.FillDataTable(m_strConnectionString, strQuery, out dt, out strError))
             {
                 return (from DataRow d in dt.Rows
-                        select d.Field<string>("TABLE_NAME")).ToList(); ;
+                        select d.Field<string>("TABLE_NAME")).ToList();
             }
             else
             {
