@@ -41,8 +41,8 @@ namespace JalvoVex
             m_iRts = iRts;
 
             // Any nonzero value enables the line.
-            m_SerialPort.RtsEnable = iRts == 0 ? false : true;
-            m_SerialPort.DtrEnable = iDtr == 0 ? false : true;
+            m_SerialPort.RtsEnable = iRts != 0;
+            m_SerialPort.DtrEnable = iDtr != 0;
 
             m_SerialPort.PortName = strPortName;
             m_SerialPort.BaudRate = iBaudRate;
