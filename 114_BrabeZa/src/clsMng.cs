@@ -730,7 +730,7 @@ namespace BrabeZa
                 // A user without the setting (its sequence stays -1) sees popups; 1 shows them and
                 // any other value hides them.
                 int iShow = genSetting.GetIntValue("6ed8463f-73e3-4807-a738-c786ef1bee27", m_User.m_strUserTF_Id, ref iBufInt);
-                return (iShow == 1 || iBufInt == -1 ? true : false);
+                return iShow == 1 || iBufInt == -1;
             }
             catch
             {
