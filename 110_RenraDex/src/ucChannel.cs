@@ -431,7 +431,7 @@ namespace RenraDex
         /// <summary>
         /// Builds the "Command" and "Question" submenus from subjects in GroupList[0] only, keeping
         /// those whose Index.Name equals strFilter. A subject with both Set_Ui_SendMessage and
-        /// Set_Ui_ForSpecificFuction appears twice under "Command".
+        /// Set_Ui_ForSpecificFuction appears twice under "Command"; the second item's Name marks it.
         /// </summary>
         private void DynamicCmd(string strFilter)
         {
@@ -480,6 +480,7 @@ namespace RenraDex
                             cmsTemp01.Tag = m_XmlGroupSubjects.GroupList[0].SubjectList[i];
                             cmsTemp01.Click += new EventHandler(Subject_Click);
                             cmsTemp01.Text = m_XmlGroupSubjects.GroupList[0].SubjectList[i].Name;
+                            cmsTemp01.Name = "Set_Ui_ForSpecificFuction";
                             listNQ.Add(cmsTemp01);
                         }
 
@@ -670,9 +671,9 @@ namespace RenraDex
         }
 
         /// <summary>
-        /// Items with "?" send a question with an empty list. Otherwise, Set_Ui_SendMessage sends a
-        /// command, collecting data first when needed, and Set_Ui_ForSpecificFuction then sends
-        /// again with the same list and both flags false.
+        /// Items with "?" send a question with an empty list. Otherwise, the Set_Ui_SendMessage item
+        /// sends a command, collecting data first when needed, and the Set_Ui_ForSpecificFuction
+        /// item sends with an empty list and both flags false.
         /// </summary>
         private void Subject_Click(object sender, EventArgs e)
         {
@@ -682,7 +683,7 @@ namespace RenraDex
             if (!tsi.Text.Contains("?"))
             {
                 FunctionsModel fm = subject.ClientSendNonQuestionFunctionsList.FirstOrDefault(d => d.Name == "Set_Ui_SendMessage");
-                if (fm != null)
+                if (fm != null && tsi.Name != "Set_Ui_ForSpecificFuction")
                 {
                     // A modal form is needed when there are several data items, or one item with
                     // no valid-value list. The form stays in m_listFrmGetData until it closes, so
@@ -699,8 +700,7 @@ namespace RenraDex
                             m_eventReadConfigChannel(this, frmShowConfig.eMode.eConfigMode, subject);
 
 
-                        // Cancel sends nothing, and it also skips the Set_Ui_ForSpecificFuction
-                        // send below.
+                        // Cancel sends nothing.
                         if (f.ShowDialog() == DialogResult.Cancel)
                             return;
 
@@ -716,7 +716,7 @@ namespace RenraDex
 
                 }
                 FunctionsModel fm1 = subject.ClientSendNonQuestionFunctionsList.FirstOrDefault(d => d.Name == "Set_Ui_ForSpecificFuction");
-                if (fm1 != null)
+                if (fm1 != null && tsi.Name == "Set_Ui_ForSpecificFuction")
                 {
                     CMsgPacket packet = new CMsgPacket(null, CMsgPacket.eTypeProject.TelsaRecorder, CMsgPacket.eTypeProject.TelsaRecorder,
                         m_XmlGroupSubjects.GroupList, CTFConst.m_GroupCode_TelsaRecorder, subject.Code, m_iCardJumper, m_iChannelIndex, false, list, false);
