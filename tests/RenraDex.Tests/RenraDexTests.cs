@@ -174,6 +174,30 @@ public class RenraDexTests : IClassFixture<ServiceFixture>
         log.AddLog("t", "ERROR", "r", "kept");
         Assert.Equal("kept", Assert.Single(lv.Items.Cast<ListViewItem>()).SubItems[3].Text);
     }
+
+    [Fact]
+    public void SearchDownAfterClearKeepsThePanelWorking()
+    {
+        var log = new ucLogReport(ucLogReport.enumUCMode.eLog);
+        ((Button)Find(log, "btnPlayPause")).PerformClick();
+        log.AddLog("t", "INFO", "r", "one");
+        log.AddLog("t", "INFO", "r", "two");
+        Find(log, "txtBoxSearch").Text = "o";
+        ((Button)Find(log, "btnSearch")).PerformClick();
+        ((Button)Find(log, "btnClear")).PerformClick();
+        ((Button)Find(log, "btnSearchDown")).PerformClick();
+        Assert.Equal("0", Find(log, "lblSearchCount").Text);
+    }
+
+    [Fact]
+    public void BitFieldTextIsKeptWhileTypedHexIsIncomplete()
+    {
+        var model = new DataModel { Name = "Flags", DataType = new DataTypeModel { Name = "BITFIELD_8" } };
+        var field = new ucBitFieldData(model, Color.Black);
+        Find(field, "txtBoxValue").Text = "0x";
+        typeof(ucBitFieldData).GetMethod("timer1_Tick", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(field, new object[] { null, EventArgs.Empty });
+        Assert.Equal("0x", Find(field, "txtBoxValue").Text);
+    }
 }
 
 // A card's Task Manager built from the shipped schema: a row for each card task the service
