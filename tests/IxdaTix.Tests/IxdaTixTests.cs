@@ -94,4 +94,30 @@ public class IxdaTixTests
             foreach (string p in Directory.GetFiles(strConfig, "NorvivexCallCenterDecoder*.xml").Except(arrBefore)) File.Delete(p);
         }
     }
+
+    [Fact]
+    public void SaveAfterLoadFromFileWritesEachPatternOnce()
+    {
+        string strConfig = Path.Combine(Path.GetDirectoryName(typeof(ucSetting).Assembly.Location), "Config");
+        string[] arrBefore = Directory.GetFiles(strConfig, "NorvivexCallCenterDecoder*.xml");
+        string strConn = Ui.NewDatabase("Ixda", true);
+        Assert.True(new DraleDor.clsGeneralSetting(strConn).NewStrSetting_WithoutEncription("4a07c1b0-e6f4-4223-9212-528896c228b8", "telsa-server.invalid", 1));
+        Exec(strConn, "insert into CallCenterPhysicalLayer (TF_Id, PortType, Port, ComputerName) values ('" + Layer + "', 'SerialPort', 'COM3', 'pc')");
+        Exec(strConn, "insert into CallCenterFormat (TF_Id, chPatternName, chPatternFormat, PhysicalLayerId) values (newid(), 'OutgoingCall', ':EXT:,:CALLNUM:', '" + Layer + "')");
+        Form f = null;
+        try
+        {
+            ucSetting uc;
+            Open(strConn, out uc, out f);
+            Ui.Run(Ui.Get<Button>(uc, "btnSave").PerformClick);
+            Raise(uc, "btnLoadFromFile_Click", uc, EventArgs.Empty, null);
+            Ui.Run(Ui.Get<Button>(uc, "btnSave").PerformClick);
+            Assert.Single(System.Xml.Linq.XDocument.Load(Path.Combine(strConfig, "NorvivexCallCenterDecoder.xml")).Descendants("Pattern"));
+        }
+        finally
+        {
+            if (f != null) f.Close();
+            foreach (string p in Directory.GetFiles(strConfig, "NorvivexCallCenterDecoder*.xml").Except(arrBefore)) File.Delete(p);
+        }
+    }
 }
