@@ -32,8 +32,7 @@ namespace IxdaTix
             // Clearing first keeps tab index i in step with arrPhysicalLayer[i] below.
             this.tcDecoder.TabPages.Clear();
             this.m_arrDecoders.Clear();
-            System.Collections.ObjectModel.Collection<string> arrPhysicalLayer = new System.Collections.ObjectModel.Collection<string>();
-            arrPhysicalLayer = clsGlobal.g_Database.GetPhysiacalLayerTable();
+            System.Collections.ObjectModel.Collection<string> arrPhysicalLayer = clsGlobal.g_Database.GetPhysiacalLayerTable();
             for (int i = 0; i < arrPhysicalLayer.Count; i++)
             {
                 ucDecoder ucDecoder = new ucDecoder(arrPhysicalLayer[i]);
@@ -87,7 +86,7 @@ namespace IxdaTix
             {
                 for (int j = 0; j < this.m_arrDecoders[i].m_arrRows.Count; j++)
                 {
-                    if (clsGlobal.g_Database.UpdatePattern(this.m_arrDecoders[i].m_arrRows[j].m_strPhysicalLayerId,
+                    if (!clsGlobal.g_Database.UpdatePattern(this.m_arrDecoders[i].m_arrRows[j].m_strPhysicalLayerId,
                                                               this.m_arrDecoders[i].m_arrRows[j].m_strchPatternName,
                                                               this.m_arrDecoders[i].m_arrRows[j].m_strchPatternKey,
                                                               this.m_arrDecoders[i].m_arrRows[j].m_strchPatternFormat,
@@ -97,10 +96,6 @@ namespace IxdaTix
                                                               this.m_arrDecoders[i].m_arrRows[j].m_strchIsNotAnswer,
                                                               this.m_arrDecoders[i].m_arrRows[j].m_strchRowSpliter, 
                                                               ref strEx))
-                    {
-                        bSucceed = bSucceed;
-                    }
-                    else
                     {
                         // One failed row fails the whole save, but later rows are still written;
                         // strEx holds what the calls last left in it.
