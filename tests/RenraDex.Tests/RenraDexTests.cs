@@ -189,6 +189,37 @@ public class RenraDexTests : IClassFixture<ServiceFixture>
         Assert.Equal("0", Find(log, "lblSearchCount").Text);
     }
 
+    static ToolStripMenuItem FilterItem(ucLogReport log, int category, string code)
+    {
+        var filter = (ToolStripMenuItem)typeof(ucLogReport).GetField("filteredGroupToolStripMenuItem", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(log);
+        return ((ToolStripMenuItem)((ToolStripMenuItem)filter.DropDownItems[2]).DropDownItems[category]).DropDownItems.Cast<ToolStripMenuItem>().Single(m => (string)m.Tag == code);
+    }
+
+    // Volume is a Card subject (category 3) and Led a Channel subject (category 4) of group 2.
+    [Fact]
+    public void PacketFilterComesBackOnEveryStart()
+    {
+        string cfg = Path.Combine(Path.GetDirectoryName(typeof(ucLogReport).Assembly.Location), "Config", "PacketLog.cfg");
+        string saved = File.Exists(cfg) ? File.ReadAllText(cfg) : null;
+        try
+        {
+            File.Delete(cfg);
+            var log = new ucLogReport(ucLogReport.enumUCMode.ePacket, s.Groups);
+            ((ToolStripMenuItem)typeof(ucLogReport).GetField("gAll", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(log)).Checked = false;
+            FilterItem(log, 3, "10").Checked = true;
+            FilterItem(log, 4, "9").Checked = true;
+            for (int start = 0; start < 2; start++)
+            {
+                log = new ucLogReport(ucLogReport.enumUCMode.ePacket, s.Groups);
+                Assert.True(FilterItem(log, 3, "10").Checked && FilterItem(log, 4, "9").Checked && !FilterItem(log, 4, "11").Checked);
+            }
+        }
+        finally
+        {
+            if (saved != null) File.WriteAllText(cfg, saved);
+        }
+    }
+
     [Fact]
     public void BitFieldTextIsKeptWhileTypedHexIsIncomplete()
     {
