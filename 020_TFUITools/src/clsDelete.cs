@@ -81,7 +81,7 @@ namespace TFUITools
             bool b = true;
             for (int i = arrUsed.Count - 1; i >= 0; i--)
             {
-                string strScript = "delete from " + arrUsed[i].m_strTableName + " where " + arrUsed[i].m_strColumnName + "=" + arrUsed[i].m_strPKValue;
+                string strScript = "delete from " + arrUsed[i].m_strTableName + " where " + arrUsed[i].m_strColumnName + "=" + clsUsed.SqlLiteral(arrUsed[i].m_strPKValue);
 
                 string strOutput = "";
             
