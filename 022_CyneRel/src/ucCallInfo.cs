@@ -997,11 +997,13 @@ namespace CyneRel
                                 " where ";
 
                 // Direction 1 is used for a CallType containing "Outgoing" and 0 for one
-                // containing "Incoming". Any other CallType adds no direction test.
+                // containing "Incoming". Any other CallType accepts any direction.
                 if (dgvResult.SelectedRows[0].Cells["CallType"].Value.ToString().Contains("Outgoing"))
                     txtBoxQuery.Text += " Direction=1 " + Environment.NewLine;
                 else if (dgvResult.SelectedRows[0].Cells["CallType"].Value.ToString().Contains("Incoming"))
                     txtBoxQuery.Text += " Direction=0 " + Environment.NewLine;
+                else
+                    txtBoxQuery.Text += " 1=1 " + Environment.NewLine;
 
                 // The grid cells are read by column name. They must be present in the "Query
                 // CallInfo" select and hold the yyyyMMdd and HHmmss numbers that GetNewTime
@@ -1042,13 +1044,14 @@ namespace CyneRel
             string strDateWhere = "";
             // A zero here means GetNewTime could not parse its input and left the value at 0, so
             // the date filter falls back to the call's own date. Equal start and end dates give a
-            // single equality instead of a range.
+            // single equality; across midnight the first and last dates are each bounded by their
+            // own time.
             if (iStartDate != 0 && iEndDate != 0)
             {
                 if (iStartDate == iEndDate)
                     strDateWhere += String.Format(" StartDate = {0}", iStartDate);
                 else
-                    strDateWhere += String.Format(" (StartDate >= {0} and StartDate <= {1}) ", iStartDate, iEndDate);
+                    return String.Format(" ((StartDate = {0} and StartTime >= {1}) or (StartDate > {0} and StartDate < {2}) or (StartDate = {2} and StartTime <= {3})) ", iStartDate, iStartTime, iEndDate, iEndTime);
             }
             else
                 strDateWhere += String.Format(" StartDate = {0}", iCallInfoStartDate);
