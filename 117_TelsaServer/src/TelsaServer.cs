@@ -381,6 +381,7 @@ namespace TelsaServer
                             break;
                         case eServiceStatus.eStartProject:
                             m_LogFile.AddReportLog("STATE --> StartProjects");
+                            m_qProjects.Clear();
                             List<clsSharedColumnTelsaFrameWork_CacheRow> qProjects = GetSubserviceExe();
                             List<clsSharedColumnTelsaFrameWork_CacheRow> qTempProjects = qProjects.ToList();
                             m_LogFile.AddReportLog("Get project names from DB");
