@@ -76,6 +76,19 @@ public class Telsa4CallCenterDecoderTests : IClassFixture<DecoderFixture>
     }
 
     [Fact]
+    public void MapsACallWhoseWindowCrossesMidnight()
+    {
+        // Tables of another month, so the month table of the cases above keeps its one call.
+        m_f.Db.CallCenter("CallCenterMessage_140001");
+        m_f.Db.CallInfo("OfflineCallInfo_140001");
+        m_f.Db.Exec("insert into CallCenterMessage_140001 (TF_Id, Status, StartDate, StartTime, Ext, Co, Direction, CallNumber, IsInternal) values ('" + Guid.NewGuid() + "', 1, 20240315, 235950, '104', '6', 0, '02144556677', 0)");
+        m_f.Db.Exec("insert into OfflineCallInfo_140001 (TF_Id, CallId, ChannelID, CallType, Duration, StartSaveDataGregorian, StartSaveTime, IsProcessed) values ('"
+            + Guid.NewGuid() + "', '" + Guid.NewGuid() + "', 3, 'Incoming', 10, 20240316, 5, 1)");
+        Assert.True(RecorderDb.WaitFor(() => m_f.Db.Scalar("select count(*) from OfflineCallInfo_140001 where CallCenterTone is not null").ToString() == "1", 60));
+        Assert.Equal("02144556677 104", string.Join(" ", m_f.Db.Fill("select CallCenterTone, CallCenterSubscriber from OfflineCallInfo_140001").Rows[0].ItemArray));
+    }
+
+    [Fact]
     public void UpdateSettingFromTheConsoleReloadsThePatterns()
     {
         // Port 2024 is taken on these machines, so the command is handed on as MSILog hands on a logged-in client's line.
