@@ -64,4 +64,19 @@ public class TaldeNorTests
         Assert.Equal(1, Ui.Get<TabControl>(uc, "tcRecorderServer").TabCount);
         f.Close();
     }
+
+    [Fact]
+    public void PathsStoredWithoutAPasswordAreListed()
+    {
+        string strConn = Ui.NewDatabase("Talde", true);
+        string err = "", strServer = Guid.NewGuid().ToString(), strPath = "insert into OfflineRecordServerPath (TF_Id, Path, UserName, Password, Type, IsShadow, IsActive, RecorderServerPointer) values ('";
+        Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(strConn, "insert into OfflineRecordServers (TF_Id, ServerName, IsActive, iType) values ('" + strServer + "', 'rec1', 1, 1);"
+            + strPath + Guid.NewGuid() + "', 'D:\\Rec1', 'user', '', 1, 0, 1, '" + strServer + "');"
+            + strPath + Guid.NewGuid() + "', 'D:\\Rec2', 'user', '', 1, 0, 1, '" + strServer + "')", ref err), err);
+        var uc = new ucSetting(strConn);
+        Form f = Ui.Host(uc);
+        DataGridView dgv = Ui.Get<DataGridView>(Server(uc), "dgvRecordServerPath");
+        Assert.Equal(new[] { @"D:\Rec1", @"D:\Rec2" }, dgv.Rows.Cast<DataGridViewRow>().Select(r => (string)r.Cells[2].Value).OrderBy(v => v));
+        f.Close();
+    }
 }
