@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.IO;
+using System.Linq;
 using DraleDor;
 using ZennoLin;
 using Xunit;
@@ -92,6 +93,21 @@ public class DraleDorTests
         // Two inputs intersect: the details of root that also are masters of x.
         inputs.Add(new sTelsaFrameWorkInputs(eCommandType.MASTER_OF, strX, ""));
         Assert.Equal(strA, Assert.Single(mc.MainFunc(inputs)).m_strId, StringComparer.OrdinalIgnoreCase);
+    }
+
+    [Fact]
+    public void VirtualsOfFollowsTheWholeMainChain()
+    {
+        clsTelsaFramWork tf = new clsTelsaFramWork(m_strConn);
+        string strLog = "", strRoot = NewNode(tf, "TelsaFrameWork", "root", "", 1), strMain = strRoot;
+        foreach (string strData in new[] { "v1", "v2", "v3" })
+        {
+            string strId = Guid.NewGuid().ToString();
+            Assert.True(tf.InsertIntoTelsaFrameWork("TelsaFrameWork", new clsTelsaFramWork.clsRow(strId, strData, "", "", strMain, 1, false, true, ""), ref strLog), strLog);
+            strMain = strId;
+        }
+        Collection<sTelsaFrameWorkInputs> inputs = new Collection<sTelsaFrameWorkInputs> { new sTelsaFrameWorkInputs(eCommandType.VIRTUALS_OF, strRoot, "") };
+        Assert.Equal(new[] { "v1", "v2", "v3" }, new MainClass(m_strConn).MainFunc(inputs).ConvertAll(x => x.m_strData).OrderBy(x => x));
     }
 
     [Fact]
