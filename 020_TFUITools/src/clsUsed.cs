@@ -39,7 +39,8 @@ namespace TFUITools
 
         ~clsUsed()
         {
-            m_TelsaFramWork.Close();
+            if (m_TelsaFramWork != null)
+                m_TelsaFramWork.Close();
         }
 
         public void GetUsed(string strDatabaseId, string strTableId, string strColumnId, string strValue)
