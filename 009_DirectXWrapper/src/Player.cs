@@ -144,7 +144,7 @@ namespace DirectXWrapper {
         {
             if ((bWait) && (!m_bStopNow))
             {
-                ((Buffer)playbackBuffer).Write(iStart, byteDecodedData, LockFlag.None);
+                playbackBuffer.Write(iStart, byteDecodedData, LockFlag.None);
 
                 iStart = (iStart + byteDecodedData.Length) % bufferSize;
                 // Leaves the caller's array empty once it has been written.
@@ -166,19 +166,19 @@ namespace DirectXWrapper {
             byte[] d = new byte[100];
             try
             {
-                ((Buffer)playbackBuffer).Write(0, d, LockFlag.EntireBuffer);
-                ((Buffer)playbackBuffer).Write(((Buffer)playbackBuffer).WritePosition, b, LockFlag.None);                
+                playbackBuffer.Write(0, d, LockFlag.EntireBuffer);
+                playbackBuffer.Write(playbackBuffer.WritePosition, b, LockFlag.None);                
             }
             catch(Exception e)
             {
                 Debug.Print(e.Message);
             }
 
-            ((Buffer)playbackBuffer).SetCurrentPosition(1);
+            playbackBuffer.SetCurrentPosition(1);
             // The next Add continues from the device's current write position rather than from
             // zero.
-            iStart = ((Buffer)playbackBuffer).WritePosition;            
-            ((Buffer)playbackBuffer).Frequency = 7500;
+            iStart = playbackBuffer.WritePosition;            
+            playbackBuffer.Frequency = 7500;
 
             return false;
         }
@@ -187,7 +187,7 @@ namespace DirectXWrapper {
         {
             // m_bStopNow is set after Stop, so an Add racing with Pause may still write one block.
             m_evt.Reset();
-            ((Buffer)playbackBuffer).Stop();
+            playbackBuffer.Stop();
             m_bStopNow = true;
 
              
