@@ -215,11 +215,22 @@ namespace TFImportExport2Xml
             CreateWaitWindow();
         }
         /// <summary>
-        /// The finalizer runs on the GC thread, so closing the form here happens off the UI thread.
+        /// The finalizer closes the window when the importer is collected.
         /// </summary>
         ~clsImport()
         {
-            CloseWaitWindow();
+            frmWaitAndReport frm = m_frmReport;
+            if (m_bShowReportingForm && frm != null && !frm.IsDisposed && frm.IsHandleCreated)
+            {
+                try
+                {
+                    frm.BeginInvoke(new MethodInvoker(CloseWaitWindow));
+                }
+                catch (InvalidOperationException)
+                {
+                    // The window was closed in the meantime.
+                }
+            }
         }
 
         void clsImport_m_eventLog(eLogType e, string strLog)
