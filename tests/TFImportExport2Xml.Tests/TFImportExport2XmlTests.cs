@@ -141,4 +141,21 @@ public class TFImportExport2XmlTests
             Assert.Equal(t == "Item" ? 1 : 10, Convert.ToInt32(Assert.Single(dt.Select()) ["Id"]));
         }
     }
+
+    [Fact]
+    public void ExportOfARowThatIsItsOwnParentEnds()
+    {
+        FrameWorkDb db = new FrameWorkDb("Cyc");
+        string strDbId, strDir = Path.Combine(Path.GetTempPath(), "h12xml" + Guid.NewGuid().ToString("N"));
+        string strNodeId = db.DescribeTable("Node", out strDbId, "Id", "ParentId");
+        db.DescribeForeignKey("Node.ParentId", "Node.Id");
+        db.Execute("CREATE TABLE [dbo].[Node] ([Id] [int] NOT NULL PRIMARY KEY, [ParentId] [int] NULL)");
+        db.Execute("insert into Node (Id, ParentId) values (1, 1)");
+        new clsExport(false).ExportListOfRows(db.m_strConn, strNodeId, new List<string> { "1" }, false, strDir);
+        WaitFor(() => File.Exists(Path.Combine(strDir, "Node.xml")));
+        Thread.Sleep(500);
+        DataTable dt = new DataTable();
+        clsXml.LoadFromXmlToDataTabel(Path.Combine(strDir, "Node.xml"), ref dt);
+        Assert.Equal(1, Convert.ToInt32(Assert.Single(dt.Select())["ParentId"]));
+    }
 }
