@@ -80,4 +80,18 @@ public class TelraLixTests
         Assert.True(Alive(hw));
         Process.GetProcessById(hw).Kill();
     }
+
+    [Fact]
+    public void MissingTmpFolderIsNoUpdate()
+    {
+        string dir = Install();
+        Directory.Delete(Path.Combine(dir, "tmp"));
+        int hw = Service(dir, "NorvivexHW64", "Auto");
+
+        Run(dir);
+
+        Assert.True(Alive(hw));
+        Assert.Single(File.ReadAllLines(Path.Combine(dir, "svc", "NorvivexHW64.starts")));
+        Process.GetProcessById(hw).Kill();
+    }
 }
