@@ -47,4 +47,16 @@ public class RenlaFenTests
         Assert.False(Ui.Get<CheckBox>(again, "chBoxRecycle").Checked || Ui.Get<CheckBox>(again, "chBoxCartable").Checked);
         f.Close();
     }
+
+    [Fact]
+    public void TypingTheServerNameKeepsOneNameBeforeTheUsername()
+    {
+        var uc = new ucGeneral(Ui.NewDatabase("Renla"));
+        Form f = Ui.Host(uc);
+        Ui.Get<TextBox>(uc, "txtBoxTelsaServerServiceMachineUsername").Text = "admin";
+        Ui.Get<TextBox>(uc, "txtBoxTelsaServerServiceMachineName").Text = "s";
+        Ui.Get<TextBox>(uc, "txtBoxTelsaServerServiceMachineName").Text = "srv";
+        Assert.Equal(@"srv\admin", Ui.Get<TextBox>(uc, "txtBoxTelsaServerServiceMachineUsername").Text);
+        f.Close();
+    }
 }
