@@ -169,7 +169,18 @@ namespace TFExcelTools
         /// <returns></returns>
         ~clsExport()
         {
-            CloseWaitWindow();
+            frmWaitAndReport frm = m_frmReport;
+            if (m_bShowReportingForm && frm != null && !frm.IsDisposed && frm.IsHandleCreated)
+            {
+                try
+                {
+                    frm.BeginInvoke(new MethodInvoker(CloseWaitWindow));
+                }
+                catch (InvalidOperationException)
+                {
+                    // The window was closed in the meantime.
+                }
+            }
         }
         // --------------------------------------------------------------------------------
         /// <summary>
