@@ -38,7 +38,18 @@ namespace TFUITable
         /// </summary>
         ~clsExportToExcel()
         {
-            m_frmWait.Close();
+            frmWaitAndReport frm = m_frmWait;
+            if (frm != null && !frm.IsDisposed && frm.IsHandleCreated)
+            {
+                try
+                {
+                    frm.BeginInvoke(new MethodInvoker(frm.Close));
+                }
+                catch (InvalidOperationException)
+                {
+                    // The window was closed in the meantime.
+                }
+            }
         }
         /// <summary>
         /// Assigning null to the parameter does not clear the caller's variable; only the COM
