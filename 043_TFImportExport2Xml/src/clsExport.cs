@@ -461,10 +461,9 @@ namespace TFImportExport2Xml
         {
             for (int t = 0; t < m_arrTables.Count; t++)
             {
-                BRADATEC.clsTable oTable = new BRADATEC.clsTable();
                 // The schema is read from the table's definition under "TelsaFrameWork", not from
                 // the filled DataTable.
-                oTable = m_TFDB.ReadTable("TelsaFrameWork", m_arrTables[t].m_strId);
+                BRADATEC.clsTable oTable = m_TFDB.ReadTable("TelsaFrameWork", m_arrTables[t].m_strId);
 
                 if (strDirectory.Length == 0)
                 {
