@@ -115,6 +115,22 @@ public class ConfigTests
     }
 }
 
+public class HeaderTests
+{
+    [Fact]
+    public void ShortFileWithoutMarkerHasNo64BitHeader()
+    {
+        string strFile = Path.GetTempFileName();
+        File.WriteAllLines(strFile, new[] { "RIFF", "data" });
+        try
+        {
+            Assert.False(CGeneral.IsTHW64BitHeader(strFile));
+            Assert.Empty(CGeneral.GetTHW64BitHeader(strFile));
+        }
+        finally { File.Delete(strFile); }
+    }
+}
+
 // These use the SQL Server stand-in on 127.0.0.1:1433, named through the program's own setting.
 public class SqlTests : IDisposable
 {
