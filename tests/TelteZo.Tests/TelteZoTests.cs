@@ -23,6 +23,23 @@ public class TelteZoTests
     }
 
     [Fact]
+    public void Save_UpdatesALastRowWhoseIdDoesNotFollowThePreviousOne()
+    {
+        StoreDb.Run(Cs, "insert into tblSTORE_DynamicComments (Comment,SellFacture,PreFacture,SooryFacture) values ('first',0,0,0)");
+        int id = (int)StoreDb.Scalar(Cs, "select max(ID) from tblSTORE_DynamicComments");
+        StoreDb.Run(Cs, "insert into tblSTORE_DynamicComments (Comment,SellFacture,PreFacture,SooryFacture) values ('deleted',0,0,0)");
+        StoreDb.Run(Cs, "insert into tblSTORE_DynamicComments (Comment,SellFacture,PreFacture,SooryFacture) values ('last',0,0,0)");
+        StoreDb.Run(Cs, "delete from tblSTORE_DynamicComments where ID=" + (id + 1));
+        var f = new FormDynamicComments(Cs, StoreDb.User, StoreDb.Pass);
+        var g = StoreDb.Get<DataGridView>(f, "dataGridViewXComments");
+        g.Rows.Add(id, "first", false, false, false);
+        g.Rows.Add(id + 2, "last edited", true, false, false);
+        Assert.Equal(1, StoreDb.Answering(DialogResult.OK, () => StoreDb.Call(f, "buttonXSave_Click")));
+        Assert.Equal("last edited|True", StoreDb.Row(Cs, "select Comment,SellFacture from tblSTORE_DynamicComments where ID=" + (id + 2)));
+        Assert.Equal(id + 2, (int)StoreDb.Scalar(Cs, "select max(ID) from tblSTORE_DynamicComments"));
+    }
+
+    [Fact]
     public void Delete_RemovesTheSelectedCommentOnlyWhenConfirmed()
     {
         StoreDb.Run(Cs, "insert into tblSTORE_DynamicComments (Comment,SellFacture,PreFacture,SooryFacture) values ('gone',1,0,0)");
