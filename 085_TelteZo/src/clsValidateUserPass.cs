@@ -14,10 +14,12 @@ namespace TelteZo
         public static bool validateuserPassword(int User,string connName, string Pass)
         {
           bool  myvalidate = false;
+            SqlConnection myConn = null;
+            SqlDataReader myReader = null;
 
             try
             {
-                 SqlConnection myConn = new SqlConnection(connName);
+                 myConn = new SqlConnection(connName);
 
                 SqlCommand myCommand = new SqlCommand();
                 myCommand.CommandType = CommandType.Text;
@@ -27,7 +29,7 @@ namespace TelteZo
                 myConn.Open();
                 myCommand.Connection = myConn;
 
-                SqlDataReader myReader = myCommand.ExecuteReader();
+                myReader = myCommand.ExecuteReader();
 
                 // Any returned row is enough; the columns read are never inspected.
                 if (myReader.HasRows)
@@ -39,6 +41,8 @@ namespace TelteZo
             }
             finally 
             {
+                if (myReader != null) myReader.Dispose();
+                if (myConn != null) myConn.Dispose();
             }
             return myvalidate;
     }
