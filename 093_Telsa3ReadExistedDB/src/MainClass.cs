@@ -97,12 +97,9 @@ namespace Telsa3ReadExistedDB
                     this.m_LogFile.AddReportLog("ReadExistedDatabase Group exist in TelsaFrameWork", 1, 3);
                 }
             }
-            catch (Exception exception)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exception);
-                Exception ex = exception;
                 this.m_LogFile.AddExceptionLog(ex.Message, 1, 3);
-                ProjectData.ClearProjectError();
             }
         }
 
@@ -415,12 +412,10 @@ namespace Telsa3ReadExistedDB
                 this.m_DBMng.InsertIntoTelsaFrameWork("TelsaFrameWork", row, ref text);
                 this.m_LogFile.AddReportLog(text, 1, 3);
             }
-            catch (Exception exception)
+            catch
             {
                 // The exception is discarded without logging, so the caller goes on with the next
                 // property.
-                ProjectData.SetProjectError(exception);
-                ProjectData.ClearProjectError();
             }
         }
 
@@ -442,12 +437,10 @@ namespace Telsa3ReadExistedDB
                 this.m_DBMng.InsertIntoTelsaFrameWork("TelsaFrameWork", row2, ref empty);
                 this.m_LogFile.AddReportLog(empty, 1, 3);
             }
-            catch (Exception exception)
+            catch
             {
                 // The exception is discarded without logging, so the column's remaining properties
                 // are still written.
-                ProjectData.SetProjectError(exception);
-                ProjectData.ClearProjectError();
             }
         }
 
@@ -541,12 +534,9 @@ namespace Telsa3ReadExistedDB
                         this.m_LogFile.AddReportLog(text, 1, 3);
                     }
                 }
-                catch (Exception exception)
+                catch (Exception ex)
                 {
-                    ProjectData.SetProjectError(exception);
-                    Exception ex = exception;
                     this.m_LogFile.AddExceptionLog(ex.Message, 1, 3);
-                    ProjectData.ClearProjectError();
                 }
             }
         }
