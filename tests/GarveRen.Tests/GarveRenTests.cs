@@ -31,6 +31,18 @@ public class GarveRenTests
     }
 
     [Fact]
+    public void Save_StoresEveryNewTypeAddedBeforeIt()
+    {
+        var f = new FormStoreIOTypes(Cs, StoreDb.User, StoreDb.Pass);
+        var g = StoreDb.Get<DataGridView>(f, "dataGridViewXIOType");
+        g.Rows.Add(null, "first new", true, false);
+        g.Rows.Add(null, "second new", false, false);
+        StoreDb.Answering(DialogResult.OK, () => StoreDb.Call(f, "buttonXSave_Click"));
+        Assert.Equal(1, StoreDb.Scalar(Cs, "select count(*) from tblSTORE_DynamicStoreIO where FType='first new'"));
+        Assert.Equal(1, StoreDb.Scalar(Cs, "select count(*) from tblSTORE_DynamicStoreIO where FType='second new'"));
+    }
+
+    [Fact]
     public void Delete_RemovesTheSelectedTypeOnlyWhenConfirmed()
     {
         StoreDb.Run(Cs, "insert into tblSTORE_DynamicStoreIO (FType,IO,IsRelated) values ('gone',1,0)");
