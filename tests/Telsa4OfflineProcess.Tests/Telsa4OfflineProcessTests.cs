@@ -41,6 +41,21 @@ public class Telsa4OfflineProcessTests
         finally { p.Kill(); p.WaitForExit(); Directory.Delete(strDir, true); }
     }
 
+    [Fact]
+    public void SilentSecondsAreCutFromBothEndsAndTheRestOfTheAudioStays()
+    {
+        // 16-bit 8 kHz PCM: 1 s silent, 1 s tone, 1 s silent, 0.4 s tone.
+        byte[] tone = Enumerable.Repeat(new byte[] { 0xE8, 0x03 }, 8000).SelectMany(b => b).ToArray(), silence = new byte[16000];
+        string strPcm = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".out");
+        File.WriteAllBytes(strPcm, silence.Concat(tone).Concat(silence).Concat(tone.Take(6400)).ToArray());
+        Type t = Assembly.LoadFrom(Path.Combine(RecorderDb.Bin, "Telsa4OfflineProcess.exe")).GetType("Telsa4OfflineProcess.clsSilenceDetection");
+        object[] args = { strPcm, false, 0 };
+        Assert.Equal(0, t.GetMethod("DetectSilenceInFile").Invoke(Activator.CreateInstance(t), args));
+        Assert.Equal(1, args[2]);
+        Assert.Equal(tone.Concat(tone.Take(6400)), File.ReadAllBytes(strPcm));
+        File.Delete(strPcm);
+    }
+
     [Theory]
     [InlineData("123T45p6", "123 DTMF : 456", "")]
     [InlineData("t123", "123", "")]
