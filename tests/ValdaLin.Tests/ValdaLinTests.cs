@@ -59,6 +59,17 @@ public class ValdaLinTests
     }
 
     [Fact]
+    public void TheRecorderHeaderIsInsertedAfterTheWaveHeaderAndTheAudioStays()
+    {
+        string strWav = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".wav");
+        File.WriteAllText(strWav, "RIFF" + new string(' ', 54) + "voice");
+        typeof(ValdaLin.clsAsteriskManager).Assembly.GetType("ValdaLin.clsRSAsterisk").GetMethod("InsertIntoFile", BindingFlags.NonPublic | BindingFlags.Static)
+            .Invoke(null, new object[] { strWav, 58L, Encoding.ASCII.GetBytes("Ref:r1") });
+        Assert.Equal("RIFF" + new string(' ', 54) + "Ref:r1voice", File.ReadAllText(strWav));
+        File.Delete(strWav);
+    }
+
+    [Fact]
     public void TheNewestAsteriskCallIsReadFromItsCdrAndArchivedWithItsRecording()
     {
         const string strServer = "server=127.0.0.1;uid=asterisk;password=asterisk;";
