@@ -51,6 +51,15 @@ public class VelraTorTests
     }
 
     [Fact]
+    public void ALineStartingWithSpacesIsDecoded()
+    {
+        clsDecodedMessage m = m_Decoder.Decode("  03/15/24|10:30PM  101 05 02188776655 00:01:30", Link);
+        Assert.Equal(1, m.m_iStatus);
+        Assert.Equal(20240315, m.m_iStartDate);
+        Assert.Equal("101", m.m_strExt);
+    }
+
+    [Fact]
     public void LinesWithoutFormatOrFieldsAreNotDecoded()
     {
         Assert.Equal(2, m_Decoder.Decode("03/15/24 10:30PM 101", Other).m_iStatus);
