@@ -71,6 +71,20 @@ namespace ValdaLin
             return o == DBNull.Value ? 0 : Convert.ToInt32(o);
         }
 
+        /// <summary>A path's password, decrypted; one that fails to decrypt is kept as stored, so that path and the
+        /// servers after it stay in the list.</summary>
+        static string Password(string strStored)
+        {
+            try
+            {
+                return strStored.Length == 0 ? "" : clsStringCipher.Decrypt(strStored, c_strPasswordKey);
+            }
+            catch
+            {
+                return strStored;
+            }
+        }
+
         public List<clsRecorderServer> ReadAllRecordeServer()
         {
             List<clsRecorderServer> listRS = new List<clsRecorderServer>();
@@ -83,7 +97,7 @@ namespace ValdaLin
                     rs.Init(strId, Int(r["ServerID"]), r["ServerName"].ToString(),
                         (from DataRow p in Fill("select * from [dbo].[OfflineRecordServerPath] where RecorderServerPointer = @p0", strId).Rows
                          select new clsRecorderServerPath(p["TF_Id"].ToString(), p["Path"].ToString(), p["UserName"].ToString(),
-                             p["Password"].ToString().Length == 0 ? "" : clsStringCipher.Decrypt(p["Password"].ToString(), c_strPasswordKey),
+                             Password(p["Password"].ToString()),
                              (clsRecorderServerPath.eRecordServerType)Int(p["Type"]), Int(p["IsShadow"]) == 1, Int(p["IsActive"]) == 1, strId,
                              clsRecorderServerPath.enumArchiveState.eNone)).ToList());
                     listRS.Add(rs);
