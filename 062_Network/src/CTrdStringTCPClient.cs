@@ -238,6 +238,8 @@ namespace Network
                     if (!CNetwork.GetIpAddressByDns(_serverAddress, ref iplist))
                     {
                         Log(CLogType.LogType.LOG_WARNING, "CTrdTCPClient.ConnectToServer", "Cannot Resolve IPAddress from ServerName = " + _serverAddress);
+                        if (OnConnectFailed != null)
+                            OnConnectFailed(_serverAddress);
                         return false;
                     }
 
@@ -304,8 +306,6 @@ namespace Network
         /// </summary>
         private void ThreadProc()
         {
-            Terminated = false;
-
             while (!Terminated)
             {
                 // The address is captured per attempt, so OnDisconnected reports the server this
