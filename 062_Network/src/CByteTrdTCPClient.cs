@@ -253,6 +253,8 @@ namespace Network
                     if (!CNetwork.GetIpAddressByDns(_serverAddress, ref iplist))
                     {
                         Log(CLogType.LogType.LOG_WARNING, "CTrdTCPClient.ConnectToServer", "Cannot Resolve IPAddress from ServerName = " + _serverAddress);
+                        if (OnConnectFailed != null)
+                            OnConnectFailed(_serverAddress);
                         return false;
                     }
 
