@@ -77,7 +77,7 @@ namespace Generals
                 _lockObject = new object();
                 _fullFilename = filename;
                 _baseFilename = Path.GetFileNameWithoutExtension(_fullFilename);
-                _filePath = Path.GetDirectoryName(_fullFilename);
+                _filePath = Path.GetDirectoryName(Path.GetFullPath(_fullFilename));
                 _currentMonth = "";
                 _currentDay = "";
                 // The cleanup thread starts only once the first file is open; a second Init
