@@ -23,6 +23,24 @@ public class GeneralsTests
     }
 
     [Fact]
+    public void TxtLogWritesAgainAfterARolloverFails()
+    {
+        string dir = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"));
+        Directory.CreateDirectory(dir);
+        var log = new CTxtLog();
+        Assert.True(log.Init(Path.Combine(dir, "app"), 10, 5));
+        Assert.True(log.Log("first line!"));
+        Directory.CreateDirectory(dir + "\\app_2.txt");
+        Assert.False(log.Log("second line"));
+        Directory.Delete(dir + "\\app_2.txt");
+        Assert.True(log.Log("third line"));
+        log.Done();
+
+        Assert.Equal("third line", File.ReadAllText(dir + "\\app_2.txt").TrimEnd());
+        Directory.Delete(dir, true);
+    }
+
+    [Fact]
     public void ByteRingBufferReadsAcrossTheWrap()
     {
         var writer = new CWriteBuffer();
