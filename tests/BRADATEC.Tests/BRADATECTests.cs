@@ -68,4 +68,26 @@ public class BRADATECTests
         Assert.Equal(DBNull.Value, dt.Rows[1]["Name"]);
         Assert.Equal(false, dt.Rows[1]["Active"]);
     }
+
+    [Fact]
+    public void ImportDataScriptKeepsDecimalsUnderACommaCulture()
+    {
+        string err = "";
+        Assert.True(clsGeneralTools.ExecuteCommand(m_strConn, "CREATE TABLE Price ([Id] [int] NOT NULL, [Amount] [decimal] (9, 2) NULL)", ref err), err);
+        Assert.True(clsGeneralTools.ExecuteCommand(m_strConn, "insert into Price values (1, 12.5)", ref err), err);
+        clsTable t = new clsTable { m_strName = "Price" };
+        t.m_arrColumn.Add(new clsColumn { m_strName = "Id", m_structDataType = new clsColumn.structDataType("Int", 4, 0, 0) });
+        t.m_arrColumn.Add(new clsColumn { m_strName = "Amount", m_structDataType = new clsColumn.structDataType("Decimal", 9, 9, 2) });
+        var culture = System.Threading.Thread.CurrentThread.CurrentCulture;
+        System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("de-DE");
+        string strScript;
+        try { strScript = clsGenerateScript.GenerateImportDataScript_FromDS(m_strConn, t); }
+        finally { System.Threading.Thread.CurrentThread.CurrentCulture = culture; }
+
+        Assert.True(clsGeneralTools.ExecuteCommand(m_strConn, "delete from Price", ref err), err);
+        Assert.True(clsGeneralTools.ExecuteCommand(m_strConn, strScript, ref err), err + strScript);
+        DataTable dt = new DataTable();
+        Assert.True(clsGeneralTools.FillDataTable(m_strConn, "select Amount from Price", ref dt, ref err), err);
+        Assert.Equal(12.5m, Convert.ToDecimal(dt.Rows[0][0]));
+    }
 }
