@@ -77,4 +77,16 @@ public class TFExcelToolsTests
         new clsExport(false).ExportDataGridView(dgv, m_strDir, "Grid");
         Assert.Equal(new[] { "NAME,QTY,", "pen,3," }, WaitForFile("Grid"));
     }
+
+    [Fact]
+    public void ExportDataGridViewQuotesAValueWithAComma()
+    {
+        Directory.CreateDirectory(m_strDir);
+        DataGridView dgv = new DataGridView { AllowUserToAddRows = false };
+        dgv.Columns.Add("name", "Name");
+        dgv.Columns.Add("qty", "Qty");
+        dgv.Rows.Add("pen, blue", 3);
+        new clsExport(false).ExportDataGridView(dgv, m_strDir, "Grid");
+        Assert.Equal(new[] { "NAME,QTY,", "\"pen, blue\",3," }, WaitForFile("Grid"));
+    }
 }
