@@ -169,7 +169,7 @@ namespace TFUITable
                 // Nested reads pass false for bReadAllFKList, so only the top-level column loads
                 // its reverse foreign key list. ReadColumn calls IsFK again, so this read follows
                 // any further foreign key chain.
-                colFK = ReadColumn(rr[0].m_strId, rr1[0].m_strId, rr2, false); ;
+                colFK = ReadColumn(rr[0].m_strId, rr1[0].m_strId, rr2, false);
 
                 m_arrTFInput.Clear();
                 // A second relation may name the column shown as the combobox label. When there is
@@ -180,7 +180,7 @@ namespace TFUITable
                 if (rr3.Count != 0)
                 {
                     List<DraleDor.clsSharedColumnTelsaFrameWork_CacheRow> rr4 = GetAllProperties(rr3[0].m_strId);
-                    colFKShow = ReadColumn(rr3[0].m_strId, rr1[0].m_strId, rr4, false); ;
+                    colFKShow = ReadColumn(rr3[0].m_strId, rr1[0].m_strId, rr4, false);
                 }
                 else
                 {
@@ -422,7 +422,7 @@ namespace TFUITable
             theCol.m_bShowInTableByTF = IsVisibleInTable(listProperties);
             // The user's visibility starts as the metadata visibility and can then diverge from
             // it.
-            theCol.m_bShowInTableByUser = theCol.m_bShowInTableByTF; ;
+            theCol.m_bShowInTableByUser = theCol.m_bShowInTableByTF;
             if (bReadAllFKList)
             {
                 theCol.m_listAllFKFromThisColumn = GetAllFKFromThisColumn(strColumnId);
