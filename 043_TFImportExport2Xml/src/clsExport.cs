@@ -147,55 +147,29 @@ namespace TFImportExport2Xml
         // thJob_ (Thread Jobs):
         private void thJob_ExportListOfTables(string strConnectionString, string strDatabaseId, List<clsSharedColumnTelsaFrameWork_CacheRow> listTables, bool bTmpFile, string strDirectory)
         {
-            // The window is started and finished around the job so its list shows this run's
-            // messages.
-            lock (m_oJobLock)
-            {
-                m_arrTables.Clear();
-                StartWaitWindow("Export Tables");
-                try
-                {
-                    Job_ExportListOfTables(strConnectionString, strDatabaseId, listTables, bTmpFile, strDirectory);
-                }
-                catch (Exception ex)
-                {
-                    RaisedLog(eLogType.Error, ex.Message);
-                }
-                finally
-                {
-                    StopWaitWindow();
-                }
-            }
+            RunJob("Export Tables", () => Job_ExportListOfTables(strConnectionString, strDatabaseId, listTables, bTmpFile, strDirectory));
         }
         private void thJob_ExportListOfTables(string strConnectionString, string strDatabaseId, List<string> listTableIds, bool bTmpFile, string strDirectory)
         {
-            lock (m_oJobLock)
-            {
-                m_arrTables.Clear();
-                StartWaitWindow("Export Tables");
-                try
-                {
-                    Job_ExportListOfTables(strConnectionString, strDatabaseId, listTableIds, bTmpFile, strDirectory);
-                }
-                catch (Exception ex)
-                {
-                    RaisedLog(eLogType.Error, ex.Message);
-                }
-                finally
-                {
-                    StopWaitWindow();
-                }
-            }
+            RunJob("Export Tables", () => Job_ExportListOfTables(strConnectionString, strDatabaseId, listTableIds, bTmpFile, strDirectory));
         }
         private void thJob_ExportListOfRows(string strConnectionString, string strTableIdInTF, List<string> listPKValueInTable, bool bTmpFile, string strDirectory)
+        {
+            RunJob("Export Selected Rows", () => Job_ExportListOfRows(strConnectionString, strTableIdInTF, listPKValueInTable, bTmpFile, strDirectory));
+        }
+        /// <summary>
+        /// Runs one job at a time on an emptied table list. The window is started and finished
+        /// around the job so its list shows this run's messages; an error is logged there.
+        /// </summary>
+        private void RunJob(string strTitle, Action job)
         {
             lock (m_oJobLock)
             {
                 m_arrTables.Clear();
-                StartWaitWindow("Export Selected Rows");
+                StartWaitWindow(strTitle);
                 try
                 {
-                    Job_ExportListOfRows(strConnectionString, strTableIdInTF, listPKValueInTable, bTmpFile, strDirectory);
+                    job();
                 }
                 catch (Exception ex)
                 {
