@@ -140,14 +140,7 @@ namespace JalvoVex
                         // The pause comes before the delete, so an empty directory stays in place
                         // for 10 s before it is removed.
                         Thread.Sleep(10000);
-                        try
-                        {
-                            Directory.Delete(strDirectory);
-                        }
-                        catch (IOException)
-                        {
-                            // Not empty any more; the next pass reads it.
-                        }
+                        DeleteEmptyDirectory(strDirectory);
                         continue;
                     }
                     // third we have day , like \2018\4\10
@@ -161,14 +154,7 @@ namespace JalvoVex
                         if (strDayDirectory.Count() == 0)
                         {
                             Thread.Sleep(10000);
-                            try
-                            {
-                                Directory.Delete(strMonthDir);
-                            }
-                            catch (IOException)
-                            {
-                                // Not empty any more; the next pass reads it.
-                            }
+                            DeleteEmptyDirectory(strMonthDir);
                             continue;
                         }
                         foreach (string strDayDir in strDayDirectory)
@@ -182,14 +168,7 @@ namespace JalvoVex
                             if (strFiles.Count() == 0)
                             {
                                 Thread.Sleep(10000);
-                                try
-                                {
-                                    Directory.Delete(strDayDir);
-                                }
-                                catch (IOException)
-                                {
-                                    // Not empty any more; the next pass reads it.
-                                }
+                                DeleteEmptyDirectory(strDayDir);
                                 continue;
                             }
 
@@ -262,6 +241,21 @@ namespace JalvoVex
 
         void DecodeV6(string strFileName)
         {
+        }
+
+        /// <summary>
+        /// Deletes a folder that was found empty. One that is not empty any more stays, and the
+        /// next pass reads it.
+        /// </summary>
+        static void DeleteEmptyDirectory(string strDirectory)
+        {
+            try
+            {
+                Directory.Delete(strDirectory);
+            }
+            catch (IOException)
+            {
+            }
         }
 
         /// <summary>
