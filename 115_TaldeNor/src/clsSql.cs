@@ -87,14 +87,15 @@ namespace TaldeNor
                     string strTFId = ds.Tables[0].Rows[i]["TF_Id"].ToString();
                     string strPath = ds.Tables[0].Rows[i]["Path"].ToString();
                     string strUserName = ds.Tables[0].Rows[i]["UserName"].ToString();
-                    string password = "";
+                    string password = ds.Tables[0].Rows[i]["Password"].ToString();
                     try
                     {
-                        password = ds.Tables[0].Rows[i]["Password"].ToString().Length == 0 ? "" : clsStringCipher.Decrypt(ds.Tables[0].Rows[i]["Password"].ToString(), "ENCRYPTION_KEY_PLACEHOLDER");
+                        if (password.Length != 0)
+                            password = clsStringCipher.Decrypt(password, "ENCRYPTION_KEY_PLACEHOLDER");
                     }
                     catch
                     {
-                        password = ds.Tables[0].Rows[i]["Password"].ToString();
+                        // The stored text is kept.
                     }
                     int iPathType = Convert.ToInt32(ds.Tables[0].Rows[i]["Type"].ToString());
                     // Only the text "1" counts as true for both flags.
