@@ -520,9 +520,10 @@ Public Class CConvertor
                 End If
 
             Catch ex As Exception
-                ' A failure inside one sample is only printed. The loop goes on with the next
-                ' sample, and bytes already written for this one stay.
+                ' A failure inside one sample is printed and passed on to the caller, which
+                ' reports the conversion as failed.
                 Console.WriteLine(ex.Message)
+                Throw
             End Try
 
         Next
@@ -539,9 +540,9 @@ Public Class CConvertor
         ByteWav24Arr(nNewRandByteIndex + 6) = &H0
         ByteWav24Arr(nNewRandByteIndex + 7) = &H0
 
-        ' This is the number of 16-bit input samples. Example: 1000 raw bytes give 500 = 0x1F4,
-        ' written as F4 01 00 00.
-        nTemp = nRawBytes / 2
+        ' This is the number of 24-bit output samples written above. Example: 1000 raw bytes give
+        ' 2995 = 0xBB3, written as B3 0B 00 00.
+        nTemp = (nNewRandByteIndex - 68) / 3
 
         sTemp = Hex(nTemp)
         nLen = sTemp.Length
@@ -632,14 +633,15 @@ Public Class CConvertor
         End Try
     End Function
     Private Function OnConvertTo24_8000HZ(ByVal strRaw As String, ByVal strWav24 As String) As Boolean
+        Dim RawStream As FileStream = Nothing
+        Dim Wav24BitStream As FileStream = Nothing
         Try
             'Open File
 
             Dim fileRaw As FileInfo = New FileInfo(strRaw)
-            Dim RawStream As FileStream
             Dim fileWAV24Bit As FileInfo = New FileInfo(strWav24)
             RawStream = fileRaw.OpenRead()
-            Dim Wav24BitStream As FileStream = fileWAV24Bit.OpenWrite()
+            Wav24BitStream = fileWAV24Bit.Open(FileMode.Create, FileAccess.Write)
             'Get File Length
             Dim nRawBytes As Long
             nRawBytes = My.Computer.FileSystem.GetFileInfo(strRaw).Length
@@ -666,18 +668,21 @@ Public Class CConvertor
             Return True
 
         Catch ex As Exception
+            If RawStream IsNot Nothing Then RawStream.Close()
+            If Wav24BitStream IsNot Nothing Then Wav24BitStream.Close()
             Return False
 
         End Try
     End Function
     Private Function OnConvertTo24_48000HZ(ByVal strRaw16 As String, ByVal strWav24 As String) As Boolean
+        Dim RawStream As FileStream = Nothing
+        Dim Wav24BitStream As FileStream = Nothing
         Try
             'Open File
             Dim fileRaw As FileInfo = New FileInfo(strRaw16)
-            Dim RawStream As FileStream
             Dim fileWAV24Bit As FileInfo = New FileInfo(strWav24)
             RawStream = fileRaw.OpenRead()
-            Dim Wav24BitStream As FileStream = fileWAV24Bit.OpenWrite()
+            Wav24BitStream = fileWAV24Bit.OpenWrite()
             'Get File Length
             Dim nRawBytes As Long
             nRawBytes = My.Computer.FileSystem.GetFileInfo(strRaw16).Length
@@ -686,9 +691,10 @@ Public Class CConvertor
             RawStream.Read(ByteRawArr, 0, nRawBytes)
 
             Dim nWav24Bytes As Long
-            ' Six output samples per input sample, 3 bytes each. Example: 1000 raw bytes give
-            ' 9000.
+            ' Six output samples per input sample, 3 bytes each, less the five in-between samples
+            ' the last input sample lacks. Example: 1000 raw bytes give 8985.
             nWav24Bytes = (nRawBytes + nRawBytes / 2) * 6
+            If nRawBytes > 0 Then nWav24Bytes -= 15
 
             Dim nWavTotalBytes As Long
             nWavTotalBytes = nWav24Bytes + 72 + 8
@@ -701,11 +707,15 @@ Public Class CConvertor
             Wav24BitStream.Close()
             Return True
         Catch ex As Exception
+            If RawStream IsNot Nothing Then RawStream.Close()
+            If Wav24BitStream IsNot Nothing Then Wav24BitStream.Close()
             Return False
         End Try
     End Function
 
     Private Function OnConvertTo16_8000HZ(ByVal strRaw16 As String, ByVal strWav16 As String) As Boolean
+        Dim RawStream As FileStream = Nothing
+        Dim Wav16Stream As FileStream = Nothing
         Try
             Dim nWavTotalBytes As Long
             Dim nWav16Bytes As Long
@@ -713,10 +723,9 @@ Public Class CConvertor
 
             'Open File
             Dim fileRaw As FileInfo = New FileInfo(strRaw16)
-            Dim RawStream As FileStream
             Dim fileWAV16Bit As FileInfo = New FileInfo(strWav16)
             RawStream = fileRaw.OpenRead()
-            Dim Wav16Stream As FileStream = fileWAV16Bit.OpenWrite()
+            Wav16Stream = fileWAV16Bit.OpenWrite()
 
             'get file Length
             nRawBytes = My.Computer.FileSystem.GetFileInfo(strRaw16).Length
@@ -740,6 +749,8 @@ Public Class CConvertor
             Return True
 
         Catch ex As Exception
+            If RawStream IsNot Nothing Then RawStream.Close()
+            If Wav16Stream IsNot Nothing Then Wav16Stream.Close()
             Return False
         End Try
     End Function
@@ -782,6 +793,8 @@ Public Class CConvertor
                 Else
                     Return 1
                 End If
+            Else
+                Return 1
             End If
             'convert to 16 bit
         ElseIf nType = TPcmType.Pcm16Bit Then

@@ -52,11 +52,11 @@ Public Class ConvertorTests
         Dim raw1 = Raw(), outp = ""
         Assert.Equal(0, New CConvertor().ConverWavFormat(raw1, outp, TPcmType.Pcm24Bit, 48000))
         Dim w = File.ReadAllBytes(outp)
-        Assert.Equal({48000, 144000, 54}, {Int32At(w, 24), Int32At(w, 28), Int32At(w, 64)})
+        Assert.Equal({48000, 144000, 39}, {Int32At(w, 24), Int32At(w, 28), Int32At(w, 64)})
         Dim samples = Enumerable.Range(0, 13).Select(Function(k) CInt(BitConverter.ToInt16(w, 68 + 3 * k + 1))).ToArray()
         Assert.Equal({0, 100, 200, 300, 400, 500, 600, 300, 0, -300, -600, -900, -1200}, samples)
-        Assert.Equal("fact", Encoding.ASCII.GetString(w, 68 + 54, 4))
-        Assert.Equal(w.Length, 68 + 54 + 12)
+        Assert.Equal("fact", Encoding.ASCII.GetString(w, 68 + 39, 4))
+        Assert.Equal(w.Length, 68 + 39 + 12)
     End Sub
 
     <Fact>
