@@ -244,10 +244,11 @@ Public Class repFinance
     End Sub
 
     Private Sub bwDetails_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bwDetails.DoWork
+        Dim cn As SqlConnection = Nothing
         Try
-            ' cn is a shared field, so it is closed in Finally whether or not Fill succeeded.
+            ' cn is local to this worker, so it is closed in Finally whether or not Fill succeeded.
             cn = Connect.ConnectDB(sConnect)
-            cmd = New SqlCommand(sSQL3, cn)
+            Dim cmd As New SqlCommand(sSQL3, cn)
             Dim ds As New DataSet
             Dim da As New SqlDataAdapter
             da.SelectCommand = cmd
@@ -256,7 +257,7 @@ Public Class repFinance
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\bwDetails_DoWork", , , 7)
         Finally
-            If cn.State = ConnectionState.Open Then
+            If cn IsNot Nothing AndAlso cn.State = ConnectionState.Open Then
                 cn.Close()
             End If
         End Try
@@ -306,6 +307,7 @@ Public Class repFinance
 
     Sub Fill_dg()
         Try
+            dgSellFactor.DataSource = Nothing
             dgSellFactor.Rows.Clear()
 
             dgFinancial.Rows.Clear()
@@ -393,7 +395,9 @@ Public Class repFinance
                     FNO = dgSellFactor.Rows(i).Cells("FactorNo").Value
                     For AC = 0 To dgFinancial.Rows.Count - 1
                         If FNO = dgFinancial.Rows(AC).Cells("FactureNO2").Value Then
-                            TPF += dgFinancial.Rows(AC).Cells("TotalP").Value
+                            If dgFinancial.Rows(AC).Cells("TotalP").Value <> "" Then
+                                TPF += CDbl(Replace(dgFinancial.Rows(AC).Cells("TotalP").Value, ",", ""))
+                            End If
                         End If
                     Next
                     dgSellFactor.Rows(i).Cells("FinancePrice").Value = TPF.ToString("###,###")
@@ -609,13 +613,12 @@ Public Class repFinance
             grpCP.Visible = False
             btnSearch_Click(sender, e)
 
-            ' The search above may leave no selection, and then this line raises and the Catch
-            ' logs it.
-            If dgSellFactor.SelectedRows(0).Cells(0).Value = "" Then Exit Sub
+            ' The search above may leave no selection, and then the handler exits here.
+            If dgSellFactor.SelectedRows.Count = 0 OrElse Convert.ToString(dgSellFactor.SelectedRows(0).Cells(0).Value) = "" Then Exit Sub
             dgDetails.DataSource = Nothing
             dgDetails.Rows.Clear()
             sSQL3 = "SELECT   StuffSerialNO 'ش/سریال', StuffName 'نام کالا', StuffCount 'تعداد', StuffPrice 'قیمت', StuffDiscount 'تخفیف',StuffWarranty 'گارانتی' ,StuffComments 'توضیحات', StoreName 'انبار' from tblSTORE_SellFacturesDetails where ParentFactureID=" & dgSellFactor.SelectedRows(0).Cells(0).Value
-            bwDetails.RunWorkerAsync()
+            If Not bwDetails.IsBusy Then bwDetails.RunWorkerAsync()
 
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\dgCP_DoubleClick", , , 7)
