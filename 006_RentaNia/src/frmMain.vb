@@ -70,8 +70,8 @@ Public Class frmMain
         Try
             Dim str As String = ""
             Try
-                ' A new client is bound on every pass and closed after one datagram, so each pass
-                ' handles exactly one message.
+                ' A new client is bound on every pass and kept open, receiving datagrams until a
+                ' stop is requested.
                 nd = New UdpClient(m_nPort)
                 bw.ReportProgress(0, "Connet to UDP port(" + m_nPort.ToString + "): successfully. ")
             Catch ex As Exception
@@ -95,16 +95,18 @@ Public Class frmMain
             ' Receive blocks until a datagram arrives and overwrites m_ep with the sender's
             ' endpoint. Closing nd from btnPause_Click makes it throw, which the outer Catch
             ' swallows, so the loop can then see m_stop.
-            m_byte = nd.Receive(m_ep)
-            Try
-                ' If the ULong total would overflow, it stays at its old value.
-                m_nRecBytes += m_byte.Length
-            Catch ex As Exception
+            Do While (Not m_stop)
+                m_byte = nd.Receive(m_ep)
+                Try
+                    ' If the ULong total would overflow, it stays at its old value.
+                    m_nRecBytes += m_byte.Length
+                Catch ex As Exception
 
-            End Try
-            ' ASCII turns any byte above 127 into '?'.
-            str = System.Text.Encoding.ASCII.GetString(m_byte)
-            bw.ReportProgress(1, str)
+                End Try
+                ' ASCII turns any byte above 127 into '?'.
+                str = System.Text.Encoding.ASCII.GetString(m_byte)
+                bw.ReportProgress(1, str)
+            Loop
 
             Try
                 nd.Close()
@@ -230,7 +232,7 @@ Public Class frmMain
             Next
             objSR.Close()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub

@@ -40,14 +40,13 @@ Public Class RentaNiaTests
         Threading.SynchronizationContext.SetSynchronizationContext(s_pump)
         f.Show()
         Dim lv As ListBox = Member(f, "lv")
+        ' The port is bound once; datagrams sent back to back all arrive.
         Using c As New UdpClient()
+            WaitFor(Function() CStr(Member(f, "lblStatus").Text).StartsWith("Connet"))
             For Each m In {"ab", "cde"}
-                Dim n = lv.Items.Count
-                WaitFor(Function() CStr(Member(f, "lblStatus").Text).StartsWith("Connet"))
                 c.Send(Text.Encoding.ASCII.GetBytes(m), m.Length, "127.0.0.1", 23101)
-                WaitFor(Function() lv.Items.Count > n)
-                Member(f, "lblStatus").Text = ""
             Next
+            WaitFor(Function() lv.Items.Count = 2)
         End Using
         Assert.Equal("5", Member(f, "lblRecbytes").Text)
         Member(f, "SaveInFile")
