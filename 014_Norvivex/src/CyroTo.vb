@@ -129,6 +129,7 @@ Public Class CyroTo
                     Case UCase("Text")
                         strAccessCommand += " MEMO NULL "
                     Case Else
+                        strAccessCommand += " MEMO NULL "
                 End Select
                 ' A comma goes between columns and the closing parenthesis after the last one.
                 If intRow <> intMax Then
@@ -171,7 +172,8 @@ Public Class CyroTo
                 For intColumn = 0 To sqlds.Tables("read1").Columns.Count - 1
 
                     ' Booleans become Jet's -1 and 0, and so does any text value that reads
-                    ' exactly "True" or "False". DBNull gives an empty string.
+                    ' exactly "True" or "False". DBNull gives NULL in a column that isn't text,
+                    ' and an empty string in a text one.
                     Select Case sqlds.Tables("read1").Rows(intRow)(intColumn).ToString
                         Case "True"
                             strInsertVal = "-1"
@@ -180,9 +182,13 @@ Public Class CyroTo
                         Case Else
                             strInsertVal = sqlds.Tables("read1").Rows(intRow)(intColumn).ToString
                     End Select
-                    ' Every value is sent as a quoted text literal for Jet to convert, with quotes
+                    ' Every other value is sent as a quoted text literal for Jet to convert, with quotes
                     ' doubled, so it's becomes 'it''s'.
-                    sqlcmdAccess += "'" & Replace(strInsertVal, "'", "''") & "'"
+                    If IsDBNull(sqlds.Tables("read1").Rows(intRow)(intColumn)) AndAlso sqlds.Tables("read1").Columns(intColumn).DataType IsNot GetType(String) Then
+                        sqlcmdAccess += "NULL"
+                    Else
+                        sqlcmdAccess += "'" & Replace(strInsertVal, "'", "''") & "'"
+                    End If
 
                     If intColumn <> sqlds.Tables("read1").Columns.Count - 1 Then
                         sqlcmdAccess += ", "

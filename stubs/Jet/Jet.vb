@@ -1,7 +1,8 @@
 ' Stand-in for the Microsoft Access database engine (Jet 4.0) as CyroTo reaches it: ADOX's Catalog.Create, ADODB's
 ' Connection, and System.Data.OleDb, which Mono doesn't implement (it is compiled into the calling project, whose
 ' own types take precedence). An .mdb file here is a DataSet written as XML with its schema: the tables that
-' CREATE TABLE makes (NUMBER, DATETIME, BIT, MEMO columns) and the rows that INSERT INTO ... VALUES adds.
+' CREATE TABLE makes (NUMBER, DATETIME, BIT, MEMO columns) and the rows that INSERT INTO ... VALUES adds (quoted
+' values and NULL; as in Jet, an empty text value is refused in a column that isn't text).
 ' "SELECT * FROM [table]" reads a table back. No other SQL is understood.
 Imports System.Text.RegularExpressions
 
@@ -74,13 +75,15 @@ Namespace Global.System.Data.OleDb
                 If Not m.Success Then Throw New OleDbException("Invalid SQL statement.")
                 Dim t As DataTable = ds.Tables(m.Groups(1).Value.Replace("]]", "]"))
                 If t Is Nothing Then Throw New OleDbException("The Microsoft Jet database engine cannot find the input table '" & m.Groups(1).Value & "'.")
-                Dim values As MatchCollection = Regex.Matches(m.Groups(2).Value, "'((?:[^']|'')*)'")
+                Dim values As MatchCollection = Regex.Matches(m.Groups(2).Value, "'((?:[^']|'')*)'|NULL", RegexOptions.IgnoreCase)
                 If values.Count <> t.Columns.Count Then Throw New OleDbException("Number of query values and destination fields are not the same.")
                 Dim r As DataRow = t.NewRow()
                 For i As Integer = 0 To values.Count - 1
                     Dim s As String = values(i).Groups(1).Value.Replace("''", "'")
-                    If s = "" And t.Columns(i).DataType IsNot GetType(String) Then
+                    If Not values(i).Groups(1).Success Then
                         r(i) = DBNull.Value
+                    ElseIf s = "" And t.Columns(i).DataType IsNot GetType(String) Then
+                        Throw New OleDbException("Data type mismatch in criteria expression.")
                     ElseIf t.Columns(i).DataType Is GetType(Boolean) Then
                         r(i) = CDbl(s) <> 0
                     Else
