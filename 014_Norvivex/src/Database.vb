@@ -36,24 +36,33 @@ Public Class SqlDB
         cnn = New SqlConnection(strcnn)
         cmd = New SqlCommand(cmdSql, cnn)
         cnn.Open()
-        cmd.ExecuteNonQuery()
-        cnn.Close()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            cnn.Close()
+        End Try
     End Sub
 
     Public Sub commandAccess(ByVal cmdSql As String) Implements database.commandAccess
         cnnAccess = New OleDbConnection(strcnn)
         cmdAccess = New OleDbCommand(cmdSql, cnnAccess)
         cnnAccess.Open()
-        cmdAccess.ExecuteNonQuery()
-        cnnAccess.Close()
+        Try
+            cmdAccess.ExecuteNonQuery()
+        Finally
+            cnnAccess.Close()
+        End Try
     End Sub
 
     Public Function filldatasetAccess(ByVal strsql As String, ByVal tablename As String) As DataSet Implements database.filldatasetAccess
         cnnAccess = New OleDbConnection(strcnn)
         daAccess = New OleDbDataAdapter(strsql, cnnAccess)
         cnnAccess.Open()
-        daAccess.Fill(ds, tablename)
-        cnnAccess.Close()
+        Try
+            daAccess.Fill(ds, tablename)
+        Finally
+            cnnAccess.Close()
+        End Try
         Return ds
     End Function
 
@@ -61,8 +70,11 @@ Public Class SqlDB
         cnn = New SqlConnection(strcnn)
         da = New SqlDataAdapter(strsql, cnn)
         cnn.Open()
-        da.Fill(ds, tablename)
-        cnn.Close()
+        Try
+            da.Fill(ds, tablename)
+        Finally
+            cnn.Close()
+        End Try
         Return ds
     End Function
 
@@ -70,8 +82,11 @@ Public Class SqlDB
         cnn = New SqlConnection(strcnn)
         da = New SqlDataAdapter(strsql, cnn)
         cnn.Open()
-        da.Fill(ds, tablename)
-        cnn.Close()
+        Try
+            da.Fill(ds, tablename)
+        Finally
+            cnn.Close()
+        End Try
         ' The result is True only when the named table holds exactly one row.
         If ds.Tables(tablename).Rows.Count <> 1 Then
             count = False
