@@ -201,8 +201,10 @@ Public Class FenvaRo
                 ' Shorts plus two Integers). The copy overwrites it with t, and on return the
                 ' marshaller turns it back into an Object holding a string.
                 RtlMoveMemory([variant], t, 16)
-                ' VT_BSTR equals VariantType.String (8), so VariantClear frees the BSTR allocated
-                ' above and resets t.
+                ' The marshaller frees the BSTR when it clears the native VARIANT, so t is marked
+                ' empty and VariantClear only resets t.
+                t.vt = VariantType.Empty
+                t.bstr = 0
                 VariantClear(t)
 
                 PointerToString = CStr([variant])
