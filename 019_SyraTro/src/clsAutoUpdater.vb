@@ -6,6 +6,7 @@ Imports System.Xml
 Public Class ClsAutoUpdater
     Public Cnn As String
     Dim FlagCheckUpdate As Boolean = False
+    Private UpdateLock As New Object
     Public Function AutoUpdate(ByVal StrCnn As String)
         Cnn = StrCnn
         Dim thd1 As New System.Threading.Thread(AddressOf RunTimer)
@@ -22,20 +23,27 @@ Public Class ClsAutoUpdater
         ' store our new timer as a reference in timerObject
         theTimerObj.TimerReference = aTimer
         While (theTimerObj.Count < 5)
-            Thread.Sleep(999999999)
+            Thread.Sleep(2000)
         End While
         theTimerObj.TimerCanceled = True
     End Sub
     Public Sub TimerTask(ByVal StateObj As Object)
         Dim theTimerObj As TimerObjClass = DirectCast(StateObj, TimerObjClass)
         theTimerObj.Count += 1
-        If FlagCheckUpdate = False Then
-            Update()
-        Else
-            If theTimerObj.TimerCanceled Then
-                theTimerObj.TimerReference.Dispose()
+        If Not Monitor.TryEnter(UpdateLock) Then Return
+        Try
+            If FlagCheckUpdate = False Then
+                Update()
+            Else
+                If theTimerObj.TimerCanceled Then
+                    theTimerObj.TimerReference.Dispose()
+                End If
             End If
-        End If
+        Catch ex As Exception
+            ' the next tick checks again
+        Finally
+            Monitor.Exit(UpdateLock)
+        End Try
     End Sub
     Class TimerObjClass
         Public Count As Integer
@@ -86,6 +94,7 @@ Public Class ClsAutoUpdater
 
 
                 SW.WriteLine("title(" + My.Application.Info.ProductName.ToString + ")")
+                SW.WriteLine("cd /d """ + BatchText(My.Application.Info.DirectoryPath) + """")
                 SW.WriteLine("TaskKill /IM " + My.Application.Info.ProductName + ".exe /F ")
 
 
@@ -291,7 +300,7 @@ Public Class ClsAutoUpdater
                 If ColProjectNameInHost.Item(i) = ColProjectNameInProject.Item(j) Then
                     Flag = True
                     If ColProjectNumVersionInHost.Item(i) <> ColProjectNumVersionInProject.Item(j) Then
-                        colProjectNameChanges.Add(ColProjectNameInHost.Item(i), i.ToString + j.ToString)
+                        colProjectNameChanges.Add(ColProjectNameInHost.Item(i), i.ToString)
                     End If
                     Exit For
                 End If
