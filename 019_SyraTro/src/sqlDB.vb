@@ -17,8 +17,11 @@ Public Class SqlDB
         sqlCnn = New SqlClient.SqlConnection(strcnn)
         cmd = New SqlClient.SqlCommand(cmdSql, sqlCnn)
         sqlCnn.Open()
-        cmd.ExecuteNonQuery()
-        sqlCnn.Close()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            sqlCnn.Close()
+        End Try
     End Sub
 
     Public Function filldataset(ByVal strsql As String, ByVal tablename As String) As DataSet Implements database.filldataset
@@ -26,11 +29,14 @@ Public Class SqlDB
             sqlCnn = New SqlClient.SqlConnection(strcnn)
             da = New SqlClient.SqlDataAdapter(strsql, sqlCnn)
             sqlCnn.Open()
+            If ds.Tables.Contains(tablename) Then ds.Tables(tablename).Clear()
             da.Fill(ds, tablename)
             sqlCnn.Close()
             Return ds
 
         Catch ex As Exception
+        Finally
+            If sqlCnn IsNot Nothing Then sqlCnn.Close()
         End Try
 
     End Function
@@ -39,6 +45,7 @@ Public Class SqlDB
         sqlCnn = New SqlClient.SqlConnection(strcnn)
         da = New SqlClient.SqlDataAdapter(strsql, sqlCnn)
         sqlCnn.Open()
+        If ds.Tables.Contains(tablename) Then ds.Tables(tablename).Clear()
         da.Fill(ds, tablename)
         sqlCnn.Close()
 
