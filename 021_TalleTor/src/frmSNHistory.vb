@@ -111,7 +111,7 @@ Public Class frmSNHistory
                 MsgBox("از این سریال رکوردی موجود نمی باشد")
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub Sort(ByVal strColName As String)
@@ -196,7 +196,7 @@ Public Class frmSNHistory
                             Dim childF As Integer = CInt(sT(16))
                         End If
                         If InStr(sT(14), "\") <> 0 Then
-                            If Not (scNumber = "") Then
+                            If Not (sT(16) = "0") Then
                                 strSN = Split(sT(14), "\")
                                 sT(14) = strSN(UBound(strSN))
                             End If
@@ -215,7 +215,7 @@ Public Class frmSNHistory
             Cursor = Cursors.Default
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
 
         Finally
 
