@@ -36,9 +36,9 @@ Public Class clsReadFiles
         If c = eCommand.eFolderContent Then
             ' The path is split into a parent and a last name, so "C:\Data\Pkg" gives "C:\Data\"
             ' and "Pkg", which ReadFolder joins back together.
-            ReadFolder(strPath.Replace(My.Computer.FileSystem.GetDirectoryInfo(strPath).Name, ""), m_strTartgetDir, My.Computer.FileSystem.GetDirectoryInfo(strPath).Name, iOrder, strIDRoot)
+            ReadFolder(strPath.Substring(0, strPath.LastIndexOf(My.Computer.FileSystem.GetDirectoryInfo(strPath).Name, StringComparison.Ordinal)), m_strTartgetDir, My.Computer.FileSystem.GetDirectoryInfo(strPath).Name, iOrder, strIDRoot)
         ElseIf c = eCommand.eFile Then
-            ReadFile(strPath.Replace(My.Computer.FileSystem.GetFileInfo(strPath).Name, ""), m_strTartgetDir, My.Computer.FileSystem.GetFileInfo(strPath).Name, iOrder, strIDRoot)
+            ReadFile(strPath.Substring(0, strPath.LastIndexOf(My.Computer.FileSystem.GetFileInfo(strPath).Name, StringComparison.Ordinal)), m_strTartgetDir, My.Computer.FileSystem.GetFileInfo(strPath).Name, iOrder, strIDRoot)
         ElseIf c = eCommand.eJustContent Then
             ReadContentOfFolder(strPath.Replace(My.Computer.FileSystem.GetFileInfo(strPath).Name, ""), m_strTartgetDir, My.Computer.FileSystem.GetFileInfo(strPath).Name, iOrder, strIDRoot)
         End If
