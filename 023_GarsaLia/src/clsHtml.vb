@@ -58,6 +58,7 @@ Public Class clsHtml
             My.Computer.FileSystem.CopyDirectory(strSourcePath, strDestPath, True)
 
         Catch ex As Exception
+            MsgBox("ex in UpdateHtml " & strDestPath & " : " & ex.Message)
         End Try
 
     End Sub
@@ -171,7 +172,7 @@ Public Class clsHtml
                 Dim collectionResultsTemp As List(Of DraleDor.clsSharedColumnTelsaFrameWork_CacheRow) = g_NorvivexFrameWork.MainFunc(arrInputs, Nothing)
                 Dim arrData As List(Of DraleDor.clsSharedColumnTelsaFrameWork_CacheRow) = collectionResultsTemp.ToList
                 If arrData.Count <> 0 Then
-                    bCheck = Export2Html(arrData(0).m_strId)
+                    bCheck = Export2Html(arrData(0).m_strId) And bCheck
                 End If
             Next
             ' With no records, bCheck stays True and success is reported.
