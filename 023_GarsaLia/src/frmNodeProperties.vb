@@ -76,8 +76,10 @@ Public Class frmNodeProperties
                     Me.cmbBoxMainPointerId.Items.Add(result2(j).m_strId)
                     Me.cmbBoxMainPointerData.Items.Add(result2(j).m_strData)
                 Next
-                Me.cmbBoxMainPointerId.SelectedIndex = 0
-                Me.cmbBoxMainPointerData.SelectedIndex = 0
+                If result2.Count > 0 Then
+                    Me.cmbBoxMainPointerId.SelectedIndex = 0
+                    Me.cmbBoxMainPointerData.SelectedIndex = 0
+                End If
                 Exit For
             End If
         Next
@@ -210,10 +212,12 @@ Public Class frmNodeProperties
         m_row.m_strPropertyPointer = Me.txtBoxPropertyPointer.Text
         m_row.m_strMainPointer = Me.txtBoxMainPointer.Text
         Try
-            ' On a parse failure m_iOrder keeps its previous value and the save still runs.
+            ' On a parse failure nothing is saved and the dialog stays open.
             m_row.m_iOrder = Integer.Parse(Me.txtBoxOrder.Text)
         Catch ex As Exception
             MsgBox("Please enter integer for show order.")
+            m_bValid = False
+            Exit Sub
         End Try
         m_row.m_bNoActive = Me.chBoxNoActive.Checked
         m_row.m_bIsRealObject = Me.chBoxIsRealObject.Checked
