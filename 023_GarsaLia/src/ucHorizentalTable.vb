@@ -5,8 +5,8 @@ Public Class ucHorizentalTable
         Public Const Id1Id As Integer = 2
         Public Const Id1Data As Integer = 3
         Public Const Id2IsRelative As Integer = 4
-        Public Const Id2Id As Integer = 2
-        Public Const Id2Data As Integer = 3
+        Public Const Id2Id As Integer = 5
+        Public Const Id2Data As Integer = 6
     End Class
     ''' <summary>
     ''' These values match the order InitType adds items: TF_Id is always index 0, and Bool is only
@@ -52,7 +52,7 @@ Public Class ucHorizentalTable
         If txtBoxColumnName.Text.Length = 0 Then
             MsgBox("Please enter the column name!")
         Else
-            AddRowInDGV(txtBoxColumnName.Text, IIf(cmbBoxId1Data.SelectedIndex = 0, True, False), cmbBoxId1Id.SelectedText, cmbBoxId1Data.SelectedText, IIf(cmbBoxId2Data.SelectedIndex = 1, True, False), cmbBoxId2Id.SelectedText, cmbBoxId2Data.SelectedText, cmbBoxCommand.SelectedIndex, cmbBoxCommand.SelectedText, cmbBoxColumnType.SelectedIndex, cmbBoxColumnType.SelectedText)
+            AddRowInDGV(txtBoxColumnName.Text, IIf(cmbBoxId1Data.SelectedIndex = 0, True, False), cmbBoxId1Id.Text, cmbBoxId1Data.Text, IIf(cmbBoxId2Data.SelectedIndex = If(cmbBoxCommand.SelectedIndex = eCommand.MasterOfRelation Or cmbBoxCommand.SelectedIndex = eCommand.DetailOfRelation, 0, 1), True, False), cmbBoxId2Id.Text, cmbBoxId2Data.Text, cmbBoxCommand.SelectedIndex, cmbBoxCommand.Text, cmbBoxColumnType.SelectedIndex, cmbBoxColumnType.Text)
             NewColumn()
         End If
 
@@ -67,13 +67,14 @@ Public Class ucHorizentalTable
     End Sub
     Private Sub NewColumn()
         txtBoxColumnName.Text = ""
-        cmbBoxCommand.SelectedIndex = 0
         cmbBoxColumnType.Items.Clear()
 
         cmbBoxId1Id.Items.Clear()
         cmbBoxId1Data.Items.Clear()
         cmbBoxId2Id.Items.Clear()
         cmbBoxId2Data.Items.Clear()
+        ' Setting the index it already has raises no change, so the lists are refilled here.
+        If cmbBoxCommand.SelectedIndex = 0 Then cmbBoxCommand_SelectedIndexChanged(cmbBoxCommand, EventArgs.Empty) Else cmbBoxCommand.SelectedIndex = 0
     End Sub
     Private Sub AddRowInDGV(ByVal strColumnName As String, ByVal bId1IsRelative As Boolean, ByVal strId1Id As String, ByVal strId1Data As String, ByVal bId2IsRelative As Boolean, ByVal strId2Id As String, ByVal strId2Data As String, ByVal iCommandIndex As Integer, ByVal strCommand As String, ByVal iTypeIndex As Integer, ByVal strType As String)
         dgvColumns.Rows.Add(strColumnName, bId1IsRelative, strId1Id, strId1Data, bId2IsRelative, strId2Id, strId2Data, strCommand, strType)
