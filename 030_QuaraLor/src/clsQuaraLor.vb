@@ -27,8 +27,9 @@ Public Class clsQuaraLor
                 Return 0
             End If
             '================= Show form ========================
-            Dim frmTemp As New frmPersonnelState(ConnectionString, iUId, sTask)
-            frmTemp.ShowDialog()
+            Using frmTemp As New frmPersonnelState(ConnectionString, iUId, sTask)
+                frmTemp.ShowDialog()
+            End Using
             Return 0
         End If
     End Function
