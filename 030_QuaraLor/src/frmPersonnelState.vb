@@ -141,7 +141,7 @@ Public Class frmPersonnelState
                     sQ = sQ & " and L.chDate>='" & chDate & "'"
                 End If
         End Select
-        sQState = "select L.chDay 'روز',L.chDate 'تاریخ',L.chTime 'زمان',C.chName + ' '+ C.chPFName 'نام کاربر',L.chSystemUserName 'نام سیستم',L.chQuery 'نام فرم',L.chMode 'وضعیت' from tblIMS_Log L inner join tblIMS_CompanyPerson C on C.iId=L.iUserId where L.iUserId=" & iPIdString & sQ & " order by L.iId Desc "
+        sQState = "select L.chDay 'روز',L.chDate 'تاریخ',L.chTime 'زمان',C.chName + ' '+ C.chPFName 'نام کاربر',L.chSystemUserName 'نام سیستم',L.chQuery 'نام فرم',L.chMode 'وضعیت' from tblIMS_Log L inner join tblIMS_CompanyPerson C on C.iId=L.iUserId where L.iUserId in (" & IIf(iPIdString.Trim(","c) = "", "NULL", iPIdString.Trim(","c)) & ")" & sQ & " order by L.iId Desc "
         cn = Connect.ConnectDB(sConnect)
         cmd = New SqlCommand(sQState, cn)
         cmd.Parameters.AddWithValue("@Az", fdpAz.Text) : cmd.Parameters.AddWithValue("@Ta", fdpTa.Text)
@@ -149,6 +149,7 @@ Public Class frmPersonnelState
         Dim da As New SqlClient.SqlDataAdapter
         da.SelectCommand = cmd
         da.Fill(ds, "tbl1")
+        cn.Close()
         dg1.DataSource = ds.Tables(0)
         dg1.Columns(0).Width = 55 : dg1.Columns(1).Width = 80 : dg1.Columns(2).Width = 50 : dg1.Columns("نام سیستم").Width = 130
         lblRecordNo.Text = " تعداد رکوردها : " & dg1.Rows.Count
@@ -202,6 +203,7 @@ Public Class frmPersonnelState
             Dim da As New SqlDataAdapter
             da.SelectCommand = cmd
             da.Fill(ds, "tbl1")
+            cn.Close()
             dg2.DataSource = ds.Tables(0)
             dg2.Columns(1).Width = 140
             dg2.Columns(2).Visible = False
@@ -223,6 +225,7 @@ Public Class frmPersonnelState
             Dim da As New SqlClient.SqlDataAdapter
             da.SelectCommand = cmd
             da.Fill(ds, "tbl1")
+            cn.Close()
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\bwRefresh_DoWork", , , 7)
         End Try
@@ -230,10 +233,10 @@ Public Class frmPersonnelState
 
     Private Sub bwRefresh_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwRefresh.RunWorkerCompleted
         Try
+            Cursor = Cursors.Default : grpWait.Visible = False : dg2.Enabled = True : tim1.Enabled = True
             dg1.DataSource = ds.Tables(0)
             dg1.Columns(0).Width = 55 : dg1.Columns(1).Width = 80 : dg1.Columns(2).Width = 50 : dg1.Columns("نام سیستم").Width = 130
-            Cursor = Cursors.Default : grpWait.Visible = False : dg2.Enabled = True
-            lblRecordNo.Text = " تعداد رکوردها : " & dg1.Rows.Count : tim1.Enabled = True
+            lblRecordNo.Text = " تعداد رکوردها : " & dg1.Rows.Count
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\bwRefresh_RunWorkerCompleted", , , 7)
         End Try
@@ -302,6 +305,7 @@ Public Class frmPersonnelState
             End If
             Dim result = Split(ColumnNames, "|")
             dr.Close()
+            cn.Close()
 
             dgNo.Rows.Clear() : dgNo.Columns.Clear()
             For ColCount = 0 To iColCount
