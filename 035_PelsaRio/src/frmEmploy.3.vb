@@ -133,13 +133,13 @@ Partial Public Class frmEmploy
             ' choices go as 1/0, and combo choices go as their SelectedIndex, which is -1 when
             ' nothing is picked.
             sResult = obj.Save_PersonInfo(iUserId, sConnect, Replace(mskDate.Text, "/", ""), IIf(rbFemail.Checked, 1, 0), IIf(rbEmploy.Checked, 1, 0), cmbSoldierState.SelectedIndex, Trim(txtFName.Text), Trim(txtLName.Text), Replace(mskBirthDate.Text, "/", ""), cmbCityCd.SelectedItem, Trim(txtDadName.Text), Trim(txtShNo.Text), Trim(txtMeliCd.Text), Trim(txtNationality.Text), cmbReligion.SelectedIndex, IIf(rbSingle.Checked, 1, 0), Val(txtChildNo.Text), Trim(txtHomeTel.Text), Trim(txtMobileTel.Text), Trim(txtEmergencyTel.Text), Trim(txtE_Mail.Text), Trim(txtHomeAddress.Text), txtItem1.Text, txtItem2.Text, txtItem3.Text, txtItem4.Text, txtItem5.Text, txtItem6.Text, txtItem7.Text, txtItem8.Text)
-            bChange = False
-            bSave = True
             Select Case sResult
                 Case "Error"
                     msg.ShowMessage(0, ".بروز خطا، لطفاًً فایل خطا را ببینید", "خطا", "تاًييد", "", " ", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign)
                     Exit Sub
             End Select
+            bChange = False
+            bSave = True
             Dim sRes() As String
             sRes = Split(sResult, "|")
             ' txtId.Tag is set only on a "Z" reply. Every other tab's save exits while the Tag is
@@ -250,6 +250,7 @@ Partial Public Class frmEmploy
             cmd.Parameters.AddWithValue("@ch3", rich3.Text)
             cmd.Parameters.AddWithValue("@iId", txtId.Tag)
             iRecordCount = cmd.ExecuteNonQuery()
+            sResult = "Z"
             ' Zero affected rows means no applicant row has this iId.
             If iRecordCount = 0 Then
                 msg.ShowMessage(0, "Record not found", "خطا", "تاًييد", "", " ", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign)
@@ -265,6 +266,9 @@ Partial Public Class frmEmploy
             End Select
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\Save_Personal", "", "", 7, 0, "", True, 0)
+        Finally
+            If cmd IsNot Nothing Then cmd.Dispose()
+            If cn IsNot Nothing Then cn.Close()
         End Try
 
 
@@ -362,13 +366,16 @@ Partial Public Class frmEmploy
                                     cmd.Parameters.AddWithValue("@chMeliCd", Trim(txtMeliCd.Text))
                                     cmd.Parameters.AddWithValue("@iBirthDate", Replace(mskBirthDate.Text, "/", ""))
                                     cmd.Parameters.AddWithValue("@iEmployId", txtId.Tag)
-                                    cmd.Parameters.AddWithValue("@iCompanyUnitCd", cmbCompanyUnitCd.SelectedItem)
+                                    cmd.Parameters.AddWithValue("@iCompanyUnitCd", iCompanyUnitCd)
                                     cmd.Parameters.AddWithValue("@iUserId", iInProcess)
                                     cmd.ExecuteNonQuery()
                                     sResult = "Z"
                                 Catch exQuery As Exception
                                     bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\Save_Opinion", "", "", 7, 0, "", True, 0)
                                     sResult = "Error"
+                                Finally
+                                    If cmd IsNot Nothing Then cmd.Dispose()
+                                    If cn IsNot Nothing Then cn.Close()
                                 End Try
                                 Select Case sResult
                                     Case "Error"
