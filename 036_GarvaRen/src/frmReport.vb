@@ -93,8 +93,8 @@ Public Class frmReport
             ' Any failure yields Nothing, which leaves the grid empty.
             Return Nothing
         Finally
-            ' The shared connection is closed on every path.
-            m_con.Close()
+            ' The shared connection is closed on every path where it exists.
+            If m_con IsNot Nothing Then m_con.Close()
         End Try
 
     End Function
