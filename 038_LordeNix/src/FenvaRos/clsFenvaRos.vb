@@ -188,8 +188,8 @@ Public Class clsFenvaRos
     ByRef lpResult As UInt32) As UInt32
 
     ''' <summary>
-    ''' Wraps the native string in a variant so the runtime turns it into a String. VariantClear
-    ''' releases the BSTR copy made by SysAllocString, so it runs only after the copy into S.
+    ''' Wraps the native string in a variant so the runtime turns it into a String. The runtime
+    ''' releases the BSTR copy made by SysAllocString after the copy into S, so V drops it first.
     ''' </summary>
     Private Function PointerToString(ByVal lpszString As Integer) As String
         Dim V As TVariant
@@ -201,6 +201,7 @@ Public Class clsFenvaRos
         ' 16 is the size of TVariant: four 2-byte fields take 8 bytes, then two 4-byte fields take
         ' another 8.
         RtlMoveMemory(S, V, 16)
+        V.bstr = 0
         VariantClear(V)
         Return CStr(S)
     End Function
@@ -377,17 +378,17 @@ Public Class clsFenvaRos
     End Function
 
 
-    Public Declare Function NetGetDCName Lib "NETAPI32.DLL" (ByVal ServerName As Byte, ByVal DomainName As Byte, ByVal DCNPtr As Int64) As Int64
-    Public Declare Function NetUserDel Lib "NETAPI32.DLL" (ByVal ServerName As Byte, ByVal UserName As Byte) As Int64
-    Public Declare Function NetGroupAddUser Lib "NETAPI32.DLL" (ByVal ServerName As Byte, ByVal GroupName As Byte, ByVal UserName As Byte) As Int64
-    Public Declare Function NetGroupDelUser Lib "NETAPI32.DLL" (ByVal ServerName As Byte, ByVal GroupName As Byte, ByVal UserName As Byte) As Int64
+    Public Declare Function NetGetDCName Lib "NETAPI32.DLL" (ByVal ServerName As Byte, ByVal DomainName As Byte, ByRef DCNPtr As Int64) As Int64
+    Public Declare Function NetUserDel Lib "NETAPI32.DLL" (ByRef ServerName As Byte, ByRef UserName As Byte) As Int64
+    Public Declare Function NetGroupAddUser Lib "NETAPI32.DLL" (ByRef ServerName As Byte, ByRef GroupName As Byte, ByRef UserName As Byte) As Int64
+    Public Declare Function NetGroupDelUser Lib "NETAPI32.DLL" (ByRef ServerName As Byte, ByRef GroupName As Byte, ByRef UserName As Byte) As Int64
     Public Declare Function NetUserAdd1 Lib "NETAPI32.DLL" Alias "NetUserAdd" (ByVal ServerName As Byte, ByVal Level As Int64, ByVal Buffer As TUser1, ByVal ParmError As Int64) As Int64
     Public Declare Function NetUserEnum0 Lib "NETAPI32.DLL" Alias "NetUserEnum" (ByVal ServerName As Byte, ByVal Level As Int64, ByVal lFilter As Int64, ByVal Buffer As Int64, ByVal PrefMaxLen As Int64, ByVal EntriesRead As Int64, ByVal TotalEntries As Int64, ByVal ResumeHandle As Int64) As Int64
     Public Declare Function NetGroupEnumUsers0 Lib "NETAPI32.DLL" Alias "NetGroupGetUsers" (ByVal ServerName As Byte, ByVal GroupName As Byte, ByVal Level As Int64, ByVal Buffer As Int64, ByVal PrefMaxLen As Int64, ByVal EntriesRead As Int64, ByVal TotalEntries As Int64, ByVal ResumeHandle As Int64) As Int64
     Public Declare Function NetGroupEnum0 Lib "NETAPI32.DLL" Alias "NetGroupEnum" (ByVal ServerName As Byte, ByVal Level As Int64, ByVal Buffer As Int64, ByVal PrefMaxLen As Int64, ByVal EntriesRead As Int64, ByVal TotalEntries As Int64, ByVal ResumeHandle As Int64) As Int64
     Public Declare Function NetUserGetGroups0 Lib "NETAPI32.DLL" Alias "NetUserGetGroups" (ByVal ServerName As Byte, ByVal UserName As Byte, ByVal Level As Int64, ByVal Buffer As Int64, ByVal PrefMaxLen As Int64, ByVal EntriesRead As Int64, ByVal TotalEntries As Int64) As Int64
     Public Declare Function NetApiBufferFree Lib "NETAPI32.DLL" (ByVal Ptr As Int64) As Int64
-    Public Declare Function NetAPIBufferAllocate Lib "NETAPI32.DLL" Alias "NetApiBufferAllocate" (ByVal ByteCount As Int64, ByVal Ptr As Int64) As Int64
+    Public Declare Function NetAPIBufferAllocate Lib "NETAPI32.DLL" Alias "NetApiBufferAllocate" (ByVal ByteCount As Int64, ByRef Ptr As Int64) As Int64
     Public Declare Function PtrToStr Lib "Kernel32" Alias "lstrcpyW" (ByVal RetVal As Byte, ByVal Ptr As Int64) As Int64
     Public Declare Function StrToPtr Lib "Kernel32" Alias "lstrcpyW" (ByVal Ptr As Int64, ByVal Source As Byte) As Int64
     Public Declare Function PtrToInt Lib "Kernel32" Alias "lstrcpynW" (ByVal RetVal As Int64, ByVal Ptr As Int64, ByVal nCharCount As Int64) As Int64
@@ -401,9 +402,9 @@ Public Class clsFenvaRos
         Dim ServerName() As Byte
         Dim LName() As Byte
         Dim UserName() As Byte
-        ServerName = System.Text.Encoding.ASCII.GetBytes(SName + vbNullChar)
-        LName = System.Text.Encoding.ASCII.GetBytes(GName + vbNullChar)
-        UserName = System.Text.Encoding.ASCII.GetBytes(UName + vbNullChar)
+        ServerName = System.Text.Encoding.Unicode.GetBytes(SName + vbNullChar)
+        LName = System.Text.Encoding.Unicode.GetBytes(GName + vbNullChar)
+        UserName = System.Text.Encoding.Unicode.GetBytes(UName + vbNullChar)
         AddUserToGroup = NetGroupAddUser(ServerName(0), LName(0), UserName(0))
         If AddUserToGroup = 2220 Then
             Debug.Print("There is no **GLOBAL** group '" + GName + "'")
@@ -417,8 +418,8 @@ Public Class clsFenvaRos
         Dim ServerName() As Byte
         Dim UserName() As Byte
         Dim Stat As Int64
-        UserName = System.Text.Encoding.ASCII.GetBytes(UName + vbNullChar)
-        ServerName = System.Text.Encoding.ASCII.GetBytes(SName + vbNullChar)
+        UserName = System.Text.Encoding.Unicode.GetBytes(UName + vbNullChar)
+        ServerName = System.Text.Encoding.Unicode.GetBytes(SName + vbNullChar)
         Stat = NetUserDel(ServerName(0), UserName(0))
         DelUser = Stat
     End Function
@@ -432,9 +433,9 @@ Public Class clsFenvaRos
         Dim LName() As Byte
         Dim UserName() As Byte
         Dim Stat As Int64
-        ServerName = System.Text.Encoding.ASCII.GetBytes(SName + vbNullChar)
-        LName = System.Text.Encoding.ASCII.GetBytes(GName + vbNullChar)
-        UserName = System.Text.Encoding.ASCII.GetBytes(UName + vbNullChar)
+        ServerName = System.Text.Encoding.Unicode.GetBytes(SName + vbNullChar)
+        LName = System.Text.Encoding.Unicode.GetBytes(GName + vbNullChar)
+        UserName = System.Text.Encoding.Unicode.GetBytes(UName + vbNullChar)
         Stat = NetGroupDelUser(ServerName(0), LName(0), UserName(0))
         DelUserFromGroup = Stat
         If Stat = 2220 Then
@@ -486,8 +487,9 @@ Public Class clsFenvaRos
                 Stat = PtrToInt(S.XHi, PBuf + ((UP - 1) * 4) + 2, 2)
                 Stat = PtrToInt(S.XLo, PBuf + ((UP - 1) * 4), 2)
                 Stat = PtrToInt(S.XHi, PBuf + ((UP - 1) * 4) + 2, 2)
+                SS.X = System.Runtime.InteropServices.Marshal.ReadInt32(New IntPtr(PBuf + ((UP - 1) * 4))) And &HFFFFFFFFL
                 Stat = PtrToStr(Buffer(0), SS.X)
-                UPtr = Left(System.Text.Encoding.ASCII.GetString(Buffer), StrLen(SS.X))
+                UPtr = Left(System.Text.Encoding.Unicode.GetString(Buffer), StrLen(SS.X))
                 Debug.Print("Group: " + UPtr)
             Next UP
         Loop Until EntriesRead = TotalEntries
@@ -513,8 +515,8 @@ Public Class clsFenvaRos
         Dim SS As MungeLong
         ' "(local)", in any letter case, stands for this computer.
         If UCase(SName) = "(LOCAL)" Then SName = My.Computer.Name
-        ' Names here are encoded as UTF-16, while the other user and group calls encode them as
-        ' ASCII.
+        ' Names here are encoded as UTF-16, while EnumerateGroups, GetPrimaryDCName and AddUser
+        ' encode them as ASCII.
         ServerName = System.Text.Encoding.Unicode.GetBytes(SName + vbNullChar)
         LName = System.Text.Encoding.Unicode.GetBytes(GName + vbNullChar)
         LenBuffer = 255
@@ -546,8 +548,9 @@ Public Class clsFenvaRos
                 Stat = PtrToInt(S.XHi, PBuf + ((UP - 1) * 4) + 2, 2)
                 Stat = PtrToInt(S.XLo, PBuf + ((UP - 1) * 4), 2)
                 Stat = PtrToInt(S.XHi, PBuf + ((UP - 1) * 4) + 2, 2)
+                SS.X = System.Runtime.InteropServices.Marshal.ReadInt32(New IntPtr(PBuf + ((UP - 1) * 4))) And &HFFFFFFFFL
                 Stat = PtrToStr(Buffer(0), SS.X)
-                Dim UPtr1 As String = Left(System.Text.Encoding.ASCII.GetString(Buffer), StrLen(SS.X))
+                Dim UPtr1 As String = Left(System.Text.Encoding.Unicode.GetString(Buffer), StrLen(SS.X))
 
                 UL.Add(UPtr1)
 
@@ -580,7 +583,7 @@ Public Class clsFenvaRos
         ' The name is copied into Buffer first, because the API-owned buffer is gone once it is
         ' freed.
         Stat = NetApiBufferFree(PBuf)
-        UPtr = System.Text.Encoding.ASCII.GetString(Buffer)
+        UPtr = System.Text.Encoding.Unicode.GetString(Buffer).Split(ChrW(0))(0)
         GetPrimaryDCName = UPtr
     End Function
 
