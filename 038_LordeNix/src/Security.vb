@@ -13,7 +13,7 @@ Public Enum enmSecurityAccessMod
     DelUser = 1 * 10000
     CreateUser = 1 * 100000
     OnlinePlay = 1 * 10000000
-    Setting = 1 * 10000000
+    Setting = 1 * 100000000
     Search = 1 * 1000000
     RLStatus = 1 * 1000000000
 End Enum
