@@ -170,7 +170,7 @@ Public Class clsSecurityManager
         sc1 = GetChannels()
         If sc1.Length > 0 Then
             If sc.Length > 0 Then
-                sc &= " AND "
+                sc = " ( " & sc & " ) AND "
             End If
             ' GetChannels returns text starting with " And ", so everything before its first
             ' parenthesis is cut off. For example " And (  ( c.[ChannelId] <> 5)  ) " becomes "(
@@ -430,7 +430,7 @@ Public Class clsSecurityManager
     End Function
     ''' <summary>
     ''' Converts the older single CHANNELS entry, server~card~channel~flag items separated by "|",
-    ''' into one tblSecurityObjects row per channel. Items with fewer than three fields are skipped.
+    ''' into one tblSecurityObjects row per channel. Items with fewer than four fields are skipped.
     ''' </summary>
     Private Function SecurityFormatChecker() As Boolean
         Try
@@ -445,7 +445,7 @@ Public Class clsSecurityManager
             Dim iDate As Integer = GetFarsiDate()
             For i As Integer = 0 To s.Length - 1
                 ss = s(i).Split(New Char() {"~"c})
-                If ss.Length < 3 Then
+                If ss.Length < 4 Then
                     Continue For
                 End If
                 ImportChannelSetting(ss(0), CInt(ss(1)), CInt(ss(2)), iDate, CBool(ss(3)))
@@ -625,9 +625,9 @@ Public Class clsSecurityManager
                     channel.m_channelnum = sProperty(2)
                     channel.m_nCardNum = sProperty(1)
                     channel.m_sServer = sProperty(0)
-                    ' Only the exact text FALSE makes a channel inactive; any other value counts
-                    ' as active.
-                    channel.m_bActive = (CStr(sProperty(3)) <> "FALSE")
+                    ' Only the text FALSE, in any letter case, makes a channel inactive; any other
+                    ' value counts as active.
+                    channel.m_bActive = Not String.Equals(CStr(sProperty(3)), "FALSE", StringComparison.OrdinalIgnoreCase)
                     ' Items without an id get it looked up, and bImport makes the rebuilt list,
                     ' now carrying an id field for every item, be saved back once so later loads
                     ' skip the lookup.
@@ -663,6 +663,7 @@ Public Class clsSecurityManager
         objsc.GetCartablsAccess(iUserId, sValue)
         Dim iBlackListCartbaId As Integer = objsc.GetBlackListCartableId()
         Dim c As TCartabl = Nothing
+        uf.arCartabls.Clear()
         ' Cartable items are id~read~edit~delete~play separated by "|"; items with fewer than five
         ' fields are skipped, and Boolean.Parse throws on anything but True or False text.
         If sValue.Contains("~") Then
@@ -679,8 +680,8 @@ Public Class clsSecurityManager
                         c.m_bPlay = Boolean.Parse(info(4))
                         ' bAccessToCartables becomes True if any cartable is readable.
                         uf.bAccessToCartables = uf.bAccessToCartables Or c.m_bRead
-                        ' arCartabls is appended to and never cleared here, unlike arChannels, so
-                        ' each call adds the entries again.
+                        ' arCartabls is cleared above, like arChannels, so each call rebuilds the
+                        ' entries.
                         uf.arCartabls.Add(c)
                     End If
                 Next
