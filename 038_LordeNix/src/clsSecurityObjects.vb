@@ -196,9 +196,8 @@ Public Class clsSecurityObjects
             cmd.Parameters.AddWithValue("@iUserId", iUserId)
             cmd.Parameters.AddWithValue("@chAdv", chDes)
             Try
-                cmd.ExecuteNonQuery()
-                ' The reply is the highest iId in the table followed by a pipe, e.g. "57|".
-                cmd.CommandText = " select max(iId) from tblSecurityObjects "
+                ' The reply is the iId of the inserted row followed by a pipe, e.g. "57|".
+                cmd.CommandText = sSQL & " ; select SCOPE_IDENTITY() "
                 Dim obj As Object = cmd.ExecuteScalar()
                 If IsDBNull(obj) Then
                     Return "no Saved"
@@ -215,13 +214,15 @@ Public Class clsSecurityObjects
             ' For an existing row, CHANNELID always clears chAdv. Other objects with no
             ' description go through Update, which also clears chAdv and iObjectId. CARTABLS, or
             ' any object with a description, stores chDes.
+            Dim sRes As String
             If chObjName <> "CHANNELID" AndAlso chObjName <> "CARTABLS" AndAlso chDes.Length = 0 Then
-                Update(iId, enmSecurityUserLevel.Custom, iAccessLevel, "", 0)
+                sRes = Update(iId, enmSecurityUserLevel.Custom, iAccessLevel, "", 0)
             ElseIf chObjName = "CHANNELID" Then
-                UpdateChannels(iId, enmSecurityUserLevel.Custom, iAccessLevel, "")
+                sRes = UpdateChannels(iId, enmSecurityUserLevel.Custom, iAccessLevel, "")
             Else
-                UpdateChannels(iId, enmSecurityUserLevel.Custom, iAccessLevel, chDes)
+                sRes = UpdateChannels(iId, enmSecurityUserLevel.Custom, iAccessLevel, chDes)
             End If
+            If Not sRes.EndsWith("|") Then Return sRes
             Return "z"
         End If
 
@@ -502,7 +503,7 @@ Public Class clsSecurityObjects
                 ' nothing is written.
                 cmd.CommandText = "Update tblSecurityObjects Set chAdv = @chAdv where iUserId = @iUserId and chObjectName = 'CARTABLS' and chProject = 'ElririxntactManager'"
                 cmd.Parameters.AddWithValue("@chAdv", sAdv)
-                cmd.ExecuteNonQuery()
+                iId = cmd.ExecuteNonQuery()
             Catch ex As Exception
                 Return False
             End Try
@@ -557,7 +558,6 @@ Public Class clsSecurityObjects
             If (IsDBNull(drRead.Item(0))) Then
                 drRead.Close()
                 cmd.CommandText = "ALTER TABLE [dbo].[tblSecurityObjects] ADD [chAdv] ntext NULL"
-                cmd.ExecuteNonQuery()
             Else
                 drRead.Close()
             End If
