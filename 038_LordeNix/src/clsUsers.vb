@@ -61,7 +61,7 @@ Public Class clsUsers
                 iId += 1
             End If
         Catch ex As Exception
-
+            Return ex.Message
         End Try
         Dim chCommand As String = " INSERT INTO  [dbo].[User](Id,[NickName], [Password], [iLevel]) " & _
         " VALUES(" & iId & ", @NickName, @Password, " & iLevel & ")"
@@ -92,8 +92,9 @@ Public Class clsUsers
         cm.Parameters.AddWithValue("@NickName", chUserName)
         cm.Parameters.AddWithValue("@Id", iId)
         Try
+            cm.CommandText = "UPDATE [dbo].[tblIMS_Personnel] set [chUserName]=@NickName where [chUserName]=(select [NickName] from [dbo].[User] where Id = @Id)"
             cm.ExecuteNonQuery()
-            cm.CommandText = "UPDATE [dbo].[tblIMS_Personnel] set [chUserName]=@NickName where [chUserName]=@NickName"
+            cm.CommandText = chCommand
             cm.ExecuteNonQuery()
             Return iId & "|" & chUserName
         Catch ex As Exception
@@ -174,7 +175,7 @@ Public Class clsUsers
         Catch ex As Exception
 
         End Try
-        If m_cn Is Nothing Then Return "no Connection"
+        If m_cn Is Nothing Then Return False
 
         Dim cm As New SqlClient.SqlCommand(" SELECT [Id], [NickName],[iLevel]  FROM [User] " & _
                                            "Where [id] = " & iUser.ToString & " or [Id] not in " & _
@@ -343,7 +344,7 @@ Public Class clsUsers
         Catch ex As Exception
 
         End Try
-        If m_cn Is Nothing Then Return "no Connection"
+        If m_cn Is Nothing Then Return False
 
         Dim cm As New SqlClient.SqlCommand(" SELECT [Id], [NickName],[iLevel]  FROM [User] Where  " & _
                                                "[id] in  " & _
@@ -413,11 +414,11 @@ Public Class clsUsers
                                         " ch.channelid as chid," & _
                                                    "ca.cardnum as chCardN,  ch.Channelnum as chchannelnum,o.iAccessmode as Ac " & _
                                          " from Offlinerecordservers rs " & _
-                                        " inner(Join) " & _
+                                        " inner Join " & _
                                                  " offlinechannel ch on  " & _
                                                   " rs.serverid = ch.recordserverid " & _
                  " inner join tblsecurityobjects o on " & _
-                " o.iAccessLevel = ch.channelid inner join  OfflineCard ca on ca.cardid = c.cardid " & _
+                " o.iAccessLevel = ch.channelid inner join  OfflineCard ca on ca.cardid = ch.cardid " & _
              " where o.chobjectname = 'Channel' and o.chproject = 'ElririxntactManager' and o.iUserId = " & iUserId.ToString
             End If
 
@@ -543,8 +544,9 @@ Public Class clsUsers
         cm.Parameters.AddWithValue("@NickName", chUserName)
         cm.Parameters.AddWithValue("@Id", sId)
         Try
+            cm.CommandText = "UPDATE [dbo].[tblIMS_Personnel] set [chUserName]=@NickName where [chUserName]=(select [NickName] from [dbo].[User] where Id = @Id)"
             cm.ExecuteNonQuery()
-            cm.CommandText = "UPDATE [dbo].[tblIMS_Personnel] set [chUserName]=@NickName where [chUserName]=@NickName"
+            cm.CommandText = chCommand
             cm.ExecuteNonQuery()
             Return ""
         Catch ex As Exception
@@ -581,7 +583,8 @@ Public Class clsUsers
                 Return "no Saved"
             Else
 
-                Return res.ToString & "~" & res.ToString & "~" & chUserName
+                cm.CommandText = " select iLevel from [User] where [NickName]= @NickName"
+                Return res.ToString & "~" & chUserName & "~" & cm.ExecuteScalar.ToString
             End If
         Catch ex As Exception
             Return ex.Message
