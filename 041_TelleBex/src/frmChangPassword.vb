@@ -7,8 +7,11 @@ Public Class frmChangPassword
 
     Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles btnOk.Click
         If (txtBoxConfirm.Text = txtBoxPass.Text) Then
-            SetNewPassword(txtBoxPass.Text)
-            Me.Close()
+            If SetNewPassword(txtBoxPass.Text) Then
+                Me.Close()
+            Else
+                MsgBox("تغییر رمز عبور انجام نشد")
+            End If
         Else
             MsgBox("رمز عبور وارد شده همخوانی ندارد")
         End If
@@ -22,8 +25,8 @@ Public Class frmChangPassword
         Try
             Dim strNewPassHash As String = HashPassword(strNewPass)
 
-            Dim cmd As New SqlCommand
-            cmd.Connection = New SqlConnection(g_strConnectionString)
+            Using conn As New SqlConnection(g_strConnectionString), cmd As New SqlCommand
+            cmd.Connection = conn
             cmd.Connection.Open()
             cmd.CommandText = "UPDATE [dbo].[User]             SET Password = @Pass WHERE Nickname = 'ADMIN'"
             cmd.Parameters.AddWithValue("@Pass", strNewPassHash)
@@ -32,6 +35,7 @@ Public Class frmChangPassword
             cmd.ExecuteNonQuery()
             g_strPassword = strNewPass
             Return True
+            End Using
         Catch ex As Exception
             Return False
         End Try
