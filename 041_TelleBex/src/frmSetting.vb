@@ -11,6 +11,7 @@ Public Class frmSetting
         Application.DoEvents()
         Dim Srctable As DataTable = Nothing
         Dim row As DataRow = Nothing
+        cmbBoxServerName.Items.Clear()
         Try
             Srctable = SqlDataSourceEnumerator.Instance.GetDataSources
             Dim count As Integer = 1
@@ -37,8 +38,8 @@ Public Class frmSetting
         End Try
         ' Any failure here, such as a missing key or value, is ignored, so the network list still
         ' stands.
+        Dim RegKey As RegistryKey = Nothing
         Try
-            Dim RegKey As RegistryKey
             RegKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server")
             Dim InstalledInstance() As String = CType(RegKey.GetValue("InstalledInstances"), String())
             If InstalledInstance.Length > 0 Or Not IsNothing(InstalledInstance) Then
@@ -63,6 +64,8 @@ Public Class frmSetting
                 Next
             End If
         Catch ex As Exception
+        Finally
+            If RegKey IsNot Nothing Then RegKey.Close()
         End Try
 
         Application.DoEvents()
