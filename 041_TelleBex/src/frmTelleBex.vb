@@ -58,13 +58,13 @@ Public Class frmTelleBex
     End Sub
 
     Private Function TryToConnect(strConnectionString As String) As Boolean
-        g_strConnectionString = strConnectionString
         Dim strServerConnectionString As String = ConvertToServerConnectionString(strConnectionString)
 
         If OpenConnection(strServerConnectionString) = True Then
             ConnectToSqlServerStatus(True)
 
-            If OpenConnection(g_strConnectionString) = True Then
+            If OpenConnection(strConnectionString) = True Then
+                g_strConnectionString = strConnectionString
                 ConnectToElriRixStatus(True)
 
                 FillUsersCombo()
@@ -267,23 +267,16 @@ Public Class frmTelleBex
 
             sqlda.Fill(ds)
 
-            For iRow = 0 To ds.Tables(0).Rows.Count()
+            For iRow = 0 To ds.Tables(0).Rows.Count() - 1
                 If IsDBNull(ds.Tables(0).Rows(iRow).Item("Password")) = True Then
                     bReturn = True
                 Else
                     Try
                         bReturn = clsHSA.VerifyHash(txtBoxPassword.Text, "SHA256", ds.Tables(0).Rows(iRow).Item("Password").ToString.Trim())
                     Catch ex As Exception
-                        Dim iUserId As Integer = Convert.ToInt32(ds.Tables(0).Rows(iRow).Item("Id").ToString)
-                        Dim cmdUpdate As New SqlCommand
-
-                        cmdUpdate.Connection = New SqlConnection(g_strConnectionString)
-                        cmdUpdate.Connection.Open()
-
-                        cmdUpdate.CommandText = "Update [User] set Password='" & HashPassword("1") & "' where Id=" & iUserId.ToString
-                        cmdUpdate.ExecuteNonQuery()
-
-                        bReturn = True
+                        ' A stored password that is none of these hashes (the office program stores
+                        ' plain text) is compared as written.
+                        bReturn = (txtBoxPassword.Text = ds.Tables(0).Rows(iRow).Item("Password").ToString.Trim())
                     End Try
                 End If
 
@@ -335,8 +328,9 @@ Public Class frmTelleBex
         Dim strHashPass As String = clsHSA.ComputeHash(strNewPass, "SHA256", Nothing)
 
         Try
+            Using conn As New SqlConnection(g_strConnectionString)
             Dim cmd As New SqlCommand
-            cmd.Connection = New SqlConnection(g_strConnectionString)
+            cmd.Connection = conn
             cmd.Connection.Open()
 
             cmd.Parameters.AddWithValue("@Password", strHashPass)
@@ -351,6 +345,7 @@ Public Class frmTelleBex
                     "           SET    chPas = @Password " & _
                     "         WHERE chUserName = @Nickname"
             cmd.ExecuteNonQuery()
+            End Using
 
             Return True
         Catch ex As Exception
@@ -373,11 +368,11 @@ Public Class frmTelleBex
             sqlda.Fill(ds)
             Dim bPass As Boolean = False
 
-            For iRow = 0 To ds.Tables(0).Rows.Count()
+            For iRow = 0 To ds.Tables(0).Rows.Count() - 1
                 bPass = clsHSA.VerifyHash(strPass, "SHA256", ds.Tables(0).Rows(iRow).Item("Password").ToString.Trim())
 
                 If bPass = True Then
-                    Return ds.Tables(0).Rows(0).Item("Password").ToString
+                    Return ds.Tables(0).Rows(iRow).Item("Password").ToString
                 End If
             Next
 
@@ -563,10 +558,10 @@ Public Class frmTelleBex
         ConnectToElriRixStatus(False)
         FillUsersStatus(False)
 
-        Do While TryToConnect(g_strConnectionString) = False
+        If TryToConnect(g_strConnectionString) = False Then
             Thread.Sleep(500)
             Application.DoEvents()
-        Loop
+        End If
 
         PleaseWait(False)
     End Sub
