@@ -49,7 +49,7 @@ Public Class clsFileInfo
                 For i = 1 To UBound(parts) - 1
                     strPath = strPath & parts(i) & "\"
                 Next
-                If UBound(parts) > 1 Then strPath = strPath & parts(i)
+                If UBound(parts) >= 1 Then strPath = strPath & parts(i)
                 ' Str(0) is " 0", whose length is 2, so this keeps only the first character of the
                 ' drive part.
                 strPath = "\\" & ServerName & "\" & parts(0).Substring(0, Str(0).Length - 1) & "$\" & strPath
@@ -76,7 +76,7 @@ Public Class clsFileInfo
     ''' <summary>
     ''' Keeps the path tail from segment 3 onward, or from segment 5 when the second segment is a
     ''' "$" share. It looks for that tail under tmpPath, then on each ready drive from last to
-    ''' first. Returns the tail itself, not the folder or drive it was found under, or "" if nothing
+    ''' first. Returns the tail joined to the folder or drive it was found under, or "" if nothing
     ''' is found.
     ''' </summary>
     Private Shared Function GetCdPath(ByVal sf As String) As String
@@ -93,19 +93,20 @@ Public Class clsFileInfo
                 If parts.Length > 8 AndAlso i = 1 Then
                     Exit For
                 End If
-                strPath = parts(i) & "\" & strPath
+                If strPath.Length > 0 Then strPath = "\" & strPath
+                strPath = parts(i) & strPath
             Next
 
             If tmpPath.Length > 0 Then
                 If My.Computer.FileSystem.FileExists(tmpPath & "\" & strPath) Then
-                    Return strPath
+                    Return tmpPath & "\" & strPath
                 End If
             End If
             Dim dd As System.Collections.ObjectModel.ReadOnlyCollection(Of System.IO.DriveInfo) = My.Computer.FileSystem.Drives
             For i As Integer = dd.Count - 1 To 0 Step -1
                 If dd(i).IsReady Then
                     If My.Computer.FileSystem.FileExists(dd(i).Name & strPath) Then
-                        Return strPath
+                        Return dd(i).Name & strPath
                     End If
                 End If
             Next
@@ -186,7 +187,7 @@ Public Class clsFileInfo
     ''' <summary>
     ''' Looks for the file as given, then with its last three characters replaced by "Wav" or "mp3".
     ''' After that it searches CDs, prompting the user until the file is found or the dialog is
-    ''' cancelled. On a CD hit, sF is replaced by the relative path GetCdPath returned. Any
+    ''' cancelled. On a CD hit, sF is replaced by the full path GetCdPath returned. Any
     ''' exception yields AccessDenied.
     ''' </summary>
     Public Shared Function CheckFileExtension(ByRef sF As String) As enmFileInfo
@@ -252,10 +253,11 @@ Public Class clsFileInfo
             End If
 
 
-            Dim sc As New ServiceController("Service", sServer)
-            If Not (sc.Status = ServiceControllerStatus.Running) Then
-                sc.Start()
-            End If
+            Using sc As New ServiceController("Service", sServer)
+                If Not (sc.Status = ServiceControllerStatus.Running) Then
+                    sc.Start()
+                End If
+            End Using
 
             Return True
         Catch ex As Exception
