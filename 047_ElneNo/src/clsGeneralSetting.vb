@@ -244,6 +244,8 @@ Public Class clsGeneralSetting
             Return ""
         Catch ex As Exception
             Return ex.Message
+        Finally
+            If m_cn IsNot Nothing Then m_cn.Close()
         End Try
     End Function
 End Class
