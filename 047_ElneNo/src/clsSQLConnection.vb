@@ -63,7 +63,7 @@ DoAgain:
                         tcon.ConnectionString = sConnectionString
                         tcon.Open()
 
-                    ElseIf nTry < 4 Then
+                    ElseIf tcon.State <> ConnectionState.Open AndAlso nTry < 4 Then
                         tcon.Close()
                         Continue Do
                     End If
