@@ -81,6 +81,7 @@ Public Class frmArchive
                 ' Cancellation is checked once per row, so a row already started runs all its
                 ' steps before the loop stops.
                 If bwArchive.CancellationPending Then
+                    e.Cancel = True
                     Exit For
                 End If
                 Dim tProg As New TProgress
@@ -112,7 +113,7 @@ Public Class frmArchive
                                 ' ProgressChanged turns it into a bar position of index + 1
                                 ' against a Maximum equal to the row count.
                                 bwArchive.ReportProgress(index, tProg)
-                                If chkDel.Checked Then
+                                If CBool(e.Argument) Then
                                     tProg = New TProgress
                                     tProg.Action = enmAction.DeleteFromDataBase
                                     tProg.sFilename = s
@@ -308,7 +309,7 @@ Public Class frmArchive
                 m_arch = New clsAccessMgr(txtPath.Text)
 
 
-                bwArchive.RunWorkerAsync()
+                bwArchive.RunWorkerAsync(chkDel.Checked)
                 btnArchive.Enabled = False
                 btnStopArchive.Visible = True
             End If
@@ -374,7 +375,13 @@ Public Class frmArchive
     End Sub
 
     Private Sub bwArchive_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwArchive.RunWorkerCompleted
-        MsgBox("آرشیو به پایان رسید")
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+        ElseIf e.Cancelled Then
+            MsgBox("آرشیو متوقف شد")
+        Else
+            MsgBox("آرشیو به پایان رسید")
+        End If
         btnArchive.Enabled = True
         btnStopArchive.Visible = False
     End Sub
