@@ -172,6 +172,7 @@ Public Class frmGroupQuarantine
 
             Dim i As Integer
             Dim iType As Integer
+            sCId = ""
             ' Each ticked row adds "id|type|name~" to sCId. For example, id 15 with the second
             ' type label gives "15|1|name~".
             For i = 0 To dg.RowCount - 1
@@ -227,6 +228,7 @@ Public Class frmGroupQuarantine
 
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\" & "bw1_DoWork", "", "", 7, 0, "", True, 0)
+            sResult = ""
 
         End Try
     End Sub
@@ -282,6 +284,7 @@ Public Class frmGroupQuarantine
             sResult = c.GroupQuarantineLoad2_iCId_CName(iUserId, sConnect, sQ)
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\" & "bwLoad_DoWork", "", "", 7, 0, "", True, 0)
+            sResult = "Error"
 
         End Try
     End Sub
@@ -306,6 +309,8 @@ Public Class frmGroupQuarantine
         Try
 
             If sResult = "Z1" Or sResult = "Error" Then
+                Me.Cursor = Cursors.Default
+                grpWait.Visible = False
                 Exit Sub
             End If
             Dim s() As String
