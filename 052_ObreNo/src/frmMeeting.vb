@@ -83,11 +83,11 @@ Public Class frmMeeting
 
         Dim v As Integer = Val(m3.Text) + iM1
         If v >= 60 Then
-            h2.Text = Val(h3.Text) + iH1 + 1
+            h2.Text = (Val(h3.Text) + iH1 + 1) Mod 24
             m2.Text = v - 60
         Else
 
-            h2.Text = Val(h3.Text) + iH1
+            h2.Text = (Val(h3.Text) + iH1) Mod 24
             m2.Text = v
         End If
     End Sub

@@ -23,7 +23,7 @@ Public Class ObreNoTests
         OfficeDb.Ctl(f, "h3").Text = "1"
         OfficeDb.Ctl(f, "m3").Text = "59"
         Dim iEnd As Integer = t.Hour * 60 + t.Minute + 119
-        Assert.Equal((iEnd \ 60) & ":" & (iEnd Mod 60), OfficeDb.Ctl(f, "h2").Text & ":" & OfficeDb.Ctl(f, "m2").Text)
+        Assert.Equal(((iEnd \ 60) Mod 24) & ":" & (iEnd Mod 60), OfficeDb.Ctl(f, "h2").Text & ":" & OfficeDb.Ctl(f, "m2").Text)
         OfficeDb.Ctl(f, "txtName").Text = "Sara"
         OfficeDb.Ctl(f, "txtSubject").Text = "budget"
         Dim iShown As Integer
