@@ -242,8 +242,8 @@ Public Class repMeeting
     End Sub
 
     Private Sub dgMeeting_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgMeeting.CellClick
-        ' A header click gives row index -1.
-        If e.RowIndex < 0 Then Exit Sub
+        ' A column header click gives row index -1, a row header click column index -1.
+        If e.RowIndex < 0 Or e.ColumnIndex < 0 Then Exit Sub
         lblPath.Text = dgMeeting.Rows.Item(e.RowIndex).Cells(e.ColumnIndex).Value
     End Sub
 End Class
