@@ -53,10 +53,11 @@ Public Class repFinanceContrast
             da.Fill(ds, "tbl1")
 
             e.Result = ds.Tables(0)
-            cn.Close()
 
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\bwDetails_DoWork", "", "", 7, 0, "", True, 0)
+        Finally
+            cn.Close()
         End Try
     End Sub
     Private Sub bwDetails_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwDetails.RunWorkerCompleted
