@@ -17,7 +17,9 @@ Public Class frmAlarmTime
 
     Private Sub frmAlarmTime_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Select Case sResult
-            Case "Z1", "Error" : Exit Sub
+            Case "Z1", "Error"
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+                Exit Sub
         End Select
 
         Dim arr As String()
@@ -58,8 +60,9 @@ Public Class frmAlarmTime
                 Case Is < 31
                     w = Tag - 24
                     Me.Left = 500
-                Case Is > 37
+                Case Else
                     Tag = 1
+                    w = 1
             End Select
 
             Me.Text = lblNo.Text & " _ " & lblTime1.Text
