@@ -518,6 +518,7 @@ Partial Class frmOptions
         '
         'dg1
         '
+        Me.dg1.AllowUserToDeleteRows = False
         Me.dg1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                         Or System.Windows.Forms.AnchorStyles.Left) _
                         Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)

@@ -61,7 +61,7 @@ Public Class frmOptions
     Private Sub Fill_Version()
         Try
             Dim G As New DalteZa.clsGenaral
-            sResult = G.GeneralQuery_asM(iUserId, sConnect, "select chNewVerPath as M1,chFilePath as M2,chVersion as M3,chMsg as M4 from tblIMS_Version where chProjectName='BravoVio' and iId=(select max(iId) from tblIMS_Version)", 4)
+            sResult = G.GeneralQuery_asM(iUserId, sConnect, "select chNewVerPath as M1,chFilePath as M2,chVersion as M3,chMsg as M4 from tblIMS_Version where chProjectName='BravoVio' and iId=(select max(iId) from tblIMS_Version where chProjectName='BravoVio')", 4)
 
             ' Rows are separated by "~" and fields by "|", and only the first row is read. A
             ' result without four fields throws, and the catch logs it.
@@ -233,7 +233,7 @@ Public Class frmOptions
         If e.NewValue Then
             sQAdminUserId = sQAdminUserId & lvCompanuUnit.Items(e.Index).SubItems(1).Text & ","
         Else
-            sQAdminUserId = Replace(sQAdminUserId, lvCompanuUnit.Items(e.Index).SubItems(1).Text & ",", "")
+            sQAdminUserId = Mid(Replace("," & sQAdminUserId, "," & lvCompanuUnit.Items(e.Index).SubItems(1).Text & ",", ","), 2)
         End If
     End Sub
     Private Sub btnSavePath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -337,10 +337,16 @@ Public Class frmOptions
 
             Dim G As New DalteZa.clsGenaral
 
+            If Val(dg1.Rows(iIndex).Cells("tCd").Value) = 0 Then
+                If Not dg1.Rows(iIndex).IsNewRow Then dg1.Rows.RemoveAt(iIndex)
+                Exit Sub
+            End If
             sResult = G.ExecuteQuery(iUserId, sConnect, "Delete from tblIMS_BusinessBenefit where iCd=" & dg1.Rows(iIndex).Cells("tCd").Value)
             Select Case sResult
                 Case "Error"
+                    msg.ShowMessage(0, ".بروز خطا، لطفاًً فایل خطا را ببینید", "خطا", "تاًييد", "", " ", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign)
                 Case "Z"
+                    dg1.Rows.RemoveAt(iIndex)
             End Select
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\Delete", "", "", 7, 0, "", True, 0)
@@ -425,7 +431,7 @@ Public Class frmOptions
                 productPrice = productPrice + ((System.Convert.ToInt32(finfotable.Rows(i).Item("iCount").ToString) * 1) * (System.Convert.ToInt32(finfotable.Rows(i).Item("iPrice").ToString)))
             Next
         Catch ex As Exception
-
+            productPrice = 0
         End Try
         Return productPrice
     End Function
@@ -435,6 +441,8 @@ Public Class frmOptions
     ''' component sum uses whatever component prices are stored at that moment.
     ''' </summary>
     Private Sub btnDollorPrice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDollorPrice.Click
+        Dim P As New DalteZa.clsPersonnelAccess
+        If P.AccessType(sUserAccess, Me.Name, 2) = False Then Exit Sub
         If Me.txtBoxDollerPrice.Text.Length = 0 Then
             MsgBox("لطفا قیمت دلار را مشخص نمایید")
             Exit Sub
@@ -501,6 +509,8 @@ Public Class frmOptions
     End Sub
 #End Region
     Private Sub btnDelQuarantine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelQuarantine.Click
+        Dim P As New DalteZa.clsPersonnelAccess
+        If P.AccessType(sUserAccess, Me.Name, 3) = False Then Exit Sub
         Try
 
             ' ifarsidate is formatted as yyyy/mm/dd so that it compares as a string against the
