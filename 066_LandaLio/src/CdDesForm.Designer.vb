@@ -34,6 +34,7 @@ Partial Class CdDesForm
         '
         'ResultGrid
         '
+        Me.ResultGrid.AllowUserToDeleteRows = False
         Me.ResultGrid.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)

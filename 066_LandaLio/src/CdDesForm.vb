@@ -80,7 +80,6 @@ Public Class CdDesForm
     End Sub
     Private Sub CdDesForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim v As New NorvivexShowVerion.Version
-        Text = Text & " نسخه :" & v.VersionCaption("LandaLio")
         Select Case sFormName
             Case "Province"
                 Text = "معرفي استان ها"
@@ -108,6 +107,7 @@ Public Class CdDesForm
                 tblIMS_sZ3 = "tblIMS_" & sFormName
         End Select
         ResultGrid.Columns("DescriptionColumn").HeaderText = Replace(Text, "معرفي", "")
+        Text = Text & " نسخه :" & v.VersionCaption("LandaLio")
 
         ' Flags 1 activates the layout, which is loaded before the grid is filled so that typing
         ' in the grid uses it.
@@ -238,7 +238,7 @@ Public Class CdDesForm
             Select Case e.KeyCode
                 Case Keys.Delete
                     Dim clsP As New clsPersonnelAccess
-                    ' Setting Handled stops the grid from acting on the Delete key itself.
+                    ' The grid deletes no row itself (AllowUserToDeleteRows is off); Delete removes it.
                     If clsP.AccessType(sUserAccess, sFormName, 3) = False Then
                         e.Handled = True
                     Else

@@ -38,7 +38,7 @@ Public Class LandaLioTests
         Assert.Null(Open(2, "pw2", "CJobGroup"))
         Dim f As CdDesForm = Open(1, "pw", "City")
         Dim g As DataGridView = OfficeDb.Ctl(f, "ResultGrid")
-        Assert.Equal("معرفي شهرها", f.Text)
+        Assert.Equal("معرفي شهرها نسخه :" & New NorvivexShowVerion.Version().VersionCaption("LandaLio"), f.Text)
         Assert.Contains("تهران", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("DescriptionColumn").Value)))
         Assert.DoesNotContain("-1", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("CodeColumn").Value)))
         f.Close()
