@@ -53,6 +53,7 @@ Public Class repVersion
     Private Sub bwLoad_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwLoad.RunWorkerCompleted
         Try
             grpWait2.Visible = False
+            Me.Cursor = Cursors.Default
             If e.Result Is Nothing Then Exit Sub
             dg.DataSource = e.Result
             dg.Refresh()
@@ -63,7 +64,6 @@ Public Class repVersion
 
 
             lblRecNo.Text = "تعداد مکالمات : " & dg.Rows.Count
-            Me.Cursor = Cursors.Default
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\" & "bwLoad_RunWorkerCompleted", "", "", 7, 0, "", True, 0)
         End Try
