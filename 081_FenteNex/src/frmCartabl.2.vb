@@ -50,8 +50,11 @@ Partial Public Class frmCartabl
                     Exit Sub
             End Select
             sResult = G.ExecuteQuery(iUserId, sConnect, "delete from tblIMS_Cartabl where iId=" & tn.Tag)
-            ' The node is removed without checking sResult, so the tree can drop a row the
-            ' database kept.
+            ' The node is removed only when the delete did not report an error.
+            If sResult = "Error" Then
+                msg.ShowMessage(0, ".بدلیل بروز خطا لطفاً فرم را بسته و مجدداً اقدام نمایید", "خطا", "تاًييد", "", " ", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign)
+                Exit Sub
+            End If
             tn.Remove()
 
         Catch ex As Exception
