@@ -88,9 +88,6 @@ Partial Public Class frmCompanyPerson
                 sCode = CStr(a.GeneralQuery_asM(iUserId, sConnect, " select iId as M from tblIMS_Tables where chEFormName='frmQuarantine'"))
                 If sCode = "Z1" Or sCode = "Error" Then
                     btnQurantine.Enabled = False
-                    ' Leaving here skips reading the job groups and the file path, and grpWait
-                    ' stays visible.
-                    Exit Sub
                 Else
                     ' CType throws on non-numeric text, which the Catch logs.
                     iFormId = CType(sCode, Integer)
