@@ -54,18 +54,6 @@ Partial Public Class frmCompanyPerson
             ' lblA holds the chosen attachment and lblATemp the one already stored; a difference
             ' means the attachment was replaced or removed.
             If iVal <> iValTemp Then
-                ' Delete File on System.(Delete File oF Database By Save Routine)
-                If iValTemp <> "" Then
-                    ' The old file is deleted from disk only on a count of 0 or 1 (or the Z1
-                    ' result), so a file that two or more undeleted work rows point at is kept.
-                    sResult = cg.GeneralQuery_asM(iUserId, sConnect, "SELECT COUNT(*) as M FROM tblIMS_Work where chFilePath='" & Replace(iValTemp, "'", "''") & "' and bDelete=0 ")
-                    If sResult = "1" Or sResult = "0" Or sResult = "Z1" Then
-                        ' sFilePath is joined to the folder name with no separator, so it has to
-                        ' end with one.
-                        File.Delete(Me.sFilePath & sFolder_Name & "\" & iValTemp)
-                    End If
-                End If
-
                 If iVal <> "" Then
                     Dim sNames As String() = Split(iVal, "\")
                     ' Keeps only the last path segment, e.g. "C:\docs\a_b.pdf" gives "a_b.pdf".
@@ -93,6 +81,18 @@ Partial Public Class frmCompanyPerson
                         ' file that is not on disk.
                         Exit Sub
                     End Try
+                End If
+
+                ' Delete File on System.(Delete File oF Database By Save Routine)
+                If iValTemp <> "" And iValTemp <> iVal Then
+                    ' The old file is deleted from disk only on a count of 0 or 1 (or the Z1
+                    ' result), so a file that two or more undeleted work rows point at is kept.
+                    sResult = cg.GeneralQuery_asM(iUserId, sConnect, "SELECT COUNT(*) as M FROM tblIMS_Work where chFilePath='" & Replace(iValTemp, "'", "''") & "' and bDelete=0 ")
+                    If sResult = "1" Or sResult = "0" Or sResult = "Z1" Then
+                        ' sFilePath is joined to the folder name with no separator, so it has to
+                        ' end with one.
+                        File.Delete(Me.sFilePath & sFolder_Name & "\" & iValTemp)
+                    End If
                 End If
             End If
 
@@ -158,6 +158,7 @@ Partial Public Class frmCompanyPerson
             ' The count before Add is the index the new node gets, e.g. 5 root nodes put it at
             ' index 5.
             Dim pNodeCount As Integer = tv.Nodes.Count
+            Dim sBaseName As String = sNewName
             Select Case rbC.Checked
                 Case False 'No company type 
                     ' Person nodes read "Name PFName(Title)", with the brackets left out when
@@ -225,8 +226,8 @@ Partial Public Class frmCompanyPerson
                             tv.Nodes(pNodeCount).ImageIndex = 3
                         End If
                     Else
-                        If tv.SelectedNode.Text <> sNewName Then
-                            tv.SelectedNode.Text = sNewName
+                        If tv.SelectedNode Is Nothing OrElse tv.SelectedNode.Text <> sNewName Then
+                            If tv.SelectedNode IsNot Nothing Then tv.SelectedNode.Text = sNewName
                             ' The company list is reloaded only when the name actually changed.
                             Fill_Company()
                         End If
@@ -234,7 +235,7 @@ Partial Public Class frmCompanyPerson
             End Select
 
             ' Only an edit refreshes the grid row, and only when a row is selected.
-            If lblId.Text <> "" And dgNo.SelectedRows.Count > 0 Then Refresh_dgNo(sNewName)
+            If lblId.Text <> "" And dgNo.SelectedRows.Count > 0 Then Refresh_dgNo(sBaseName)
             If lblId.Text = "" Then
                 Clear_gCP(False)
                 ' Deselecting makes the next new record go to the root unless a node is chosen
