@@ -90,7 +90,9 @@ SearchAgian:
             lblRecNo.Text = dgNo.Rows.Count
             Me.Cursor = Cursors.Default
             tv.EndUpdate()
-        Catch
+        Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\SearchById", "strTFId:" & strTFId, strQuery & "sQuery:" & sTQ, 7, 1, "", True, 0)
         Finally
             If cn.State = ConnectionState.Open Then cn.Close()
         End Try
@@ -142,7 +144,9 @@ SearchAgian:
                 End If
             Else
                 If chkComplate.Checked Then
-                    sTQ = SearchComplate() & sGQ
+                    sTQ = SearchComplate()
+                    If sTQ = "Error" Then Exit Try
+                    sTQ &= sGQ
                 Else
                     sTQ = SearchHalf() & sGQ
                 End If
@@ -206,6 +210,7 @@ SearchAgian:
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\btnSearchCP_Click", "Sender:" & sender.ToString, strQuery & "sQuery:" & sTQ, 7, 1, "", True, 0)
         Finally
+            Me.Cursor = Cursors.Default
             If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Sub
@@ -391,7 +396,7 @@ SearchAgian:
             End If
             If sQuery = "" Then
                 If chkP.Checked And (cmbC.SelectedIndex <> 0 And cmbC.SelectedIndex <> -1) Then
-                    sQuery = "  where P.iCId=" & cmbCCd.SelectedItem
+                    sQuery = "  where P.bDelete=0 and P.iCId=" & cmbCCd.SelectedItem
                 Else
                     msg.ShowMessage(0, ".لطفاًً موردی را برای جستجو مشخص نماييد", "خطا", "تاًييد", "", _
                             "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign)
