@@ -95,6 +95,7 @@ Partial Public Class frmCompanyPerson
                 ' Every clause above starts with " and", so putting this where in front makes a
                 ' valid condition. Callers must check for the "Error" result before using the
                 ' text.
+                If chkP.Checked = True And cmbC.SelectedIndex <> 0 And cmbC.SelectedIndex <> -1 Then sSQL1 = sSQL1 & " and P.iCId=" & cmbCCd.SelectedItem
                 sSQL1 = "  where  P.bDelete =0  " & sSQL1
             End If
             Return sSQL1
@@ -222,6 +223,7 @@ Partial Public Class frmCompanyPerson
                 tv.Nodes(0).Nodes.Add(sText) : tv.Nodes(0).Nodes(i).Tag = 0
             End If
 
+            dr.Close() : cn.Close()
             cn = Connect.ConnectDB(sConnect) 'مالکيت مشتري
             ' Only rows with iQ other than 0 are counted for each owned record. Each child node's
             ' Tag holds iPId.
@@ -229,24 +231,24 @@ Partial Public Class frmCompanyPerson
             cmd = New SqlClient.SqlCommand(sSQL, cn) : dr = cmd.ExecuteReader
             If dr.HasRows Then
                 tv.Nodes.Add("          مالکیت مشتری کننده ها     شرکت")
-                tv.Nodes(1).Tag = 0 : tv.Nodes(1).ForeColor = Color.Red : tv.Nodes(1).ImageIndex = 5
+                Dim iQNode As Integer = tv.Nodes.Count - 1
+                tv.Nodes(iQNode).Tag = 0 : tv.Nodes(iQNode).ForeColor = Color.Red : tv.Nodes(iQNode).ImageIndex = 5
                 i = 0
                 Dim iTotal As Integer
                 Do While dr.Read()
                     II = dr("No")
                     sText = dr("Name") & "    " & II
-                    tv.Nodes(1).Nodes.Add(sText) : tv.Nodes(1).Nodes(i).Tag = dr("iPId") : tv.Nodes(1).Nodes(i).ForeColor = Color.Blue : tv.Nodes(1).Nodes(i).ImageIndex = 0 : i += 1 : iTotal += II
+                    tv.Nodes(iQNode).Nodes.Add(sText) : tv.Nodes(iQNode).Nodes(i).Tag = dr("iPId") : tv.Nodes(iQNode).Nodes(i).ForeColor = Color.Blue : tv.Nodes(iQNode).Nodes(i).ImageIndex = 0 : i += 1 : iTotal += II
                 Loop
 
                 sText = "جمع کل   " & iTotal
-                tv.Nodes(1).Nodes.Add(sText) : tv.Nodes(1).Nodes(i).Tag = 0
+                tv.Nodes(iQNode).Nodes.Add(sText) : tv.Nodes(iQNode).Nodes(i).Tag = 0
             End If
 
             tv.ExpandAll()
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Text & "\" & "Fill_tv4", "", "", 7, 0, "", True, 0)
         Finally
-            ' Only the connection assigned last is checked and closed here.
             If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Sub
@@ -334,9 +336,11 @@ Partial Public Class frmCompanyPerson
                         Else
                             If tv.SelectedNode.Parent.Tag <> 0 Then
                                 sSQL1 = " and iCPId in (" & tv.SelectedNode.Parent.Tag
+                            Else
+                                sSQL1 = " and iCPId in (" & tv.SelectedNode.Tag
                             End If
                             For II As Integer = 0 To tv.SelectedNode.Parent.Nodes.Count - 1
-                                sSQL1 = sSQL1 & "," & tv.SelectedNode.Parent.Nodes(II).Tag
+                                If tv.SelectedNode.Parent.Nodes(II).Tag <> 0 Then sSQL1 = sSQL1 & "," & tv.SelectedNode.Parent.Nodes(II).Tag
                             Next II : sSQL1 = sSQL1 & ")"
                             dgNo.Tag = tv.SelectedNode.Parent.Tag
                         End If
