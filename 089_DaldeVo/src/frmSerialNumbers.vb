@@ -199,7 +199,7 @@ Public Class frmSerialNumbers
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -216,7 +216,6 @@ Public Class frmSerialNumbers
                 For i As Integer = 0 To TblSns.Tables(0).Rows.Count - 1
                     DGViewInPck.Rows.Add()
                     DGViewInPck.Rows(i).Cells("ColInPackID").Value = i + 1
-                    TblSns.Tables(0).Rows(i).Item("HasSerial") = True
                     If TblSns.Tables(0).Rows(i).Item("HasSerial") = True Then
                         DGViewInPck.Rows(i).Cells("ColInPackSNs").Style.ForeColor = Color.Black
                         DGViewInPck.Rows(i).Cells("ColInPackSNs").Value = _
@@ -228,7 +227,9 @@ Public Class frmSerialNumbers
                 Next
             End If
         Catch ex As Exception
-
+            ' Closing the form clears the pack grid's selection, which reloads this grid after its
+            ' columns are gone; that failure is not shown.
+            If Not Disposing Then MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
