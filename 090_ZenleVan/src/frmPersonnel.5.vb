@@ -249,8 +249,8 @@ Partial Public Class frmPersonnel
 
 #Region " Check "
     ''' <summary>
-    ''' Only one branch of the If/ElseIf chain runs. A call that fills txtUserName therefore skips
-    ''' the end-of-work date check, and a later call performs it.
+    ''' Only one branch of the If/ElseIf chain runs. The end-of-work date check follows it, so a
+    ''' call that fills txtUserName still performs that check.
     ''' </summary>
     Public Function Check() As Boolean
         Dim tName As TextBox = txtName
@@ -262,7 +262,8 @@ Partial Public Class frmPersonnel
             ' An empty user name is filled from the name and first name joined by one space, for
             ' example "X" and "Y" give "X Y".
             txtUserName.Text = (Trim(txtName.Text)) + " " + (Trim(txtPFName.Text))
-        ElseIf chkEndWork.Checked = True Then
+        End If
+        If sMsg = "" AndAlso chkEndWork.Checked = True Then
             Dim iEndWDate As Integer = 0
             ' With the slashes removed, 13 is taken to mean no date was typed. The implicit
             ' conversion throws if the remaining text is not numeric.
@@ -419,7 +420,7 @@ Partial Public Class frmPersonnel
         Dim iEndWD As Integer = Replace(mskEndWDate.Text, "/", "")
         If iEndWD <> 13 Then strWhere += " and iEndWDate like '%" & iEndWD & "%'"
         If Trim(txtUserName.Text) <> "" Then strWhere += " and chUserName like '%" + EscapeSqlText(Trim(txtUserName.Text)) + "%'"
-        If cmbCompanyUnitCd.SelectedIndex <> -1 Then strWhere = strWhere + " and iCompanyUnitCd =" & cmbCompanyUnitCd.SelectedItem
+        If cmbCompanyUnitCd.SelectedIndex <> -1 And cmbCompanyUnitCd.SelectedIndex <> 0 Then strWhere = strWhere + " and iCompanyUnitCd =" & cmbCompanyUnitCd.SelectedItem
         If strWhere = "" Then
             msg.ShowMessage(0, ".لطفاًً موردی را برای جستجو مشخص نمایید ", "خطا", "تاًييد", "", "",
                             MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign)
