@@ -17,7 +17,7 @@ Partial Public Class frmPersonnel
             If bChangePerson Then Save_Person()
             ' "Error" and "Z2" leave no valid person id, so the personnel row is not written.
             If sResult = "Error" Or sResult = "Z2" Then Exit Sub
-            If bChangePersonnel Then Update_Personnel()
+            If bChangePersonnel Then Update_Personnel() : If sResult <> "Z" Then Exit Sub
 
             msg.ShowMessage(0, ".اطلاعات با موفقيت ذخيره شد", "ذخيره", "تاًييد", "", "", MessageBoxButtons.OK, _
                         MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, _
@@ -53,9 +53,8 @@ Partial Public Class frmPersonnel
                 sResult = cls.Update(iUserId, sConnect, Val(lblId.Text), sName, Trim(txtPFName.Text), -1, -1, IIf(cmbCityCd.SelectedIndex = -1, -1, cmbCityCd.SelectedItem), txtFax.Text, txtMobile.Text, txtE_Mail.Text, _
                                      txtWeb_Page.Text, txtPostalCode.Text, txtAddress.Text, txtNote.Text, iFarsiDate, tTel1.Text, tTel2.Text, tTel3.Text, tTel4.Text, tTel5.Text, tTel6.Text, tTel7.Text, tTel8.Text, _
                                      tTel9.Text, tTel10.Text, 0, 2, IIf(cmbPJobTitleCd.SelectedIndex = -1, -1, cmbPJobTitleCd.SelectedItem), -1, -1, "")
-                ' This needs a selected list item whenever lblId is set, and renames it only if
-                ' the full name changed.
-                If lvP.SelectedItems(0).SubItems(1).Text <> sName & " " & Trim(txtPFName.Text) Then lvP.SelectedItems(0).SubItems(1).Text = sName & " " & Trim(txtPFName.Text)
+                ' With a list item selected, this renames it only if the full name changed.
+                If lvP.SelectedItems.Count > 0 AndAlso lvP.SelectedItems(0).SubItems(1).Text <> sName & " " & Trim(txtPFName.Text) Then lvP.SelectedItems(0).SubItems(1).Text = sName & " " & Trim(txtPFName.Text)
             End If
             ' A "Z3|" result carries the name of the person who already owns the phone number; the
             ' prefix is stripped to show that name. Exiting here leaves bChangePerson set.
@@ -64,6 +63,7 @@ Partial Public Class frmPersonnel
                 msg.ShowMessage(0, " این شماره تلفن متعلق به  " & sResult & " می باشد", "اطلاع", "تاًييد", "", " ", MessageBoxButtons.OK, _
                             MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, _
                             MessageBoxOptions.RightAlign)
+                sResult = "Error"
                 Exit Sub
             End If
             Select Case sResult
@@ -383,7 +383,7 @@ Partial Public Class frmPersonnel
                 ' row.
                 If msg.ShowMessage(0, "تغییرات شما ذخیره نشده .آیا می خواهید عمل ذخیره انجام شود ؟", "ذخیره", "خير", "بلي", "", MessageBoxButtons.YesNo, _
                                 MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, _
-                                MessageBoxOptions.RightAlign) = Windows.Forms.DialogResult.No Then btnSave_Click(sender, e) : Exit Sub
+                                MessageBoxOptions.RightAlign) = Windows.Forms.DialogResult.No Then lvP.SelectedItems(0).Selected = False : btnSave_Click(sender, e) : Exit Sub
             End If
             ' The form is cleared before the tab reloads its data, and the flags are reset
             ' afterwards so that loading does not count as an edit.
