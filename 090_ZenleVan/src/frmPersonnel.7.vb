@@ -94,6 +94,12 @@ Partial Public Class frmPersonnel
                 If Not sSql = "" Then
                     Dim objGeneral As New clsGenaral
                     sResult = objGeneral.ExecuteQuery(iUserId, sConnect, sSql)
+                    If sResult = "Error" Then
+                        msg.ShowMessage(0, ".بروز خطا، لطفاًً فایل خطا را ببینید", "خطا", "تاًييد", "", " ", vbOKOnly, vbExclamation, vbDefaultButton1, vbMsgBoxRight)
+                        dgSalary.Rows.Clear()
+                        objFill.Fill_Salary(dgSalary.Tag, sConnect, dgSalary)
+                        Exit Sub
+                    End If
                 End If
             End If
             Row = Nothing
