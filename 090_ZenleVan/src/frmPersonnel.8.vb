@@ -97,7 +97,7 @@ Partial Public Class frmPersonnel
                         End If
                     Next
                 End If
-                If Len(tv1.SelectedNode.Tag) = 50 Then
+                If Len(tv1.SelectedNode.Tag) >= 33 Then
                     msg.ShowMessage(0, " . شما نمي توانيد بيشتر از 11 ستون اطلاعات وارد نماييد ", "خطا", "تاًييد", "", " ", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign)
                     txtManagerDes.Focus()
                     Return
@@ -231,6 +231,7 @@ Partial Public Class frmPersonnel
         ' Label is Nothing when the edit was cancelled or nothing was typed.
         If e.Label Is Nothing Then Return
         If e.Label <> tv1.SelectedNode.Text Then
+            e.CancelEdit = True
             txtManagerDes.Text = e.Label
             ' A label edit goes through btnUpdate_Click so it gets the same checks and the same
             ' save as the button.
@@ -378,15 +379,14 @@ Partial Public Class frmPersonnel
 
             x = 4
             sWhere = ""
-            ' Indexes 1 and 2 refill lvP and do not set sWhere, so the grid for them gets only the
-            ' iEndWDate=0 filter. An index not listed here gives the same filter.
+            ' An index not listed here gets only the iEndWDate=0 filter.
             Select Case cmbP.SelectedIndex
                 Case 0
                     sWhere = " and P.iEmploy=0"
                 Case 1
-                    Fill_lvP(4, " and P.iEmploy=1")
+                    sWhere = " and P.iEmploy=1"
                 Case 2
-                    Fill_lvP(4, " and P.iEmploy=2")
+                    sWhere = " and P.iEmploy=2"
                 Case 3
                     sWhere = " and P.iEmploy=3"
                 Case 4
