@@ -70,7 +70,7 @@ Partial Public Class frmPersonnel
 
     Private Sub P2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles P2.Click
         SavePic()
-        P2.Visible = False
+        If P1.BackgroundImage IsNot Nothing Then P2.Visible = False
     End Sub
 
     Private Sub btnDeleteP1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteP1.Click
@@ -466,6 +466,7 @@ Partial Public Class frmPersonnel
     End Sub
     Private Sub btnRefreshCartabl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefreshCartabl.Click
         ' An item must be selected in lvP; its first column holds the staff id.
+        If lvP.SelectedItems.Count = 0 Then Exit Sub
         Dim i As Integer = CInt(lvP.SelectedItems.Item(0).SubItems(0).Text)
         lblCartablId.Text = "|"
         Dim c As New clsCartabl
