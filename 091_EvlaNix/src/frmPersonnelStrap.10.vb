@@ -59,7 +59,7 @@ Partial Public Class frmPersonnelStrap
                 With dgStrap.Rows.Item(iUd)
                     Select Case .Cells("col1").Value
 
-                        Case "شماره حساب بانکی", "شماره کارت", "تعداد روزهای کاری", "مبلغ ساعتی"
+                        Case "شماره حساب بانکی", "شماره کارت", "تعداد روزهای کاری"
 
                         Case "اضافه کاری"
                             .Cells("col2").Value = Val(CodeBox.Text)
@@ -132,8 +132,9 @@ Partial Public Class frmPersonnelStrap
 
     Private Sub btnOffCalculate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOffCalculate.Click
         Dim c1 As New JalveNix.clsMain
-        ' Throws if nothing is selected or the item text is not an integer; this handler does not
-        ' catch that.
+        ' Does nothing if no unit is selected. Throws if the item text is not an integer; this
+        ' handler does not catch that.
+        If cmbUCd.SelectedIndex < 0 Then Exit Sub
         c1.funcMain(sConnect, Convert.ToInt32(cmbUCd.Items(cmbUCd.SelectedIndex).ToString), iUserId)
     End Sub
 
