@@ -85,9 +85,10 @@ Partial Public Class frmPersonnelStrap
                 Me.Text = Me.Text & cmbU.SelectedItem
                 cmbUCd.Enabled = False
             Catch ex As Exception
-                ' A failure here is only logged, so the form can stay open in a partly loaded
-                ' state.
+                ' A failure here is logged and the form is closed, so it never stays open in a
+                ' partly loaded state.
                 bug.Save(iUserId, sConnect, My.User.Name, Text + "\frmPersonnelStrap_Load", "", "", 7, 0, "", True, 0)
+                BeginInvoke(New MethodInvoker(AddressOf CloseMe))
             End Try
         Else
             ' Closing is queued to run after Load returns, so the form never finishes opening when
