@@ -174,14 +174,15 @@ So:
 
             sRes = ""
             ' If the worker is still busy, RunWorkerAsync throws and the Catch logs it.
-            bwRefresh.RunWorkerAsync()
+            bwRefresh.RunWorkerAsync(New Object() {Val(txtKartNumber.Text), sQTerm})
         Catch ex As Exception
             Call bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\Fill_dgTime", "", "", 7, 0, "", True, 0)
         End Try
     End Sub
     Private Sub bwRefresh_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwRefresh.DoWork
         Dim clsPersonnelTime As New DalteZa.clsPersonnelTime
-        ' sQTerm must already be set by Fill_dgTime before the worker starts.
-        e.Result = clsPersonnelTime.Load(iUserId, sConnect, Val(txtKartNumber.Text), sQTerm)
+        ' The card number and filter are captured by Fill_dgTime when the worker starts.
+        Dim args As Object() = DirectCast(e.Argument, Object())
+        e.Result = clsPersonnelTime.Load(iUserId, sConnect, CDbl(args(0)), CStr(args(1)))
     End Sub
 End Class
