@@ -235,7 +235,7 @@ Partial Public Class frmPersonnelStrap
                                     Else
                                         dgTime.Rows(0).Cells("chDate").Style.BackColor = Color.Orange
                                     End If
-                                    lblMsg.Text = lblMsg.Text & "   روز: " & sCurrentWeekDay & " " & sCurrentDate
+                                    lblMsg.Text = lblMsg.Text & "   روز: " & CalendarUtils.iSWeekDay(CDate(sItem(2)), True) & " " & sItem(2)
                                 End If
                             End If
 
@@ -367,6 +367,8 @@ Partial Public Class frmPersonnelStrap
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\bwRefresh_RunWorkerCompleted", "", "", 7, 0, "", True, 0)
         Finally
+            Me.Cursor = Cursors.Default
+            grpWait.Visible = False
         End Try
     End Sub
 
