@@ -147,10 +147,9 @@ Partial Public Class frmPersonnelStrap
                     End If
                     dgGratuity.Rows.Add(New String() {1, "کسر", sName, price, 5, iLateNo - Val(nLateNo.Text)})
                 End If
-                ' For fixed-salary staff this leaves the whole method. The work-report and
-                ' short-hour deductions are skipped, and so is the sales commission block further
-                ' down.
-                If dgSalary.Rows(0).Cells("coliFix").Value <> "0" Then Exit Sub
+                ' For fixed-salary staff the work-report and short-hour deductions are skipped.
+                ' The sales commission block further down still runs.
+                If dgSalary.Rows(0).Cells("coliFix").Value = "0" Then
                 'کسر گزارس کار
                 Dim iDailyNo As Integer = Val(txtDailyWorkNo.Text)
                 If iDailyNo > 0 Then
@@ -220,6 +219,7 @@ Partial Public Class frmPersonnelStrap
                         ' cancel out.
                         dgGratuity.Rows.Add(New String() {1, "اضافه", "عدم کسر بدلیل ساعت کاری ماههای قبل", price, 13, iHour - iSum})
                     End If
+                End If
                 End If
             End If
             'فروش
