@@ -118,15 +118,15 @@ Partial Public Class frmPersonnelStrap
                             ' counted in. Only a change of colour moves a count, so repeated edits
                             ' do not count twice.
                             If row.Cells("chIn").Style.BackColor <> lblLateOk.BackColor Then
+                                If row.Cells("chIn").Style.BackColor = lblLate.BackColor Then txtLateNo.Text = Val(txtLateNo.Text) - 1
                                 row.Cells("chIn").Style.BackColor = lblLateOk.BackColor
-                                txtLateNo.Text = Val(txtLateNo.Text) - 1
                                 txtLateOkNo.Text = Val(txtLateOkNo.Text) + 1
                             End If
                         Else
                             If row.Cells("chIn").Style.BackColor <> lblLate.BackColor Then
+                                If row.Cells("chIn").Style.BackColor = lblLateOk.BackColor Then txtLateOkNo.Text = Val(txtLateOkNo.Text) - 1
                                 row.Cells("chIn").Style.BackColor = lblLate.BackColor
                                 txtLateNo.Text = Val(txtLateNo.Text) + 1
-                                txtLateOkNo.Text = Val(txtLateOkNo.Text) - 1
                             End If
                         End If
                     Else
@@ -298,7 +298,7 @@ Partial Public Class frmPersonnelStrap
                         Case False
                             sSql = "update tblIMS_PersonnelTime set bInKartOk=0 where iId=" & iTimeId
                             sRes = rClass.ExecuteQuery(iUserId, sConnect, sSql)
-                            row.Cells("chIn").Style.ForeColor = lblKart.BackColor
+                            row.Cells("chIn").Style.ForeColor = lblKart.ForeColor
                             txtKartNo.Text = Val(txtKartNo.Text) + 1
                             txtKartOkNo.Text = Val(txtKartOkNo.Text) - 1
                     End Select
@@ -319,7 +319,7 @@ Partial Public Class frmPersonnelStrap
                         Case False
                             sSql = "update tblIMS_PersonnelTime set bOutKartOk=0 where iId=" & iTimeId
                             sRes = rClass.ExecuteQuery(iUserId, sConnect, sSql)
-                            row.Cells("chOut").Style.ForeColor = lblKart.BackColor
+                            row.Cells("chOut").Style.ForeColor = lblKart.ForeColor
                     End Select
 
                 Case "bDailyWorkOk"
