@@ -97,6 +97,7 @@ Partial Public Class frmPersonnelStrap
 
 #Region "Save_Strap"
     Private Function Save_Strap() As Boolean
+        Dim iMaxPersonnelStrapId As Integer = 0
         Try
             ' A non-empty lblMsg blocks saving, and its text becomes part of the warning.
             If lblMsg.Text <> "" Then
@@ -107,20 +108,13 @@ Partial Public Class frmPersonnelStrap
             If cmbUCd.SelectedIndex = -1 Then Return False
             Dim GTools As New DalteZa.clsGenaral
             Dim iId As Integer = Val(lblPersonnelStrapId.Text)
-            ' Saving replaces the slip: an existing slip and its gratuity rows are deleted, and
-            ' everything is written again under a fresh id from MaxNo.
-            If iId <> 0 Then
-                sRes = GTools.ExecuteQuery(iUserId, sConnect, "Delete from tblIMS_PersonnelStrapGratuity where iPersonnelStrapId=" & iId)
-                sRes = GTools.ExecuteQuery(iUserId, sConnect, "Delete from tblIMS_PersonnelStrap where iId=" & iId)
-            End If
+            ' Saving replaces the slip: everything is written again under a fresh id from MaxNo,
+            ' and an existing slip and its gratuity rows are deleted once that has succeeded.
 
             Dim gen As New DalteZa.clsGenaral
-            Dim iMaxPersonnelStrapId As Integer = gen.MaxNo(iUserId, sConnect, "iId", "tblIMS_PersonnelStrap")
+            iMaxPersonnelStrapId = gen.MaxNo(iUserId, sConnect, "iId", "tblIMS_PersonnelStrap")
             ' A zero from MaxNo is treated as failure, before anything is inserted.
             If iMaxPersonnelStrapId = 0 Then Return False
-
-            ' Later deletes and re-saves read the slip id from this label.
-            lblPersonnelStrapId.Text = iMaxPersonnelStrapId
 
             Dim i, iEidi As Integer, iHourPrice As Single
 
@@ -188,14 +182,30 @@ Partial Public Class frmPersonnelStrap
                                     Val(dgGratuity.Rows(i).Cells("iNo").Value) & ")"
 
                     sRes = GTools.ExecuteQuery(iUserId, sConnect, sRes)
-                    If sRes = "Error" Then Return False
+                    If sRes = "Error" Then
+                        GTools.ExecuteQuery(iUserId, sConnect, "Delete from tblIMS_PersonnelStrapGratuity where iPersonnelStrapId=" & iMaxPersonnelStrapId)
+                        GTools.ExecuteQuery(iUserId, sConnect, "Delete from tblIMS_PersonnelStrap where iId=" & iMaxPersonnelStrapId)
+                        Return False
+                    End If
                 End If
             Next
+
+            ' Later deletes and re-saves read the slip id from this label.
+            lblPersonnelStrapId.Text = iMaxPersonnelStrapId
+            If iId <> 0 Then
+                sRes = GTools.ExecuteQuery(iUserId, sConnect, "Delete from tblIMS_PersonnelStrapGratuity where iPersonnelStrapId=" & iId)
+                sRes = GTools.ExecuteQuery(iUserId, sConnect, "Delete from tblIMS_PersonnelStrap where iId=" & iId)
+            End If
 
             Return True
         Catch ex As Exception
             ' After an exception is logged, the function returns the default False.
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\Save_Strap")
+            If iMaxPersonnelStrapId <> 0 And Val(lblPersonnelStrapId.Text) <> iMaxPersonnelStrapId Then
+                Dim GClean As New DalteZa.clsGenaral
+                GClean.ExecuteQuery(iUserId, sConnect, "Delete from tblIMS_PersonnelStrapGratuity where iPersonnelStrapId=" & iMaxPersonnelStrapId)
+                GClean.ExecuteQuery(iUserId, sConnect, "Delete from tblIMS_PersonnelStrap where iId=" & iMaxPersonnelStrapId)
+            End If
         End Try
     End Function
 #End Region
