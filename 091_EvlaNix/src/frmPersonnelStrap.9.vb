@@ -39,6 +39,8 @@ Partial Public Class frmPersonnelStrap
                             .Cells("bInKartOk").Value = False
                         Case "chOut"
                             .Cells("bOutKartOk").Value = False
+                        Case Else
+                            Return
                     End Select
                     txtKartOkNo.Text = Val(txtKartOkNo.Text) - 1
                     txtKartNo.Text = Val(txtKartNo.Text) + 1
@@ -216,6 +218,7 @@ Partial Public Class frmPersonnelStrap
             sRes = cls.ExecuteQuery(iUserId, sConnect, "delete from tblIMS_PersonnelStrapGratuityManual where iId=" & Val(dgGratuityManual.Rows(i).Cells("colId2").Value))
             Select Case sRes
                 Case "Error"
+                    msg.ShowMessage(0, ".بروز خطا، لطفاًً فایل خطا را ببینید", "خطا", "تاًييد", "", " ", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 ' "Z3" is reported to the user and the grid is left as it is. Only "Z" reloads.
                 Case "Z3"
                     msg.ShowMessage(0, ".بدليل استفاده  قابل حذف نمي باشد", "خطا", "تاًييد", "", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
