@@ -308,7 +308,8 @@ Partial Public Class frmGroupComponentProduct
             If e.Node.Checked Then
                 ' This takes the part back out of the pending sC list and out of lvComponent. The
                 ' loop stops at the first list item whose id column matches.
-                sC = Replace(sC, e.Node.Tag & "|" & e.Node.Text & "|", "")
+                Dim iP As Integer = InStr("~" & sC, "~" & e.Node.Tag & "|" & e.Node.Text & "|")
+                If iP > 0 Then sC = Strings.Left(sC, iP - 1) & Mid(sC, InStr(iP, sC, "~") + 1)
                 For i = 0 To lvComponent.Items.Count - 1
                     If lvComponent.Items.Item(i).SubItems(1).Text = e.Node.Tag Then
                         lvComponent.Items.Item(i).Remove()
