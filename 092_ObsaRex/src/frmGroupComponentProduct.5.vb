@@ -72,8 +72,10 @@ Partial Public Class frmGroupComponentProduct
     Private Sub dgW1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgW1.KeyDown
         If dgW1.SelectedRows.Count = 0 Then Exit Sub
         ' Rows with no id were never stored, so there is nothing to delete.
-        If dgW1.SelectedRows.Item(0).Cells("c1iId").Value = "" Then Exit Sub
+        If Convert.ToString(dgW1.SelectedRows.Item(0).Cells("c1iId").Value) = "" Then Exit Sub
         If e.KeyCode = 46 Then
+            Dim clsAcc As New clsPersonnelAccess
+            If Not clsAcc.AccessType(sUserAccess, Me.Name, 3) Then e.Handled = True : Exit Sub
             If msg.ShowMessage(0, "آيا براي حذف " & dgW1.SelectedRows.Item(0).Cells("chNote").Value & " اطمينان داريد ؟", "حذف", "خير", "بلي", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign) <> Windows.Forms.DialogResult.Yes Then
                 Dim clsG As New clsGenaral
                 ' Only the table row is deleted. The grid row stays until the grids are reloaded.
@@ -290,7 +292,10 @@ Partial Public Class frmGroupComponentProduct
                     dgW2.Rows.Add(Row)
                 End While
             End If
+            Dr1.Close()
+            cn.Close()
         Catch ex As Exception
+            If cn IsNot Nothing Then cn.Close()
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\fill_dg", "", "", 7, 1, "", True, 0)
         End Try
     End Sub
