@@ -387,14 +387,15 @@ Partial Public Class frmGroupComponentProduct
 
     Private Sub btnProductCode_Click(sender As System.Object, e As System.EventArgs) Handles btnProductCode.Click
         Try
-            ' The selected node's Tag must be an integer id. Any exception here is swallowed
-            ' without logging.
+            ' The selected node's Tag must be an integer id. Any exception here is logged,
+            ' not shown to the user.
             Dim productCode = GetProductCodeList(CInt(tv1.SelectedNode.Tag.ToString()))
             Dim frmMain As New NorvivexProducCodeDefine.frmMain(sConnect, Convert.ToInt32(tv1.SelectedNode.Tag), tv1.SelectedNode.Text)
             frmMain.ShowDialog()
             ' Reloads product codes after the dialog closes so edits made there are shown.
             LoadProductCode()
-        Catch
+        Catch ex As Exception
+            bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\btnProductCode_Click", "Sender:" & sender.ToString, "", 7, 1, "", True, 0)
         End Try
     End Sub
 
