@@ -11,11 +11,11 @@ Partial Public Class frmGroupComponentProduct
         If txtBoxPriceInDollar.Text.Length > 0 Then
             Try
                 Dim k As Integer = Convert.ToInt32(txtBoxPriceInDollar.Text)
+                txtPrice.Enabled = False
             Catch ex As Exception
                 txtBoxPriceInDollar.Text = ""
                 MsgBox("incorrect format ")
             End Try
-            txtPrice.Enabled = False
         Else
             txtPrice.Enabled = True
         End If
@@ -44,7 +44,8 @@ Partial Public Class frmGroupComponentProduct
 
 
         Catch ex As Exception
-
+            txtBoxProductNumber.Text = ""
+            bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\cmbBoxProductCode_SelectedIndexChanged", "", "", 7, 0, "", True, 0)
         End Try
     End Sub
 #End Region
@@ -86,6 +87,7 @@ Partial Public Class frmGroupComponentProduct
                 wfrmWork.LoadProduct(tv1.SelectedNode.Tag.ToString, tv1.SelectedNode.Text)
 
                 wfrmWork.ShowDialog()
+                wfrmWork.Dispose()
 
             End If
         End With
@@ -118,7 +120,8 @@ Partial Public Class frmGroupComponentProduct
             e.Result = LoadClreditWork.Load(iUserId, "", sConnect, 0, iFormId, ssql)
 
         Catch ex As Exception
-
+            bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\bwRefresh_DoWork", "", "", 7, 0, "", True, 0)
+            e.Result = "Error"
         End Try
     End Sub
     Private Sub bwRefresh_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwRefresh.RunWorkerCompleted
@@ -233,6 +236,7 @@ Public Class clsObsaRex
         Dim frmProductDef As New frmGroupComponentProduct(ConnectionString, iUId, sGroupOfIuserId)
 
         frmProductDef.ShowDialog()
+        frmProductDef.Dispose()
 
         Return 0
 
