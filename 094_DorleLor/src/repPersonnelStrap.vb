@@ -1,6 +1,7 @@
 Public Class repPersonnelStrap
     Dim sRes As String, iMonth As Integer, iWH As Integer, sQ As String, iUserId As Integer, iFarsiDate As Integer
     Dim sConnect As String, sUserAccess As String
+    Dim bRefreshPending As Boolean
     Public Sub New(ByVal ConnectionString As String, ByVal UserId As Integer, ByVal UserAccess As String)
 
         ' This call is required by the designer.
@@ -56,7 +57,7 @@ Public Class repPersonnelStrap
                     cmbYear.SelectedIndex = cmbYear.Items.Count - 1
                     cmbAz.SelectedIndex = 11
                 Else
-                    cmbYear.SelectedItem = Strings.Left(iFarsiDate, 4)
+                    cmbYear.SelectedItem = Val(Strings.Left(iFarsiDate, 4))
                     cmbAz.SelectedIndex = iMonth - 2
                 End If
 
@@ -125,6 +126,10 @@ Public Class repPersonnelStrap
             msg.ShowMessage(0, ".لطفاً نام پرسنلی را که می خواهید از آن گزارش بگیرید مشخص کنید", "گزارش پرسنلی", "تاًييد", "", " ", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign)
             Exit Sub
         End If
+        If bwOffLineCallInfo.IsBusy Then
+            bRefreshPending = True
+            Exit Sub
+        End If
         dgGratuity.Rows.Clear()
         dgGratuityManual.Rows.Clear()
         If rbAllPersonnel.Checked = True Then
@@ -169,9 +174,9 @@ Public Class repPersonnelStrap
             dgRep.Rows.Clear()
             Me.Cursor = Cursors.WaitCursor
             grpWait2.Visible = True
-            ' RunWorkerAsync throws InvalidOperationException while a previous load is still
-            ' running. Calls from cmbU_SelectedIndexChanged or dgRep_CellValueChanged can hit
-            ' this; it is caught and logged here.
+            ' A request made while a previous load is still running is deferred by the check
+            ' above and re-run when that load completes. Other exceptions are caught and
+            ' logged here.
             bwOffLineCallInfo.RunWorkerAsync()
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\btnRefresh_Click", "", "", 7, 0, "", True, 0)
@@ -181,7 +186,7 @@ Public Class repPersonnelStrap
     ''' <summary>
     ''' Runs on the worker thread and reads the field sQ, which btnRefresh_Click must finish
     ''' building before it calls RunWorkerAsync. On an exception e.Result stays Nothing, so the
-    ''' completed handler binds an empty grid.
+    ''' completed handler shows an error message and hides the wait panel.
     ''' </summary>
     Private Sub bwOffLineCallInfo_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwOffLineCallInfo.DoWork
         Try
@@ -209,6 +214,12 @@ Public Class repPersonnelStrap
             Dim i As Integer, j As Integer, iC As Integer = 0, iSalarySum As Integer, iHoursum As Integer, iLateOK As Integer, iLate As Integer, iEndOk As Integer, iEnd As Integer
             Dim iDailyWorkOk As Integer, iDailyWork As Integer, iKartOk As Integer, iKart As Integer, iParticularDay As Integer, iEidiSum As Integer
             Dim iWorkDatesum As Integer, iIncreaseHour As Integer
+            If e.Result Is Nothing Then
+                Me.Cursor = Cursors.Default
+                grpWait2.Visible = False
+                msg.ShowMessage(0, ".بروز خطا، لطفاًً فايل خطا را ببينيد", "خطا", "تاًييد", "", " ", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign)
+                Exit Sub
+            End If
             With dgRep
                 .DataSource = e.Result
                 Me.Cursor = Cursors.Default
@@ -303,6 +314,11 @@ Public Class repPersonnelStrap
             grpWait2.Visible = False
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\bwOffLineCallInfo_RunWorkerCompleted", "", "", 7, 0, "", True, 0)
+        Finally
+            If bRefreshPending Then
+                bRefreshPending = False
+                btnRefresh_Click(Nothing, EventArgs.Empty)
+            End If
         End Try
     End Sub
 
@@ -374,7 +390,7 @@ Public Class repPersonnelStrap
                     tLbl = lblHourSum
                     tLbl.Text = tLbl.Text + .Cells("ساعت کار").Value
                     tLbl = lblSalarySum
-                    tLbl.Text = tLbl.Text + .Cells("حقوق").Value
+                    tLbl.Text = IIf(tLbl.Text = "", "0", tLbl.Text) + .Cells("حقوق").Value
                     tLbl = lblWorkDateNo
                     tLbl.Text = tLbl.Text + .Cells("تعدادروز").Value
                     If .Cells("ساعت کار").Value > iWH Then
@@ -471,26 +487,26 @@ Public Class repPersonnelStrap
                 Exit Sub
             End If
 
-            Dim iI As Integer = dgGratuityManual.SelectedRows(0).Index, sRes As String
+            Dim iI As Integer = e.RowIndex, sRes As String
             Dim tGen As New DalteZa.clsGenaral
             With dgGratuityManual.Rows(iI)
 
                 If .Cells("م").Value Then
                     .DefaultCellStyle.BackColor = Color.Pink
-                    sRes = tGen.ExecuteQuery(iUserId, sConnect, "update tblIMS_PersonnelStrapGratuityManual set bAccHidden=1 where iUserId=" & CInt(.Cells("iUserId").Value))
+                    sRes = tGen.ExecuteQuery(iUserId, sConnect, "update tblIMS_PersonnelStrapGratuityManual set bAccHidden=1 where iId=" & CInt(.Cells("iId").Value))
                     If .Cells("اضافه/کسر").Value = "اضافه" Then
-                        lblSalarySum.Text = Val(lblSalarySum.Text) - .Cells("اضافه/کسر").Value
+                        lblSalarySum.Text = Val(lblSalarySum.Text) - .Cells(4).Value
                     Else
-                        lblSalarySum.Text = Val(lblSalarySum.Text) + .Cells("اضافه/کسر").Value
+                        lblSalarySum.Text = Val(lblSalarySum.Text) + .Cells(4).Value
                     End If
 
                 Else
                     .DefaultCellStyle.BackColor = Color.White
                     sRes = tGen.ExecuteQuery(iUserId, sConnect, "update tblIMS_PersonnelStrapGratuityManual set bAccHidden=0 where iId=" & CInt(.Cells("iId").Value))
                     If .Cells("اضافه/کسر").Value = "اضافه" Then
-                        lblSalarySum.Text = Val(lblSalarySum.Text) + .Cells("اضافه/کسر").Value
+                        lblSalarySum.Text = Val(lblSalarySum.Text) + .Cells(4).Value
                     Else
-                        lblSalarySum.Text = Val(lblSalarySum.Text) - .Cells("اضافه/کسر").Value
+                        lblSalarySum.Text = Val(lblSalarySum.Text) - .Cells(4).Value
                     End If
                 End If
             End With
