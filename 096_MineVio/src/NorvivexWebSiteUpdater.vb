@@ -64,12 +64,9 @@ Public Class NorvivexWebSiteUpdater
             ftpPath = dirfile.Replace(rootfld & Path.DirectorySeparatorChar, "")
             ftpPath = ftpPath.Replace("\", "/")
             ftp.FtpCreateDirectory(ftpPath)
-            ' A failure inside one subfolder drops the rest of that subfolder but lets the loop go
-            ' on to its siblings. Nothing is reported back to the progress log.
-            Try
-                UploadFTPFiles(dirfile)
-            Catch
-            End Try
+            ' A failure inside one subfolder is passed on to the caller, so the run ends with
+            ' that error.
+            UploadFTPFiles(dirfile)
         Next
     End Sub
 
@@ -123,6 +120,7 @@ Public Class NorvivexWebSiteUpdater
                                       DateTime.Now.Hour & ":" & DateTime.Now.Minute & ":" & DateTime.Now.Second & "  " & _
                                       "در حال کپی فایلهای کارتابل...")
                     Thread.Sleep(100)
+                    CopyCartablFiles()
                     Thread.Sleep(100)
                     worker.ReportProgress(0, shamsiDate.civil_persian(DateTime.Now.Year, DateTime.Now.Month, DateTime.Now.Day) & "  " & _
                                       DateTime.Now.Hour & ":" & DateTime.Now.Minute & ":" & DateTime.Now.Second & "  " & _
@@ -206,6 +204,7 @@ Public Class NorvivexWebSiteUpdater
                                             Thread.Sleep(100)
                                             ' Runs only after every table has been written, so the
                                             ' uploaded .mdb contains all of them.
+                                            ftpPath = ""
                                             UploadFTPFiles(rootfld)
 
                                             Thread.Sleep(100)
@@ -236,25 +235,29 @@ Public Class NorvivexWebSiteUpdater
                                                         "MAX(iId) AS Expr1 " & _
                                                         "FROM tblIMS_Version AS tblIMS_Version_1))", myConnection)
         myConnection.Open()
-        Dim myDataReader As SqlDataReader = myCommand.ExecuteReader()
-        myDataReader.Read()
-        ' Takes the last column (chFilePath) of the newest tblIMS_Version row. If the table is
-        ' empty, Read returns False and this access throws, ending the whole update.
-        norvivexFolder = myDataReader(myDataReader.FieldCount - 1).ToString()
-        ' No separator is added here, while other paths append "\NorvivexWebFiles", so chFilePath
-        ' is expected to end with a backslash. "product\" in CopyIMSImages relies on the same
-        ' ending.
-        rootfld = norvivexFolder & "NorvivexWebFiles"
-
-        myDataReader.Close()
-        myConnection.Close()
+        Dim myDataReader As SqlDataReader = Nothing
+        Try
+            myDataReader = myCommand.ExecuteReader()
+            myDataReader.Read()
+            ' Takes the last column (chFilePath) of the newest tblIMS_Version row. If the table is
+            ' empty, Read returns False and this access throws, ending the whole update.
+            norvivexFolder = myDataReader(myDataReader.FieldCount - 1).ToString()
+            ' No separator is added here, while other paths append "\NorvivexWebFiles", so chFilePath
+            ' is expected to end with a backslash. "product\" in CopyIMSImages relies on the same
+            ' ending.
+            rootfld = norvivexFolder & "NorvivexWebFiles"
+        Finally
+            If myDataReader IsNot Nothing Then myDataReader.Close()
+            myConnection.Close()
+        End Try
     End Sub
 
     Private Sub CopyIMSImages()
-        ' Any failure, such as a missing source image, ends the whole copy without any report.
-        ' Later images in the result are then not copied.
+        ' A missing source image is skipped. Any other failure ends the whole copy without any
+        ' report. Later images in the result are then not copied.
+        Dim myConnection As SqlConnection = Nothing
         Try
-            Dim myConnection As New SqlConnection(strSQLConnectionString)
+            myConnection = New SqlConnection(strSQLConnectionString)
             ' Only rows with a non-empty chPic1 are read. A blank chPic2 on those rows is skipped
             ' by the Trim check below.
             Dim myCommand As New SqlCommand("SELECT " & _
@@ -279,7 +282,9 @@ Public Class NorvivexWebSiteUpdater
                         destinationFile = norvivexFolder & "\NorvivexWebFiles\IMSImages\" & myDataReader.Item(counter).ToString
                         ' Overwrites any existing copy, so images changed in the source are
                         ' refreshed on every run.
-                        My.Computer.FileSystem.CopyFile(sourceFile, destinationFile, True)
+                        If File.Exists(sourceFile) Then
+                            My.Computer.FileSystem.CopyFile(sourceFile, destinationFile, True)
+                        End If
                     End If
                 Next
             Loop
@@ -288,6 +293,8 @@ Public Class NorvivexWebSiteUpdater
             myConnection.Close()
 
         Catch ex As Exception
+        Finally
+            If myConnection IsNot Nothing Then myConnection.Close()
         End Try
     End Sub
 
