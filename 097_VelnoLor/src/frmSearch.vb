@@ -129,8 +129,8 @@ Public Class frmSearch
                 strSearch += " (w.iUserId = " & m_iUserId.ToString & " or w.iPId = " & m_iUserId.ToString & ") "
             Else
                 If strSearch.Length > 0 Then strSearch += " and "
-                strSearch += " (w.iUserId = " & m_iUserId.ToString & " or w.iPId = " & m_iUserId.ToString & ") and "
-                strSearch += " (w.iUserId = " & cmbBoxUserId.Text & " or w.iPId = " & cmbBoxUserId.Text & ") "
+                strSearch += " (w.iUserId = " & m_iUserId.ToString & " or w.iPId = " & m_iUserId.ToString & ") "
+                If cmbBoxUserId.Text.Length > 0 Then strSearch += " and (w.iUserId = " & cmbBoxUserId.Text & " or w.iPId = " & cmbBoxUserId.Text & ") "
             End If
 
         End If
@@ -153,32 +153,32 @@ Public Class frmSearch
         If chBoxAll.Checked = True Then
 
         Else
-            If chBoxAlarm.Checked = True Then
+            If chBoxAlarm.Checked = True And chBoxNotAlarm.Checked = False Then
                 If strSearch.Length > 0 Then strSearch += " and "
                 strSearch += " W.chAlarmDate <> '' "
             End If
 
-            If chBoxNotAlarm.Checked = True Then
+            If chBoxNotAlarm.Checked = True And chBoxAlarm.Checked = False Then
                 If strSearch.Length > 0 Then strSearch += " and "
                 strSearch += " W.chAlarmDate = '' "
             End If
 
-            If chBoxFinished.Checked = True Then
+            If chBoxFinished.Checked = True And chBoxNotFinished.Checked = False Then
                 If strSearch.Length > 0 Then strSearch += " and "
                 strSearch += " W.bFinish = 1 "
             End If
 
-            If chBoxNotFinished.Checked = True Then
+            If chBoxNotFinished.Checked = True And chBoxFinished.Checked = False Then
                 If strSearch.Length > 0 Then strSearch += " and "
                 strSearch += " W.bFinish = 0 "
             End If
 
-            If chBoxDelete.Checked = True Then
+            If chBoxDelete.Checked = True And chBoxNotDelete.Checked = False Then
                 If strSearch.Length > 0 Then strSearch += " and "
                 strSearch += " W.bDelete = 1 "
             End If
 
-            If chBoxNotDelete.Checked = True Then
+            If chBoxNotDelete.Checked = True And chBoxDelete.Checked = False Then
                 If strSearch.Length > 0 Then strSearch += " and "
                 strSearch += " W.bDelete = 0 "
             End If
@@ -194,7 +194,7 @@ Public Class frmSearch
             strSearch += " W.SerialNumber like '%" & Me.txtBoxSerialNumber.Text.ToString.Replace("'", "''") & "%'"
         End If
 
-        If Me.cmbBoxProductName.Text.Length > 0 Then
+        If Me.cmbBoxProductName.Text.Length > 0 And Me.cmbBoxProductId.Text.Length > 0 Then
             If strSearch.Length > 0 Then strSearch += " and "
             strSearch += " W.ProductId = " & Me.cmbBoxProductId.Text.ToString
         End If
