@@ -22,7 +22,7 @@ Public Class clNorreRen
 
     Public Sub Main(ByVal sConnection As String, ByVal iUSerId As Integer, ByVal sPassword As String, ByVal sQuery As String)
 
-        Init(sConnection, iUSerId, sPassword, sQuery)
+        If Not Init(sConnection, iUSerId, sPassword, sQuery) Then Return
 
         MessageInfo.ShowDialog()
     End Sub
@@ -37,13 +37,13 @@ Public Class clNorreRen
     Public Function Init(ByVal sConnection As String, ByVal iUSerId As Integer, ByVal sPassword As String, ByVal sQuery As String) As Boolean
 
         Dim sCon As String
-        Dim cmd As SqlCommand
+        Dim cmd As SqlCommand = Nothing
         clsSQLConnection.sConnectionString = sConnection
         Dim dt As DataTable
+        Dim sqlConnected As SqlConnection = Nothing
+        Dim oAdapter As SqlDataAdapter = Nothing
         Try
-            Dim sqlConnected As SqlConnection = Nothing
             Dim oSql As clsSQLConnection
-            Dim oAdapter As SqlDataAdapter
             oSql = New clsSQLConnection        'create a new instance of connection Class
             sqlConnected = oSql.SimpleConnectToDB(sqlConnected)      'set ref to connect to Data Base Bridge
 
@@ -90,6 +90,10 @@ Public Class clNorreRen
         Catch ex As Exception
             MsgBox(ex.Message)
             Return False
+        Finally
+            If oAdapter IsNot Nothing Then oAdapter.Dispose()
+            If cmd IsNot Nothing Then cmd.Dispose()
+            If sqlConnected IsNot Nothing Then sqlConnected.Dispose()
         End Try
 
     End Function
