@@ -55,6 +55,7 @@ Public Class frmMessageInfo
             sqlCmd.ExecuteNonQuery()
             MsgBox("تغییرات با موفقیت ثبت شد")
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             ' This closes the connection whether the update succeeds or throws.
             If Not sqlCmd.Connection Is Nothing Then
