@@ -24,7 +24,7 @@ Public Class clsBrataTra
         ENameType = clsAccess.Search_ENameType(iUId, ConnectionString)
 
 
-        If clsAccess.Access(iUId, ConnectionString, ENameType, "frmCityTelCd", "معرفی پیش شماره تلفن شهرها") = False Then
+        If clsAccess.Access(iUId, ConnectionString, ENameType, "frmDailyWork", "کار روزانه") = False Then
             Return 0
         End If
 

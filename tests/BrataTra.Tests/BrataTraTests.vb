@@ -57,7 +57,7 @@ Public Class BrataTraTests
         Assert.DoesNotContain("frmDailyWork", s)
         WithForms(Function() m.Main(Cs, 2, "pw2", New DataGridView, New ImageList), s, True)
         Assert.DoesNotContain("frmDailyWork", s)
-        ' No registered form is named frmCityTelCd, so only full access passes the check.
+        ' No registered form is named frmDailyWork, so only full access passes the check.
         Call New clsGenaral().ExecuteQuery(0, Cs, "update tblIMS_Personnel set bFullAccess=1 where iUserId=2")
         WithForms(Function() m.Main(Cs, 2, "pw2", New DataGridView, New ImageList), s, True)
         Assert.Contains("frmDailyWork", s)
