@@ -27,9 +27,8 @@ l1:
                     Do While mR > 0
                         mR = mR - 1
                         mStr1 = clsG.GeneralQuery_asM(iUId, sConnect, "select C.chName + ' ' + C.chPFName + ' ' + W.chDay + ' ' + W.chWorkDate + ' :' M1,  W.chDes  M2 from tblIMS_Work W inner join tblIMS_CompanyPerson C on C.iId=W.iUserId   where W.iId=" & mDr.Item("Id") & " and W.iRow=" & mR & " and W.bDelete=0 ", 2)
-                        If mStr1 = "" Then
+                        If mStr1 = "" Or mStr1 = "Z1" Then
                             If mR > 0 Then
-                                mR = mR - 1
                                 GoTo l1
                             End If
                         Else
