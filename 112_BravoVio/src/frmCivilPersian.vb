@@ -3,6 +3,7 @@ Public Class frmCivilPersian
     Private Sub btnShamsi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShamsi.Click
         Dim Aray As String()
         Aray = Split(txtMiladi.Text, "/")
+        If UBound(Aray) < 2 Then Exit Sub
         Dim mdate As String = ""
         Dim clsDate As New DalteZa.clsConvertDate
         mdate = clsDate.civil_persian(Aray(0), Aray(1), Aray(2))
@@ -20,6 +21,7 @@ Public Class frmCivilPersian
     Private Sub btnMiladi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMiladi.Click
         Dim Aray As String()
         Aray = Split(txtShamsi.Text, "/")
+        If UBound(Aray) < 2 Then Exit Sub
         Dim mdate As String = ""
         Dim clsDate As New DalteZa.clsConvertDate
         mdate = clsDate.persian_civil(Aray(0), Aray(1), Aray(2))
