@@ -300,6 +300,7 @@ Public Class cls_CdDes
                 iCd = 1
             End If
             rs.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
             cn = Connect.ConnectDB(sConnect)
             ' iCd is an Integer, so concatenating it adds only digits. chDes goes in as a
             ' parameter.
@@ -350,6 +351,7 @@ Public Class cls_CdDes
                     rs.Close()
                 Next iIndex
             End If
+            If cn.State = ConnectionState.Open Then cn.Close()
             cn = Connect.ConnectDB(sConnect)
             ' iCd<>iCd excludes the row itself, so saving the same description again is not "Z2".
             sSQL = "select * from " & QuoteName(tblIMS_Name) & " where chDes=@chDes and iCd<>" & iCd
@@ -363,6 +365,7 @@ Public Class cls_CdDes
                 Update = "Z2"
                 Exit Function
             End If
+            If cn.State = ConnectionState.Open Then cn.Close()
             cn = Connect.ConnectDB(sConnect)
             sSQL = "update " & QuoteName(tblIMS_Name) & " set chDes=@chDes where iCd=" & iCd
             cmd = New SqlCommand(sSQL, cn)
