@@ -7,6 +7,7 @@ Public Class clsCartabl
     Function Save(ByVal iUId As Integer, ByVal sConnect As String, ByVal chName As String, ByVal iParentId As Integer, ByVal chNote As String, ByVal chColor As String, ByVal chDTMFCode As String, ByVal chVoice As String, ByVal iDate As Integer, ByVal iFixCartablCd As Integer, ByVal iFId As Integer, ByVal iWebShow As Integer, ByVal chIP As String)
         Dim iMNo As Integer
         Dim sSQLstring As String = ""
+        Dim sResult As String = ""
         Try
             Dim clsGenaral As New clsGenaral
             ' MaxNo returns 0 on failure. Any other value is used both as the new iId and as
@@ -14,6 +15,7 @@ Public Class clsCartabl
             iMNo = clsGenaral.MaxNo(iUId, sConnect, "iId", "tblIMS_Cartabl")
             If iMNo = 0 Then
                 sSQLstring = "Error"
+                sResult = "Error"
             Else
                 sSQLstring = "insert into tblIMS_Cartabl (iId" + _
                 ",iTreeId" + _
@@ -33,12 +35,12 @@ Public Class clsCartabl
 
                 ' ExecuteQuery answers "Z" on success. The caller then gets the new id as text;
                 ' any other answer is passed back unchanged.
-                sSQLstring = clsGenaral.ExecuteQuery(iUId, sConnect, sSQLstring)
-                If sSQLstring = "Z" Then
-                    sSQLstring = CStr(iMNo)
+                sResult = clsGenaral.ExecuteQuery(iUId, sConnect, sSQLstring)
+                If sResult = "Z" Then
+                    sResult = CStr(iMNo)
                 End If
             End If
-            Return sSQLstring
+            Return sResult
         Catch ex As Exception
             Call bug.Save(iUId, sConnect, My.User.Name, "clsCartabl\Save", " chName:" + chName + " chNote:" + chNote, sSQLstring, 7, 1)
             Return "Error"
