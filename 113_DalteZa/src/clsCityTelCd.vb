@@ -8,6 +8,7 @@ Public Class clsCityTelCd
     Public Function Load(ByVal iUId As Integer, ByVal sConnect As String, ByVal iMumCd As Integer)
         Dim s As SqlDataReader
         Dim sWhere As String = ""
+        sResult = ""
         Try
             ' An iMumCd of zero or less drops the filter and returns every row.
             If iMumCd > 0 Then
