@@ -108,7 +108,7 @@ Public Class clsConnectDB
             sw.WriteLine("@echo Please wait...(copy NorvivexFileManager.dll)")
             ' Strip the program name so only its folder is left, and the libraries are copied from
             ' the same place. For example, "\\srv\app\BravoVio.exe" becomes "\\srv\app\".
-            s1 = Replace(s1, "BravoVio.exe", "")
+            s1 = Replace(s1, "BravoVio.exe", "", 1, -1, CompareMethod.Text)
             sw.WriteLine("copy """ & s1 & "NorvivexFileManager.dll""  NorvivexFileManager.dll ")
             sw.WriteLine("copy """ & s1 & "NorvivexProjectManager.dll""  NorvivexProjectManager.dll ")
             sw.WriteLine("copy """ & s1 & "NetworkApi.dll""  NetworkApi.dll ")
