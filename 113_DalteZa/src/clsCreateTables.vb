@@ -2724,7 +2724,7 @@ Public Class clsCreateTables
             sResult = tblIMS_Tables_Save(iUId, sConnect, 10, 110, "Province", "معرفی استان ها", "tblIMS_Province", "جدول استان ها", 1)
             sResult = tblIMS_Tables_Save(iUId, sConnect, 11, 111, "ProvinceCity", "پیش شماره تلفن شهرستان ها", "tblIMS_ProvinceCity", "جدول پیش شماره تلفن شهرستان ها", 1)
             sResult = tblIMS_Tables_Save(iUId, sConnect, 25, 112, "DocType", "معرفی نوع اسناد", "tblIMS_DocType", "جدول نوع اسناد", 1)
-            sResult = tblIMS_Tables_Save(iUId, sConnect, 26, 113, "frmCompanyBuilding", "معرفی ساختمان های شرکت", "tblIMS_DocType", "جدول معرفی ساختمان های شرکت", 1)
+            sResult = tblIMS_Tables_Save(iUId, sConnect, 26, 113, "frmCompanyBuilding", "معرفی ساختمان های شرکت", "tblIMS_CompanyBuilding", "جدول معرفی ساختمان های شرکت", 1)
             sResult = tblIMS_Tables_Save(iUId, sConnect, 28, 114, "frmFilePath", "معرفی کارتابل ها", "tblIMS_FilePath", "جدول معرفی کارتابل ها", 1)
 
             sResult = tblIMS_Tables_Save(iUId, sConnect, 12, 201, "frmCompanyPerson", "شرکت ها و افراد", "tblIMS_CompanyPerson", "جدول شرکت ها و افراد", 2)
