@@ -112,8 +112,9 @@ Public Class clsDebug
             ' For an Integer, Nothing is 0, so an iId of 0 adds no filter and returns every row
             ' that is not deleted.
             If iId <> Nothing Then
-                sW = " and C.iId=" & iId
+                sW = " and D.iId=" & iId
             End If
+            sResult = ""
             cn = Connect.ConnectDB(sConnect)
 
             ' The person table is joined twice, giving N1 from iPId and N2 from iCPId. Because
@@ -150,6 +151,7 @@ Public Class clsDebug
             ' Rows whose iProjectCd has no match in tblIMS_Project are dropped by the inner join.
             ' The parent's bDelete flag is not checked here.
             sSQL = "select iRow,P.chDes as Proj,chProblem,chSoloution from tblIMS_DebugInf as D inner join tblIMS_Project as P on P.iCd=D.iProjectCd where iDebugId=" & iDebugId
+            sResult = ""
             cmd = New SqlCommand(sSQL, cn)
             Dr = cmd.ExecuteReader
             If Dr.HasRows Then
@@ -176,6 +178,7 @@ Public Class clsDebug
             cn = Connect.ConnectDB(sConnect)
 
             sSQL = "select iRow,P.chDes as Proj,chProposal from tblIMS_DebugProposal as D inner join tblIMS_Project as P on P.iCd=D.iProjectCd where iDebugId=" & iDebugId
+            sResult = ""
             cmd = New SqlCommand(sSQL, cn)
             Dr = cmd.ExecuteReader
             If Dr.HasRows Then
