@@ -28,14 +28,16 @@ Public Class clsFactor
                     Else
                         iSum = (Income + Debt + Remain) * (-1)
                     End If
+                    Dim sFDate As String = ""
                     Try
                         Sdate = rReader.Item("FormDate")
                         Sdate = clsD.civil_persian(Sdate.Year, Sdate.Month, Sdate.Day)
+                        sFDate = CStr(Sdate)
                     Catch Ex As Exception
                     End Try
                     If rReader.Item("ChequeDate").GetType Is GetType(DBNull) Then
                         ReportC = ReportC & rReader.Item("FNo") & "|" & LTrim(RTrim(rReader.Item("CPName"))) & "|" _
-                       & Sdate & "|" & LTrim(RTrim(rReader.Item("FN"))) & "|" & iSum.ToString("###,###") _
+                       & sFDate & "|" & LTrim(RTrim(rReader.Item("FN"))) & "|" & iSum.ToString("###,###") _
                        & "|" & Income.ToString("###,###") & "|" & Remain.ToString("###,###") & "|" & rReader.Item("TransferID") _
                        & "|" & Debt.ToString("###,###") & "|" & rReader.Item("ChequeID") & "||" & rReader.Item("ChequeComm") _
                        & "|" & rReader.Item("AccountNO") & "|" & BankName & "|" & LTrim(RTrim(rReader.Item("Comments"))) & "~"
@@ -46,7 +48,7 @@ Public Class clsFactor
                         Catch Ex As Exception
                         End Try
                         ReportC = ReportC & rReader.Item("FNo") & "|" & LTrim(RTrim(rReader.Item("CPName"))) & "|" _
-                        & Sdate & "|" & LTrim(RTrim(rReader.Item("FN"))) & "|" & iSum.ToString("###,###") _
+                        & sFDate & "|" & LTrim(RTrim(rReader.Item("FN"))) & "|" & iSum.ToString("###,###") _
                         & "|" & Income.ToString("###,###") & "|" & Remain.ToString("###,###") & "|" & rReader.Item("TransferID") _
                         & "|" & Debt.ToString("###,###") & "|" & rReader.Item("ChequeID") _
                         & "|" & PayDate & "|" & LTrim(RTrim(rReader.Item("ChequeComm"))) & "|" & rReader.Item("AccountNO") _
@@ -64,7 +66,6 @@ Public Class clsFactor
             Return "Error"
         Finally
             If cn.State = ConnectionState.Open Then cn.Close()
-            Bug.Save(iUId, sConnect, My.User.Name, "clsFactor\Load_Financial", "sQ:" & sQ, sSQL, 7, 1, "", True, 0)
         End Try
     End Function
 
