@@ -147,7 +147,7 @@ Public Class clsGenaral
                     ' row's value. A NULL gives "" here, where the three-argument overload gives
                     ' "Z1".
                     Case 0, 1
-                        MsgBox(iCount & ":must be change change")
+                        System.Diagnostics.Debug.WriteLine(iCount & ":must be change change")
                         While cc.Read
                             If cc.Item("M").GetType Is GetType(System.DBNull) Then
                                 chID = ""
