@@ -192,6 +192,7 @@ Public Class clsGroupComponentProduct
 
     Public Function HalfSearch(ByVal iUId As Integer, ByVal sConnect As String, ByVal chName As String)
         Try
+            sResult = ""
             cn = Connect.ConnectDB(sConnect)
             ' The name is matched as a substring. Any % or _ inside chName still acts as a LIKE
             ' wildcard.
@@ -234,7 +235,7 @@ Public Class clsGroupComponentProduct
             For j = 0 To UBound(sTemp) - 1
                 sTemp1 = Split(sTemp(j), "|")
                 Dim gen As New clsGenaral
-                sResult = gen.GeneralQuery_asM(iUId, sConnect, "select iCount as M from tblIMS_ProductComponentR where iProductId=" & CInt(sTemp1(0)) & " and iComponentId=" & iProductId)
+                sResult = gen.GeneralQuery_asM(iUId, sConnect, "select iCount as M from tblIMS_ProductComponentR where iProductId=" & iProductId & " and iComponentId=" & CInt(sTemp1(0)))
                 ' A row found here ends the call and returns that entry's first field. Links
                 ' already inserted for earlier entries stay in place.
                 If sResult <> "Z1" And sResult <> "Error" Then
@@ -258,6 +259,7 @@ Public Class clsGroupComponentProduct
                     iId = 1
                 End If
                 dr.Close()
+                cn.Close()
 
                 cn = Connect.ConnectDB(sConnect)
                 sSQL = "insert into tblIMS_ProductComponentR (iId,iProductId,iComponentId,iCount) values (" & iId & "," & iProductId & "," & CInt(sTemp1(0)) & ",@iCount)"
@@ -294,6 +296,7 @@ Public Class clsGroupComponentProduct
                 Return "Z2"
             End If
             dr.Close()
+            cn.Close()
             Dim gen As New clsGenaral
             ' The new iId is also written as iTreeId, so a new entry sorts by its id until iTreeId
             ' is changed.
@@ -329,7 +332,8 @@ Public Class clsGroupComponentProduct
     End Function
 
     ''' <summary>
-    ''' Returns True when any product links to iId as a component. iType is only logged.
+    ''' Returns True when any product links to iId as a component, or when the check fails.
+    ''' iType is only logged.
     ''' </summary>
     Public Function Use_ComponentProduct(ByVal iUId As Integer, ByVal sConnect As String, ByVal iId As Integer, ByVal iType As Integer) As Boolean
         Try
@@ -343,7 +347,7 @@ Public Class clsGroupComponentProduct
             Return False
         Catch ex As Exception
             Call bug.Save(iUId, sConnect, My.User.Name, "clsGroupComponentProduct\Use_ComponentProduct", "iId:" & iId & ",iType:" & iType, sSQL, 7)
-            Return "Error"
+            Return True
         Finally
             Call bug.SaveHistory(iUId, sConnect, My.User.Name, "clsGroupComponentProduct\Use_ComponentProduct", "iId:" & iId & ",iType:" & iType, sSQL, 7)
             If cn.State = ConnectionState.Open Then cn.Close()
@@ -364,6 +368,8 @@ Public Class clsGroupComponentProduct
             If dr.HasRows Then
                 Return "Z2"
             End If
+            dr.Close()
+            cn.Close()
 
             cn = Connect.ConnectDB(sConnect)
             Dim dollarPrice As Integer = iPrice
@@ -401,6 +407,8 @@ Public Class clsGroupComponentProduct
             If dr.HasRows Then
                 Return "Z2"
             End If
+            dr.Close()
+            cn.Close()
 
             cn = Connect.ConnectDB(sConnect)
             sSQL = "select * from tblIMS_GroupComponentProduct where iParentId=" & iId
@@ -410,6 +418,7 @@ Public Class clsGroupComponentProduct
                 Return "Z4"
             End If
             dr.Close()
+            cn.Close()
 
             cn = Connect.ConnectDB(sConnect)
             ' The entry and its own component links are deleted in one transaction, so either both
