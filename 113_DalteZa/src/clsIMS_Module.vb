@@ -8,7 +8,7 @@ Public Class clsIMS_Module
     Public Sub IsNo(ByVal iCd As Integer, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         If iCd = 8 Or iCd = 13 Then
 
-        ElseIf iCd < 47 Or iCd > 57 Then
+        ElseIf iCd < 48 Or iCd > 57 Then
             e.Handled = True
         End If
     End Sub
@@ -93,7 +93,7 @@ Public Class clsIMS_Module
     Public Sub Fill_dg(ByVal iUId As Integer, ByVal sConnect As String, ByVal dg As DataGridView, ByVal sQ As String)
         Try
 
-            If dg.DataSource Then dg.DataSource = Nothing
+            If dg.DataSource IsNot Nothing Then dg.DataSource = Nothing
             dg.Rows.Clear()
             Dim ds As New DataSet
             Dim da As New SqlClient.SqlDataAdapter
@@ -583,7 +583,7 @@ Err1:
 
     Private Function IsInsideFolder(ByVal sBase As String, ByVal sPath As String) As Boolean
         Dim sRoot As String = IO.Path.GetFullPath(If(sBase = "", ".", sBase))
-        If sBase = "" Then sRoot = sRoot.TrimEnd("\"c) & "\"
+        sRoot = sRoot.TrimEnd("\"c) & "\"
         Return IO.Path.GetFullPath(sPath).StartsWith(sRoot, StringComparison.OrdinalIgnoreCase)
     End Function
 
@@ -667,10 +667,10 @@ Err1:
                     End If
                 End If
                 Dim S() As Object = {ImageList1.Images.Item(iU), sRI(0), sRI(1), sRI(2), sRI(3), sRI(4), sRI(5), sRI(6), sRI(7), sRI(8), sRI(9), sRI(10), sRI(11), sRI(12), sRI(17), sRI(18), sRI(13), sRI(14), sRI(15), sFPath, sRI(16)}
-                dg.Rows.Add(S)
-                dg.Rows(I).DefaultCellStyle.BackColor = bc
+                Dim iRow As Integer = dg.Rows.Add(S)
+                dg.Rows(iRow).DefaultCellStyle.BackColor = bc
             Catch ex As Exception
-
+                bug.Save(iUId, sConnect, My.User.Name, "clsIMS_Module\Fill_dgWork_iUId", "I:" & I, "", 7, 0, "", True, 0)
             End Try
         Next
     End Sub
