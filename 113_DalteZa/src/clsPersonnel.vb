@@ -75,6 +75,8 @@ Public Class clsPersonnel
                 End While
             End If
 
+            dr.Close()
+            cn.Close()
             cn = Connect.ConnectDB(sConnect)
             sSQL = "insert into tblIMS_Personnel(chUserName,iUserId,chDadName,chShNo,chMeliCd,iBirthDate,iCompanyUnitCd,bActive,chAccessForms,iPNo,iStartWDate,iEndWDate,iEmployId,iKartNo,chBime,iBimeDate,iEmploy,bOn,iFixQNo,bFullAccess,chPic,chAccountNo,chIP) " & _
                 "values(@UN," & iUId & ",@chDadName,@chShNo,@chMeliCd,'" & iBirthDate & "'," & iCompanyUnitCd & "," & bActive & ",@chAccessForms," & iPNo & "," & iStartWDate & "," & iEndWDate & ",0,0,'',13,-1,0,0,0,'','','') "
@@ -88,6 +90,7 @@ Public Class clsPersonnel
             cmd.ExecuteNonQuery()
 
 
+            cn.Close()
             cn = Connect.ConnectDB(sConnect)
             sSQL = "insert into [User] (Id,NickName,Password) values(" & iUId & ",@UN,@Pas)"
             cmd = New SqlClient.SqlCommand(sSQL, cn)
@@ -128,6 +131,8 @@ Public Class clsPersonnel
                 Exit Function
             End If
 
+            dr.Close()
+            cn.Close()
             cn = Connect.ConnectDB(sConnect)
             If iKartNo = 0 Or iKartNo = -1 Then
 
@@ -145,6 +150,8 @@ Public Class clsPersonnel
 
             End If
 
+            dr.Close()
+            cn.Close()
             'make user Id no active
             Dim Gen As New clsGenaral, NoActive As String = ""
             If bActive = 0 Then
