@@ -18,13 +18,16 @@ Public Class clsPersonnelAccess
 
     Public Function Save_UserAccess(iUId As Integer, sConnect As String, sInfo As String)
 
+        Dim tr As SqlTransaction = Nothing
         Try
             cn = Connect.ConnectDB(sConnect)
+            tr = cn.BeginTransaction()
 
             ' Removing all of the user's rows first makes the save a full replacement of the
             ' user's rights, not a merge.
             sSQL = "delete from tblIMS_PersonnelAccess where iUserId=" & iUId
             cmd = New SqlClient.SqlCommand(sSQL, cn)
+            cmd.Transaction = tr
             Dim u As Integer
             u = cmd.ExecuteNonQuery
 
@@ -40,6 +43,7 @@ Public Class clsPersonnelAccess
 
             sSQL = "select * from tblIMS_PersonnelAccess "
             cmd = New SqlClient.SqlCommand(sSQL, cn)
+            cmd.Transaction = tr
 
             ad = New SqlDataAdapter
             ds = New DataSet
@@ -54,6 +58,7 @@ Public Class clsPersonnelAccess
 
                 sSQL = "insert into tblIMS_PersonnelAccess (iUserId,iRow,iFormId,iAccessType) values (@iUserId,@iRow,@iFormId,@iAccessType)"
                 cmd = New SqlClient.SqlCommand(sSQL, cn)
+                cmd.Transaction = tr
                 cmd.Parameters.AddWithValue("@iUserId", iUId)
                 ' The row number is the entry's position in the input, starting at 0.
                 cmd.Parameters.AddWithValue("@iRow", i)
@@ -75,8 +80,15 @@ Public Class clsPersonnelAccess
 
             Next
 
+            tr.Commit()
             Save_UserAccess = "Z"
         Catch ex As Exception
+            If tr IsNot Nothing Then
+                Try
+                    tr.Rollback()
+                Catch
+                End Try
+            End If
 
             ' The separators are replaced before logging, so the finally block also logs this
             ' rewritten text.
