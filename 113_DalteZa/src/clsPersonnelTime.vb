@@ -14,6 +14,7 @@ Public Class clsPersonnelTime
                 sQ = " where  iKartNo=" & iKartNo & sQ
             End If
             cn = Connect.ConnectDB(sConnect)
+            sResult = ""
             sSQL = "select * from tblIMS_PersonnelTime " & sQ & " order by chDate,chIn"
 
             cmd = New SqlCommand(sSQL, cn)
@@ -43,6 +44,7 @@ Public Class clsPersonnelTime
         Try
 
             cn = Connect.ConnectDB(sConnect)
+            sResult = ""
             sSQL = "select * from tblIMS_PersonnelStrapGratuity where iPersonnelStrapId=" & iPersonnelStrapId
 
             cmd = New SqlCommand(sSQL, cn)
@@ -71,6 +73,7 @@ Public Class clsPersonnelTime
     Public Function Load_GratuityManual(ByVal iUId As Integer, ByVal sConnect As String, ByVal iYear As Integer, ByVal iMonth As Integer, ByVal iPId As Integer)
         Try
             cn = Connect.ConnectDB(sConnect)
+            sResult = ""
             sSQL = "select * from tblIMS_PersonnelStrapGratuityManual " _
             & "where iYear=" & iYear & " and iMonth=" & iMonth & " and  iPId=" & iPId
 
