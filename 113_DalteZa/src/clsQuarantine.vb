@@ -17,6 +17,8 @@ Public Class clsQuarantine
                     sQ = sQ & drd.Item("iStartDateP") & "|" & drd.Item("iEndDateP") & "|" & drd.Item("iQ") & "|" & drd.Item("iPIdReserve") & "~"
                 Loop
                 sCPId = Replace(sCPId, "(,", "(") & ")"
+                drd.Close()
+                cn.Close()
                 sResult = IdName(iUId, sConnect, sCPId)
             Else
                 sResult = "Z1"
@@ -121,6 +123,8 @@ Public Class clsQuarantine
                     iQNo = drd.Item("iQNo")
                 Loop
             End If
+            drd.Close()
+            cn.Close()
             If iQNo >= iMaxQNo Then Return "Z3"
             Dim cm As New clsGenaral
             sResult = cm.MaxNo(iUId, sConnect, "iId", "tblIMS_Quarantine")
@@ -168,7 +172,7 @@ Public Class clsQuarantine
                     iServiceDay = sValues(4)
                     iDateNoBase = sValues(5)
                     sTempQ = "," & sValues(7)
-                    If InStr(sTempQ, "," & iPId) Then
+                    If InStr(sTempQ & ",", "," & iPId & ",") Then
                         iQ = 2
                     End If
             End Select
@@ -182,6 +186,7 @@ Public Class clsQuarantine
                 Do While drd.Read
                     dWrite = drd.Item("D")
                 Loop
+                drd.Close()
             Catch ex As Exception
                 Call bug.Save(iUId, sConnect, My.User.Name, "clsQuarantine\GroupQuarantine-Select-D", "", sSQL, 7, 1)
             End Try
@@ -190,7 +195,7 @@ Public Class clsQuarantine
             cn = Connect.ConnectDB(sConnect)
             sSQL = "select * from tblIMS_CompanyPerson where bC=1 " & sQ
             cmd = New SqlClient.SqlCommand(sSQL, cn)
-            drd = cmd.ExecuteReader
+            drd = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             sResult2 = ""
 
             If drd.HasRows = True Then
@@ -247,6 +252,7 @@ Public Class clsQuarantine
             Return "Error"
         Finally
             Call bug.SaveHistory(iUId, sConnect, My.User.Name, "clsQuarantine\GroupQuarantine", "iUId:" & iUId & ",iPId:" & iPId & ",iStartDateP:" & iStartDateP & ",sQ:" & sQ, sSQL, 7, 1)
+            If drd IsNot Nothing Then drd.Close()
             If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
@@ -290,6 +296,7 @@ Public Class clsQuarantine
                 Do While drd.Read
                     dWrite = drd.Item("D")
                 Loop
+                drd.Close()
             Catch ex As Exception
                 Call bug.Save(iUId, sConnect, My.User.Name, "clsQuarantine\GroupQuarantine2-Select-D", "", sSQL, 7, 1)
             End Try
@@ -384,7 +391,7 @@ Public Class clsQuarantine
             cn = Connect.ConnectDB(sConnect)
             sSQL = "select * from tblIMS_CompanyPerson where bC=1 and bDelete=0 " & sQ & " order by iCtype"
             cmd = New SqlClient.SqlCommand(sSQL, cn)
-            drd = cmd.ExecuteReader
+            drd = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If drd.HasRows = True Then
                 Do While drd.Read
                     iCPId = drd.Item("iId")
@@ -404,6 +411,7 @@ Public Class clsQuarantine
             Return "Error"
         Finally
             Call bug.SaveHistory(iUId, sConnect, My.User.Name, "clsQuarantine\GroupQuarantineLoad2_iCId_CName", "sQ:" & sQ, sSQL, 7, 1)
+            If drd IsNot Nothing Then drd.Close()
             If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
