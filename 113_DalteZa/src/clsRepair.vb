@@ -30,7 +30,6 @@ Public Class clsRepair
             Dim dr As SqlDataReader
             Dim chRes As String = ""
             dr = cmd.ExecuteReader
-            Dim cG As New clsGenaral
             Dim sREs As String = ""
             If dr.HasRows = True Then
 
@@ -39,13 +38,13 @@ Public Class clsRepair
                         ' An 8-digit value such as 14020315 becomes "1402/03/15". Text that is not
                         ' numeric makes CInt throw, which ends the loop through the catch.
                         chRes = CInt(dr("M")).ToString("####/##/##")
-                        ' Each update runs through clsGenaral while this reader is still open. It
-                        ' matches on iEmployId, so every row with that id gets the same value.
-                        sREs = cG.ExecuteQuery(iUId, sConnect, "update " & chTableName & " set " & chFieldName & "='" & chRes & "' where iEmployId=" & dr("iEmployId"))
+                        ' Each update runs on its own connection while this reader is still open. It
+                        ' matches on iEmployId and the value that was read, so other dates stay.
+                        sREs = UpdateDate(iUId, sConnect, "update " & chTableName & " set " & chFieldName & "='" & chRes & "' where iEmployId=" & dr("iEmployId") & " and " & chFieldName & "=@M", dr("M"))
                     ElseIf Len(dr("M")) = 6 Then
                         ' A 6-digit value such as 140203 becomes "1402/03".
                         chRes = CInt(dr("M")).ToString("####/##")
-                        sREs = cG.ExecuteQuery(iUId, sConnect, "update " & chTableName & " set " & chFieldName & "='" & chRes & "' where iEmployId=" & dr("iEmployId"))
+                        sREs = UpdateDate(iUId, sConnect, "update " & chTableName & " set " & chFieldName & "='" & chRes & "' where iEmployId=" & dr("iEmployId") & " and " & chFieldName & "=@M", dr("M"))
                     End If
                 End While
             End If
@@ -62,6 +61,7 @@ Public Class clsRepair
     End Function
 
     Public Function Work(iUId As Integer, sConnect As String)
+        Dim cn As SqlConnection = Nothing
         Try
             cn = Connect.ConnectDB(sConnect)
             Dim dr As SqlDataReader
@@ -83,7 +83,7 @@ Public Class clsRepair
             Return "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsRepair\Work", "", sSQL, 7, 1, "", True, 0)
-            If cn.State = ConnectionState.Open Then cn.Close()
+            If cn IsNot Nothing AndAlso cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
     ''' <summary>
@@ -91,6 +91,7 @@ Public Class clsRepair
     ''' that owner's iUserId.
     ''' </summary>
     Private Sub Work2(iUId As Integer, sConnect As String, iId As Integer)
+        Dim cn As SqlConnection = Nothing
         Try
             cn = Connect.ConnectDB(sConnect)
             sSQL = "select iUserId from tblIMS_Work where iRow=0 and  iId=" & iId
@@ -117,7 +118,25 @@ Public Class clsRepair
             bug.Save(iUId, sConnect, My.User.Name, "clsRepair\Work2", "", sSQL, 7, 1, "", True, 0)
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsRepair\Work2", "", sSQL, 7, 1, "", True, 0)
-            If cn.State = ConnectionState.Open Then cn.Close()
+            If cn IsNot Nothing AndAlso cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Sub
+    ''' <summary>
+    ''' Runs one update of ConvertDate on a connection of its own, with the value that was read as
+    ''' @M. Returns "Z", or "Error" after logging, as clsGenaral.ExecuteQuery does.
+    ''' </summary>
+    Private Function UpdateDate(iUId As Integer, sConnect As String, sUpdate As String, oValue As Object) As String
+        Try
+            Using c As New SqlConnection(sConnect)
+                c.Open()
+                Dim k As New SqlCommand(sUpdate, c)
+                k.Parameters.AddWithValue("@M", oValue)
+                k.ExecuteNonQuery()
+            End Using
+            Return "Z"
+        Catch ex As Exception
+            bug.Save(iUId, sConnect, My.User.Name, "clsRepair\ConvertDate", sUpdate, sUpdate, 7, 1, "", True, 0)
+            Return "Error"
+        End Try
+    End Function
 End Class
