@@ -134,20 +134,19 @@ Public Class clsSQL
                 gSt = CDate(dr.Item("D"))
             End While
             Dim sTime As String = gSt.TimeOfDay.Hours & ":" & gSt.TimeOfDay.Minutes & ":" & gSt.TimeOfDay.Seconds
-            Dim dDate As Date
+            Dim sDate As String
             Dim cG As New clsConvertDate
-            ' dDate is a Date, so the padded solar text goes through CDate. It is printed in the
-            ' current culture's format when returned.
-            dDate = cG.civil_persian(gSt.Year, gSt.Month, gSt.Day)
-            If Len(dDate) < 10 Then
-                Dim sDa() As String = Split(dDate, "/")
+            ' sDate holds the solar date text, padded to yyyy/mm/dd, and is returned as is.
+            sDate = cG.civil_persian(gSt.Year, gSt.Month, gSt.Day)
+            If Len(sDate) < 10 Then
+                Dim sDa() As String = Split(sDate, "/")
                 If Len(sDa(2)) < 2 Then
                     sDa(2) = "0" & sDa(2)
                 End If
                 If Len(sDa(1)) < 2 Then
                     sDa(1) = "0" & sDa(1)
                 End If
-                dDate = CDate(sDa(0) & "/" & sDa(1) & "/" & sDa(2))
+                sDate = sDa(0) & "/" & sDa(1) & "/" & sDa(2)
             End If
             Select Case gSt.DayOfWeek
                 Case Is = DayOfWeek.Saturday
@@ -169,7 +168,7 @@ Public Class clsSQL
             End Select
             ' Returns four fields split by "|": weekday name, server Gregorian date, solar date,
             ' and time as h:m:s without padding.
-            Return sWeek & "|" & gSt.Date & "|" & dDate & "|" & sTime
+            Return sWeek & "|" & gSt.Date & "|" & sDate & "|" & sTime
         Catch exr As Exception
             bug.Save(iUId, sConnect, My.User.Name, "clsSQL\SQLDateDay", "", "", 7, 1, "", True, 0)
             Return "Error"
