@@ -14,6 +14,7 @@ Public Class clsTree
     End Function
 
     Public Function Load(ByVal iUId As Integer, ByVal sConnect As String, ByVal tblName As String)
+        sResult = ""
         Try
             cn = Connect.ConnectDB(sConnect)
             Dim dr As SqlClient.SqlDataReader
