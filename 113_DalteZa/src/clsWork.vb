@@ -118,6 +118,8 @@ Public Class clsWork
             If swhere.Length > 0 Or sQ.Length > 0 Then
                 If swhere.Length > 0 And Not sQ.Trim.ToLower.StartsWith("and") And sQ.Length > 0 And Not sQ.Trim.ToLower.StartsWith("order") Then
                     sSQl &= " where " & swhere & " and " & sQ
+                ElseIf swhere.Length = 0 And sQ.Trim.ToLower.StartsWith("order") Then
+                    sSQl &= " " & sQ
                 Else
                     sSQl &= " where " & swhere & sQ
                 End If
@@ -154,21 +156,21 @@ Public Class clsWork
                         End Try
                         Dim sRes As String = ""
                         sRes &= iId & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("iRow"))) & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("chDay"))) & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("chWorkDate"))) & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("chWorkTime"))) & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("UserName"))) & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("PName"))) & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("chDes"))) & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("CPName"))) & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("chAlarmDate"))) & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("chAlarmTime"))) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("iRow").ToString)) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("chDay").ToString)) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("chWorkDate").ToString)) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("chWorkTime").ToString)) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("UserName").ToString)) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("PName").ToString)) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("chDes").ToString)) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("CPName").ToString)) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("chAlarmDate").ToString)) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("chAlarmTime").ToString)) & "|"
                         sRes &= cmdLoad.Item("iUserId") & "|"
                         sRes &= cmdLoad.Item("iPId") & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("See"))) & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("chFilePath"))) & "|"
-                        sRes &= LTrim(RTrim(cmdLoad.Item("CallID"))) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("See").ToString)) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("chFilePath").ToString)) & "|"
+                        sRes &= LTrim(RTrim(cmdLoad.Item("CallID").ToString)) & "|"
                         sRes &= cmdLoad.Item("iCartablId") & "|"
                         sRes &= Trim(SerialNumber) & "|"
                         sRes &= Trim(ProductName)
@@ -225,6 +227,7 @@ Public Class clsWork
         While cmdSavedDateTime.Read
             dDateTime = cmdSavedDateTime.Item("D")
         End While
+        cmdSavedDateTime.Close()
         If iId = 0 Then
             iId = bg.MaxNo(iUId, sConnect, "iId", "tblIMS_Work")
             If iId = 0 Then
@@ -239,7 +242,7 @@ Public Class clsWork
         Dim sql As New clsSQL
         Dim sDay As String = sql.SQLDateDay(iUId, sConnect)
         Dim Time As String
-        If InStr(dDateTime, "PM") <> 0 Or InStr(dDateTime, "ب.ظ") <> 0 Then
+        If dDateTime.Hour >= 12 Or InStr(dDateTime, "PM") <> 0 Or InStr(dDateTime, "ب.ظ") <> 0 Then
             Time = " PM"
         Else
             Time = " AM"
