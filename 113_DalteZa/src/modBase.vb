@@ -12,6 +12,7 @@ Public Class clsPersonnelInternalTel
             sSQL = "select I.iId,C.chName + ' ' + C.chPFName  N1,I.chTel,B.chName N2 from tblIMS_PersonnelInternalTel I inner join tblIMS_CompanyBuilding B on I.iCompanyBuildingCd=B.iCd inner join tblIMS_CompanyPerson as C on I.iUserId=C.iId " & sQ
             cmd = New SqlClient.SqlCommand(sSQL, cn)
             Sx = cmd.ExecuteReader
+            sResult = ""
             If Sx.HasRows = True Then
                 While Sx.Read
                     sResult = sResult & LTrim(RTrim(Sx.Item("iId"))) & "|" & LTrim(RTrim(Sx.Item("N1"))) & "|" & LTrim(RTrim(Sx.Item("chTel"))) & "|" & LTrim(RTrim(Sx.Item("N2"))) & "~"
@@ -171,6 +172,7 @@ Public Class clsLogin
             While s.Read
                 d = s.Item("D")
             End While
+            s.Close()
 
             Dim sTime As String = d.TimeOfDay.Hours & ":" & d.TimeOfDay.Minutes
             Dim sDay As String
@@ -205,8 +207,9 @@ Public Class clsLogin
                 iFlag = True
             End If
             cn = Connect.ConnectDB(sConnect)
-            sSQL = "insert into tblIMS_Log (chDay,chDate,chTime,dDateTimeE,chSystemUserName,iUserId,chFormName,chMode,chQuery) values ('" & sDay & "','" & s1 & "','" & sTime & "','" & IIf(iFlag, d.Date, d) & "',@chSystemUserName," & iUId & ",@chFormName,@chMode,@chQuery)"
+            sSQL = "insert into tblIMS_Log (chDay,chDate,chTime,dDateTimeE,chSystemUserName,iUserId,chFormName,chMode,chQuery) values ('" & sDay & "','" & s1 & "','" & sTime & "',@dDateTimeE,@chSystemUserName," & iUId & ",@chFormName,@chMode,@chQuery)"
             cmd = New SqlClient.SqlCommand(sSQL, cn)
+            cmd.Parameters.AddWithValue("@dDateTimeE", IIf(iFlag, d.Date, d))
             cmd.Parameters.AddWithValue("@chSystemUserName", If(chSystemUserName, ""))
             cmd.Parameters.AddWithValue("@chFormName", If(chFormName, ""))
             cmd.Parameters.AddWithValue("@chMode", If(chMode, ""))
