@@ -139,7 +139,7 @@ Public Class ExportWizard
 
     Private Sub chkDetail_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDetail.CheckedChanged
         If chkDetail.Checked Then
-            Me.Height = mheight
+            Me.Height = mheight + (Me.Height - Me.ClientSize.Height)
         Else
             Me.Height = dgvDetail.Top + chkDetail.Height + 10
         End If
@@ -199,7 +199,9 @@ Public Class ExportWizard
     End Sub
 
     Private Sub bkwExport_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkwExport.RunWorkerCompleted
-        If e.Cancelled Then
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+        ElseIf e.Cancelled Then
             MsgBox("Export canceled!")
         Else
             MsgBox("Export finished.", MsgBoxStyle.Information)
