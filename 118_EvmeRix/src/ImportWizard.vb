@@ -134,6 +134,7 @@ Public Class ImportWizard
                 ' The connection is opened before the worker starts; if it throws, the message is
                 ' shown and the import is never started.
                 mwab.ConnectToSqlServer(lblServerName.Text)
+                If Not rbshare.Checked Then ofdlgImport.FileName = txtWabFile.Text
                 bkwImport.RunWorkerAsync()
 
                 btnFinish.Enabled = False
@@ -176,6 +177,8 @@ Public Class ImportWizard
     Private Sub bkwImport_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkwImport.RunWorkerCompleted
         If e.Cancelled = True Then
             MsgBox("Import canceled!")
+        ElseIf Not (e.Error Is Nothing) Then
+            MsgBox(e.Error.Message)
         Else
             MsgBox("Import finished.", MsgBoxStyle.Information)
 
@@ -184,8 +187,8 @@ Public Class ImportWizard
 
     Private Sub bkwImport_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkwImport.DoWork
         If Not (mwab Is Nothing) Then
-            ' Runs on the worker thread. The dialog's FileName is passed, not the text box, so a
-            ' typed path is not used.
+            ' Runs on the worker thread. The dialog's FileName is passed; Finish copies the text
+            ' box path into it before the worker starts.
             mwab.Import(Me.ofdlgImport.FileName)
         End If
     End Sub
@@ -210,7 +213,7 @@ Public Class ImportWizard
         Me.LogFilepath = LogFilePath
         Me.lblLogfileLocation.Text = LogFilepath
         ' Captured before any resize, so checking Details restores the full height.
-        mheight = pnlDetail.Height
+        mheight = Me.Height
         lblServerName.Text = Server
         mainImport = Me
         mUserId = iUserId
