@@ -58,7 +58,7 @@ Public Class cls_iCdDes
   ''' Returns the existing code, a new max(iCd)+1, -1 for text under two characters, or "Error".
   ''' </summary>
   Public Function Save(ByVal tblIMS_Name As String, ByVal chDes As String) As Object
-    Dim DR As SqlDataReader
+    Dim DR As SqlDataReader = Nothing
     Dim id As Integer
     Try
       If chDes.Length < 2 Then Return -1
@@ -116,6 +116,7 @@ Public Class cls_iCdDes
       Return id
     Catch ex As Exception
       main.Addlog(ex.Message & "", LogState.Errors)
+      If DR IsNot Nothing AndAlso Not DR.IsClosed Then DR.Close()
       Return "Error"
     End Try
   End Function
@@ -142,6 +143,7 @@ Public Class cls_iCdDes
       main.Addlog(ex.Message, main.LogLevel)
       Try
         If dr IsNot Nothing Then dr.Close()
+        If cm.Connection IsNot Nothing Then cm.Connection.Close()
       Catch ex1 As Exception
         main.Addlog(ex1.Message, main.LogLevel)
       End Try
