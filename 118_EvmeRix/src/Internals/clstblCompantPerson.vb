@@ -53,7 +53,7 @@ Public Class clstblCompantPerson
       End If
       dr.Close()
       ' For bC = 0 with no chPFName, a match on chName alone may also be a duplicate.
-      If bC = 0 And chPFName.Length = 0 Then
+      If bC = 0 And String.IsNullOrEmpty(chPFName) Then
         sSQL = "select * from tblIMS_CompanyPerson where chName=@chName  and bDelete =0 and iCId=" & iCId & " and bc = 0"
 
         cmd = New SqlCommand(sSQL, cn)
@@ -67,12 +67,12 @@ Public Class clstblCompantPerson
 
         If dr.HasRows Then
           dr.Read()
-          Dim Warning As New dlgMsgBox
+          Using Warning As New dlgMsgBox
           ' addAllreadyExist lives on main, so a to-all answer carries into later calls. The
           ' dialog shows only while no answer is stored and the existing row has a chPFName.
           If main.addAllreadyExist = enmAlreadyExitststate.None And IIf(IsDBNull(dr("chpfName")), "", dr("chpfName")).ToString.Length > 0 Then
             Warning.lblExistContact.Text = IIf(IsDBNull(dr("chPFName")), "", dr("chPFName") & " ") & IIf(IsDBNull(dr("chName")), "", dr("chName"))
-            Warning.lblNewContact.Text = IIf(chPFName.Length > 0, chPFName & " ", chPFName & " ") & chName
+            Warning.lblNewContact.Text = IIf(Not String.IsNullOrEmpty(chPFName), chPFName & " ", chPFName & " ") & chName
             Dim res As DialogResult = Warning.ShowDialog
             ' Cancel refuses this add and later ones. Yes adds this one only, and OK adds this and
             ' later ones. Any other result refuses this one.
@@ -98,13 +98,15 @@ Public Class clstblCompantPerson
               Return -2
             End If
           End If
+          End Using
 
         End If
       End If
       dr.Close()
 
-      sSQL = "select max(iId)  as M from  tblIMS_CompanyPerson"
-      cmd = New SqlCommand(sSQL, cn)
+      tr = cn.BeginTransaction
+      sSQL = "select max(iId)  as M from  tblIMS_CompanyPerson with (updlock, holdlock)"
+      cmd = New SqlCommand(sSQL, cn, tr)
       dr = cmd.ExecuteReader()
 
       If dr.HasRows Then
@@ -122,8 +124,7 @@ Public Class clstblCompantPerson
       End If
       dr.Close()
 
-    ' The transaction covers only the insert, because the new iId is read before it begins.
-    tr = cn.BeginTransaction
+    ' The transaction covers both the read of the new iId and the insert.
     sSQL = "insert into tblIMS_CompanyPerson(iUserId ,iId,chName,chPFName,iCJobGroupCd,iCType,iCityCd,chFax,chMobile,chE_Mail,chWeb_Page,chPostalCode,chAddress,chNote, iDate,chTel1,chTel2,chTel3,chTel4,chTel5,chTel6,chTel7,chTel8,chTel9,chTel10,bC,iCId ,iPJobTitleCd,bDelete) values(" & iUId & "," & iId & ",@chName,@chPFName," & iCJobGroupCd & "," & iCType & "," & iCityCd & ",@chFax,@chMobile,@chE_Mail,@chWeb_Page,@chPostalCode,@chAddress,@chNote," & iDate & ",@chTel1,@chTel2,@chTel3,@chTel4,@chTel5,@chTel6,@chTel7,@chTel8,@chTel9,@chTel10," & bC & "," & iCId & "," & iPJobTitleCd & ",0)"
     cmd = New SqlCommand(sSQL, cn, tr)
       cmd.Parameters.AddWithValue("@chName", If(chName, ""))
