@@ -75,6 +75,8 @@ Public Class WabManager
         ' Any failure returns False and leaves fst unset.
         On Error GoTo L0
         Dim path As String = LogFilePath
+        If fst IsNot Nothing Then fst.Close()
+        If fs IsNot Nothing Then fs.Close()
         ' Each run starts a fresh log because an existing file is deleted before it is
         ' created.
         If File.Exists(path & "\LogImportExport.log") Then
@@ -323,13 +325,14 @@ L0:
                         End If
 
                         'Pesron can not import
-                        If scp.Save(mUserId, ppn, pfn, -1, -1, _
+                        Dim pres As Long = scp.Save(mUserId, ppn, pfn, -1, -1, _
                                     iCity, ct.HomeFaxNumber, fMobile, ct.E_Mail, ct.PersonalHomePage, ct.HomePostalCode, ct.HomeAddress, fComment, _
                                     mPersianDate, sHomeNumber(0), sHomeNumber(1), sHomeNumber(2), sHomeNumber(3), sHomeNumber(4), _
                                     sHomeNumber(5), sHomeNumber(6), sHomeNumber(7), sHomeNumber(8), sHomeNumber(9), _
-                                    personid, 0, 0, Jobtitle) < 0 Then
+                                    personid, 0, 0, Jobtitle)
+                        If pres < 0 Then
 
-                            Report.Description = IIf(Bcompny = -1, "The error is saved in log file", " Alreay added to the database")
+                            Report.Description = IIf(pres = -1, "The error is saved in log file", " Alreay added to the database")
 
                             ' Failures are queued through esatir and successes through daad.
                             ' The company branch queues its own reports instead.
@@ -410,7 +413,7 @@ L0:
                                                        sHomeNumber(6), sHomeNumber(7), sHomeNumber(8), sHomeNumber(9), personid, 0, Bcompny, _
                                                        Jobtitle)
                             If per < 0 Then
-                                Report.Description = IIf(Bcompny = -1, "The error is saved in log file", " Alreay added to the database")
+                                Report.Description = IIf(per = -1, "The error is saved in log file", " Alreay added to the database")
                                 Addlog(ct.DisplayName & " " & ct.CompanyName, LogState.Errors)
                                 Report.Status = False
                                 Report.index = i
@@ -481,7 +484,7 @@ bayad:
     Private Function GetCompanies() As ArrayList
         'First Get All Companies Ids
         Dim Companies As ArrayList = New ArrayList
-        Dim reader As SqlClient.SqlDataReader
+        Dim reader As SqlClient.SqlDataReader = Nothing
         Dim cmd As SqlClient.SqlCommand = New SqlClient.SqlCommand("Select * From tblIMS_companyPerson Where bC = 1", con)
         Dim ct As clsContact
         Dim cn As CompanyInfo
@@ -537,7 +540,7 @@ bayad:
 
                     ct.HomeAddress = ""
                     ct.HomeCity = ""
-                    ct.HomeFaxNumber = "'"
+                    ct.HomeFaxNumber = ""
                     ct.HomePostalCode = ""
                     ct.HomeTelephoneNumber = ""
 
@@ -559,6 +562,7 @@ bayad:
             Return Companies
         Catch ex As Exception
             Addlog(ex.Message & " GetContacts", LogState.Errors)
+            If reader IsNot Nothing Then reader.Close()
             Return Nothing
         End Try
 
@@ -677,10 +681,12 @@ bayad:
                                 contct.Contact = cCompanies.Company
 
                             Catch ex As Exception
+                                contct = New ExportReport
                                 contct.Description = "contact already added in Address book" & ex.Message
                                 contct.Status = False
                                 contct.index = cCompanies.iId
                                 mproccessed.Enqueue(contct)
+                                Continue While
 
                             End Try
 
@@ -724,7 +730,7 @@ bayad:
 
                         contct.Description = "contact already added in Address book" & ex.Message
                         contct.Status = False
-                        contct.dispalyName = reader("chName")
+                        contct.dispalyName = cCompanies.Company.CompanyName
 
                         contct.index = cCompanies.iId
                         mproccessed.Enqueue(contct)
@@ -786,9 +792,9 @@ bayad:
                         Next
                         ' A person without a company gets its phones as the home telephone.
                         newContact.HomeTelephoneNumber = Sphone_num
-                        newContact.JobTitle = fdes.GetchDes("tblIMS_iCJobgroub", reader("iCJobGroupCd"))
-                        newContact.LastName = reader("chName")
-                        newContact.FirstName = reader("chPFName")
+                        newContact.JobTitle = fdes.GetchDes("tblIMS_CJobgroup", reader("iCJobGroupCd"))
+                        newContact.LastName = IIf(IsDBNull(reader("chName")), "", reader("chName"))
+                        newContact.FirstName = IIf(IsDBNull(reader("chPFName")), "", reader("chPFName"))
                         newContact.MoblieTelephoneNumber = reader("chmobile").ToString
                         newContact.PersonalHomePage = IIf(IsDBNull(reader("chWeb_Page")), "", reader("chWeb_Page"))
 
@@ -799,12 +805,13 @@ bayad:
                         contct.Description = "Success"
                         contct.Status = True
 
-                        contct.dispalyName = reader("chName")
+                        contct.dispalyName = newContact.LastName
                         contct.index = reader("iId")
                         mproccessed.Enqueue(contct)
 
                     Catch ex As Exception
 
+                        contct = New ExportReport
                         contct.Description = "contact already added in Address book" & ex.Message
                         contct.Status = False
 
@@ -826,6 +833,13 @@ bayad:
             ' always passes and the failure is written at any log level. OnExportCompleted is
             ' not raised on this path.
             Addlog(ex.Message & "In Exporting one contact", mLogSt)
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then
+                reader.Close()
+            End If
+            Try
+                wp.Close()
+            Catch
+            End Try
         End Try
 
     End Sub
