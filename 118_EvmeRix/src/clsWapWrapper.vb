@@ -53,8 +53,7 @@ Public Class clsWapWrapper
             Throw New Exception(sError)
         End If
         Try
-            ' objWAB is assigned before Open runs, so if Open throws, this instance still counts
-            ' as open.
+            ' objWAB is assigned before Open runs, so if Open throws, it is cleared again below.
             objWAB = CType(CreateObject("WABACCESS.Session"), WABACCESS.Session)
             objWAB.Open(bProfile, sFileName)
             sError = ""
@@ -63,6 +62,7 @@ Public Class clsWapWrapper
             InitContactCount()
             Open = True
         Catch ex As Exception
+            objWAB = Nothing
             sError = ex.Message
             Open = False
         End Try
@@ -81,6 +81,7 @@ Public Class clsWapWrapper
             InitContactCount()
             Open = True
         Catch ex As Exception
+            objWAB = Nothing
             sError = ex.Message
             Open = False
         End Try
@@ -107,9 +108,11 @@ Public Class clsWapWrapper
 
     End Function
     Public Sub Close()
-        ' objWAB is not cleared, so Open on this instance still throws afterwards.
+        ' objWAB is cleared, so this instance can be opened again.
         If objWAB Is Nothing Then Throw New Exception("Wab Object not initialized")
         objWAB.Close()
+        objWAB = Nothing
+        m_Cache.Clear()
     End Sub
     Private Sub InitContactCount()
         Dim m_enumCont As System.Collections.IEnumerator
@@ -152,18 +155,19 @@ Public Class clsWapWrapper
                 Return m_Cache(index.ToString)
             End If
 
+            Dim nIndex As Integer = index
             For Each cont In objWAB.Containers
                 m_element = cont.Elements
 
                 ' Walks the containers, taking off each one's count. With containers of 3 and 5
                 ' and index 4, index becomes 1 and item 2 of the second container is read.
-                If (index > m_element.Count) Then
+                If (index >= m_element.Count) Then
                     index -= m_element.Count
                 Else
                     m_contact = CType(m_element.Item(CObj(index + 1)), WABACCESS.Contact)
-                    ' Built with the index local to its container, so the cache key is that local
+                    ' Built with the index across all containers, so the cache key is that global
                     ' number.
-                    Dim c As New clsContact(index)
+                    Dim c As New clsContact(nIndex)
                     DumpProperties(c, m_contact.Properties)
                     m_Cache.Add(c)
                     Return c
@@ -256,7 +260,7 @@ Public Class clsWapWrapper
                     c.PersonalHomePage = objProperty.Value.ToString 'Personal Home Page(email Address)
             End Select
             ' Debug.Print runs only in builds with DEBUG defined.
-            Debug.Print(objProperty.Value.ToString & ":" & CType(objProperty.Id, enumSchema).ToString)
+            Debug.Print(Convert.ToString(objProperty.Value) & ":" & CType(objProperty.Id, enumSchema).ToString)
         Next
     End Sub
     Default Public Property Contact(index As Integer) As clsContact
