@@ -76,7 +76,7 @@ Public Class clsFactor
             cn = Connect.ConnectDB(sConnect)
             sSQL = "SELECT CPID M1,CPName M2,SUM(TotalCash + TotalCheque + TotalTransfer) M3 FROM tblSTORE_FinanceForm WHERE IsDeleted = 0 and RelatedType ='فاکتور فروش' " & sQ & " GROUP BY CPID, CPName "
             cmd = New SqlClient.SqlCommand(sSQL, cn)
-            rReader = cmd.ExecuteReader
+            rReader = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Dim iCPId As Integer
             Dim iPerN, ReportC As String
             ReportC = ""
@@ -106,6 +106,7 @@ Public Class clsFactor
             Bug.Save(iUId, sConnect, My.User.Name, "clsFactor\Load_Finance", "sQ:" & sQ & ",sQN:" & sQN, sSQL, 7, 1, "", True, 0)
             Return "Error"
         Finally
+            If rReader IsNot Nothing Then rReader.Close()
             If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
@@ -156,7 +157,7 @@ Public Class clsFactor
             cn = Connect.ConnectDB(sConnect)
             sSQL = "SELECT CPID M1,CPName M2,SUM(TotalCash + TotalCheque + TotalTransfer) M3 FROM tblSTORE_FinanceForm WHERE IsDeleted = 0 " & sQ & " GROUP BY CPID, CPName "
             cmd = New SqlClient.SqlCommand(sSQL, cn)
-            rReader = cmd.ExecuteReader
+            rReader = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Dim iCPId As Integer
             Dim iPerN, ReportC As String
             ReportC = ""
@@ -186,6 +187,7 @@ Public Class clsFactor
             Bug.Save(iUId, sConnect, My.User.Name, "clsFactor\Load_Finance", "sQ:" & sQ & ",sQN:" & sQN, sSQL, 7, 1, "", True, 0)
             Return "Error"
         Finally
+            If rReader IsNot Nothing Then rReader.Close()
             If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
