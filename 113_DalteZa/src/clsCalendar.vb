@@ -24,7 +24,7 @@ Public Class clsCalendar
             ' back.
             If iY1 > iY2 Then iSpan = 11
             cmd = New SqlClient.SqlCommand(sQuery, cn)
-            sr = cmd.ExecuteReader()
+            sr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If sr.HasRows Then
                 Dim c As New clsConvertDate
                 Do While sr.Read()
@@ -97,6 +97,7 @@ Public Class clsCalendar
         Finally
             ' History is saved in Finally, so it is written on both success and failure.
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsCalendar\CalculateCAlendar", " iYear:" & iY2, sQuery, 7, 1, "", True, 0)
+            If sr IsNot Nothing Then sr.Close()
             If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
