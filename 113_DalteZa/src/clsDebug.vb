@@ -42,6 +42,7 @@ Public Class clsDBManage
                 Exit Function
             End If
             Dr.Close()
+            cn.Close()
             ' Every row is written with a trailing "~", so the split always ends in one empty
             ' piece, which the loop below skips by stopping at UBound-1. For example, "1|A~2|B~"
             ' splits into {"1|A","2|B",""}, so i runs from 0 to 1.
