@@ -42,6 +42,7 @@ Public Class clsCompanyPerson
                 End If
             Next
             If iId = -1 Then
+                cn.Close()
                 iId = New clsGenaral().MaxNo(iUId, sConnect, "iId", "tblIMS_CompanyPerson")
                 cn = Connect.ConnectDB(sConnect)
                 sSQL = "insert into tblIMS_CompanyPerson (iUserId,iId,bDelete,TF_Id," & Join(sCols, ",") & ") values (@iUserId,@iId,0,@TF_Id,@" & Join(sCols, ",@") & ")"
