@@ -234,6 +234,7 @@ Public Class cls_CdDes
 
         Try
 
+            sResult = ""
             cn = Connect.ConnectDB(sConnect)
             ' Only the table name is spliced in, so it goes through QuoteName.
             sSQL = "select * from " & QuoteName(tblIMS_Name) & " order by chDes"
@@ -242,8 +243,7 @@ Public Class cls_CdDes
             rs = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If rs.HasRows Then
                 Do While rs.Read
-                    ' sResult is cleared only in New, so use a fresh instance for each Load. A
-                    ' description holding "|" or "~" cannot be split back apart.
+                    ' A description holding "|" or "~" cannot be split back apart.
                     sResult = sResult & LTrim(RTrim(rs("iCd"))) & "|" & LTrim(RTrim(rs("chDes"))) & "~"
                 Loop
             Else
