@@ -42,16 +42,18 @@ Public Class clsFactor
                        & "|" & Debt.ToString("###,###") & "|" & rReader.Item("ChequeID") & "||" & rReader.Item("ChequeComm") _
                        & "|" & rReader.Item("AccountNO") & "|" & BankName & "|" & LTrim(RTrim(rReader.Item("Comments"))) & "~"
                     Else
+                        Dim sPDate As String = ""
                         Try
                             PayDate = rReader.Item("ChequeDate")
                             PayDate = clsD.civil_persian(PayDate.Year, PayDate.Month, PayDate.Day)
+                            sPDate = CStr(PayDate)
                         Catch Ex As Exception
                         End Try
                         ReportC = ReportC & rReader.Item("FNo") & "|" & LTrim(RTrim(rReader.Item("CPName"))) & "|" _
                         & sFDate & "|" & LTrim(RTrim(rReader.Item("FN"))) & "|" & iSum.ToString("###,###") _
                         & "|" & Income.ToString("###,###") & "|" & Remain.ToString("###,###") & "|" & rReader.Item("TransferID") _
                         & "|" & Debt.ToString("###,###") & "|" & rReader.Item("ChequeID") _
-                        & "|" & PayDate & "|" & LTrim(RTrim(rReader.Item("ChequeComm"))) & "|" & rReader.Item("AccountNO") _
+                        & "|" & sPDate & "|" & LTrim(RTrim(rReader.Item("ChequeComm"))) & "|" & rReader.Item("AccountNO") _
                         & "|" & BankName & "|" & LTrim(RTrim(rReader.Item("Comments"))) & "~"
                     End If
                     TotalRemain = TotalRemain + iSum
@@ -308,28 +310,32 @@ Public Class clsFactor
                     Else
                         iSum = (Income + Debt + Remain) * (-1)
                     End If
+                    Dim sFDate As String = ""
                     Try
                         Sdate = rReader.Item("FormDate")
                         Sdate = clsD.civil_persian(Sdate.Year, Sdate.Month, Sdate.Day)
+                        sFDate = CStr(Sdate)
                     Catch Ex As Exception
                     End Try
                     If rReader.Item("ChequeDate").GetType Is GetType(DBNull) Then
                         ReportC = ReportC & rReader.Item("FNo") & "|" & LTrim(RTrim(rReader.Item("CPName"))) & "|" _
-                       & Sdate & "|" & LTrim(RTrim(rReader.Item("FN"))) & "|" & iSum.ToString("###,###") _
+                       & sFDate & "|" & LTrim(RTrim(rReader.Item("FN"))) & "|" & iSum.ToString("###,###") _
                        & "|" & Income.ToString("###,###") & "|" & Remain.ToString("###,###") & "|" & rReader.Item("TransferID") _
                        & "|" & Debt.ToString("###,###") & "|" & rReader.Item("ChequeID") & "||" & rReader.Item("ChequeComm") _
                        & "|" & rReader.Item("AccountNO") & "|" & BankName & "|" & LTrim(RTrim(rReader.Item("Comments"))) & "~"
                     Else
+                        Dim sPDate As String = ""
                         Try
                             PayDate = rReader.Item("ChequeDate")
                             PayDate = clsD.civil_persian(PayDate.Year, PayDate.Month, PayDate.Day)
+                            sPDate = CStr(PayDate)
                         Catch Ex As Exception
                         End Try
                         ReportC = ReportC & rReader.Item("FNo") & "|" & LTrim(RTrim(rReader.Item("CPName"))) & "|" _
-                        & Sdate & "|" & LTrim(RTrim(rReader.Item("FN"))) & "|" & iSum.ToString("###,###") _
+                        & sFDate & "|" & LTrim(RTrim(rReader.Item("FN"))) & "|" & iSum.ToString("###,###") _
                         & "|" & Income.ToString("###,###") & "|" & Remain.ToString("###,###") & "|" & rReader.Item("TransferID") _
                         & "|" & Debt.ToString("###,###") & "|" & rReader.Item("ChequeID") _
-                        & "|" & PayDate & "|" & LTrim(RTrim(rReader.Item("ChequeComm"))) & "|" & rReader.Item("AccountNO") _
+                        & "|" & sPDate & "|" & LTrim(RTrim(rReader.Item("ChequeComm"))) & "|" & rReader.Item("AccountNO") _
                         & "|" & BankName & "|" & LTrim(RTrim(rReader.Item("Comments"))) & "~"
 
                     End If
