@@ -83,7 +83,7 @@ Next_Row_1:
             Use = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsDBManage\Use", "tblIMS_Name:" & tblIMS_Name & ",tblIMS_sZ3:" & tblIMS_sZ3 & ",sFZ3:" & sFZ3, sSQL, 7, 1, "", True, 0)
-            If cn.State = 1 Then cn.Close()    'เชคสถานะการเชื่อมต่อ
+            If cn.State = ConnectionState.Open Then cn.Close()    'เชคสถานะการเชื่อมต่อ
         End Try
     End Function
     ''' <summary>
@@ -139,7 +139,7 @@ Public Class clsDebug
             Load = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsDebug\Load", "", sSQL, 7, 1, "", True, 0)
-            If cn.State = 1 Then cn.Close()    'เชคสถานะการเชื่อมต่อ
+            If cn.State = ConnectionState.Open Then cn.Close()    'เชคสถานะการเชื่อมต่อ
         End Try
     End Function
     Public Function Load_Inf(ByVal iUId As Integer, ByVal sConnect As String, ByVal iDebugId As Integer)
@@ -168,7 +168,7 @@ Public Class clsDebug
             Load_Inf = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsDebug\Load_Inf", "", sSQL, 7, 1, "", True, 0)
-            If cn.State = 1 Then cn.Close()    'เชคสถานะการเชื่อมต่อ
+            If cn.State = ConnectionState.Open Then cn.Close()    'เชคสถานะการเชื่อมต่อ
         End Try
     End Function
     Public Function Load_Proposal(ByVal iUId As Integer, ByVal sConnect As String, ByVal iDebugId As Integer)
@@ -195,7 +195,7 @@ Public Class clsDebug
             Load_Proposal = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsDebug\Load_Proposal", "", sSQL, 7, 1, "", True, 0)
-            If cn.State = 1 Then cn.Close()    'เชคสถานะการเชื่อมต่อ
+            If cn.State = ConnectionState.Open Then cn.Close()    'เชคสถานะการเชื่อมต่อ
         End Try
     End Function
     ''' <summary>
@@ -233,7 +233,7 @@ Public Class clsDebug
             Save = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsDebug\Save", sSQL, sSQL, 7, 1, "", True, 0)
-            If cn.State = 1 Then cn.Close()    'เชคสถานะการเชื่อมต่อ
+            If cn.State = ConnectionState.Open Then cn.Close()    'เชคสถานะการเชื่อมต่อ
         End Try
     End Function
     Public Function Update(ByVal iUId As Integer, ByVal sConnect As String, ByVal iId As Integer, ByVal iPId As Integer, ByVal iCPId As Integer, ByVal chInstallDate As String, ByVal iUserNo As Integer, ByVal iAccess As Integer, ByVal chOS As String, ByVal iNet As Integer, ByVal chInstallSoft As String, ByVal chSysUsage As String, ByVal chDes As String, ByVal iDate As Integer)
@@ -254,7 +254,7 @@ Public Class clsDebug
             Update = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsDebug\Update", sSQL, sSQL, 7, 1, "", True, 0)
-            If cn.State = 1 Then cn.Close()    'เชคสถานะการเชื่อมต่อ
+            If cn.State = ConnectionState.Open Then cn.Close()    'เชคสถานะการเชื่อมต่อ
         End Try
     End Function
     Public Function Save_Inf(ByVal iUId As Integer, ByVal sConnect As String, ByVal iDebugId As Integer, ByVal iProjectCd As Integer, _
@@ -292,7 +292,7 @@ Public Class clsDebug
             Save_Inf = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsDebug\SaveInf", sSQL, sSQL, 7, 1, "", True, 0)
-            If cn.State = 1 Then cn.Close()    'เชคสถานะการเชื่อมต่อ
+            If cn.State = ConnectionState.Open Then cn.Close()    'เชคสถานะการเชื่อมต่อ
         End Try
     End Function
     Public Function Update_Inf(ByVal iUId As Integer, ByVal sConnect As String, ByVal iDebugId As Integer, ByVal iRow As Integer, ByVal iProjectCd As Integer, _
@@ -314,7 +314,7 @@ Public Class clsDebug
             Update_Inf = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsDebug\UpdateInf", sSQL, sSQL, 7, 1, "", True, 0)
-            If cn.State = 1 Then cn.Close()    'เชคสถานะการเชื่อมต่อ
+            If cn.State = ConnectionState.Open Then cn.Close()    'เชคสถานะการเชื่อมต่อ
         End Try
     End Function
     Public Function Save_Proposal(ByVal iUId As Integer, ByVal sConnect As String, ByVal iDebugId As Integer, ByVal iProjectCd As Integer, _
@@ -348,7 +348,7 @@ Public Class clsDebug
             Save_Proposal = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsDebug\SaveProposal", sSQL, sSQL, 7, 1, "", True, 0)
-            If cn.State = 1 Then cn.Close()    'เชคสถานะการเชื่อมต่อ
+            If cn.State = ConnectionState.Open Then cn.Close()    'เชคสถานะการเชื่อมต่อ
         End Try
     End Function
     Public Function Update_Proposal(ByVal iUId As Integer, ByVal sConnect As String, ByVal iDebugId As Integer, ByVal iRow As Integer, ByVal iProjectCd As Integer, _
@@ -367,7 +367,7 @@ Public Class clsDebug
             Update_Proposal = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsDebug\Update_Proposal", sSQL, sSQL, 7, 1, "", True, 0)
-            If cn.State = 1 Then cn.Close()    'เชคสถานะการเชื่อมต่อ
+            If cn.State = ConnectionState.Open Then cn.Close()    'เชคสถานะการเชื่อมต่อ
         End Try
     End Function
     Public Function Delete(ByVal iUId As Integer, ByVal sConnect As String, ByVal iId As Integer)
@@ -385,7 +385,7 @@ Public Class clsDebug
             Delete = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsDebug\Delete", sSQL, sSQL, 7, 1, "", True, 0)
-            If cn.State = 1 Then cn.Close()    'เชคสถานะการเชื่อมต่อ
+            If cn.State = ConnectionState.Open Then cn.Close()    'เชคสถานะการเชื่อมต่อ
         End Try
     End Function
 End Class

@@ -56,7 +56,7 @@ Public Class clsPersonnel
             Personnel = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsPersonnel\Personnel", "iActive:" & iActive & ",sQ:" & sQ, sSQL, 7, 1)
-            If cn.State = 1 Then cn.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
 
@@ -104,7 +104,7 @@ Public Class clsPersonnel
             Save = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsPersonnel\Save", "iUId:" & iUId & ",chDadName:" & chDadName & ",chShNo:" & chShNo & ",chMeliCd:" & chMeliCd & ",iBirthDate:" & iBirthDate & ",NickNAme:" & UN & ",iCompanyUnitCd:" & iCompanyUnitCd & ",bActive:" & bActive & ",iPNo:" & iPNo, sSQL, 7, 1)
-            If cn.State = 1 Then cn.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
 
     End Function
@@ -194,7 +194,7 @@ Public Class clsPersonnel
             Update = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsPersonnel\Update", "chDadName:" & chDadName & ",chShNo:" & chShNo & ",chMeliCd:" & chMeliCd & ",iBirthDate:" & iBirthDate & ",NickName:" & UserName & ",iCompanyUnitCd:" & iCompanyUnitCd & ",bActive:" & bActive & ",chAccessForms:" & chAccessForms & ",iStartWDate:" & iStartWDate & ",iEndWDate:" & iEndWDate & ",iEmpoyId:" & iEmployId & ",iKartNo:" & iKartNo, sSQL, 7, 1)
-            If cn.State = 1 Then cn.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
 
@@ -234,7 +234,7 @@ Public Class clsPersonnel
             Search_UseriIdName = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsPersonnel\Search_UseriIdName", "iActive:" & iActive, sSQL, 7, 1)
-            If cn.State = 1 Then cn.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
 
@@ -262,7 +262,7 @@ Public Class clsPersonnel
             Search_UseriIdName_SQ = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsPersonnel\Search_UseriIdName_SQ", "sQ:" & SQ, sSQL, 7, 1)
-            If cn.State = 1 Then cn.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
 
     End Function
@@ -301,7 +301,7 @@ Public Class clsPersonnel
             SearchiUserId = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsPersonnel\SearchiUserId", "iUId:" & iUId & ",iPNo:" & iPNo, sSQL, 7, 1)
-            If cn.State = 1 Then cn.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
     Public Function Load_PersonnelSalary(ByVal iUId As Integer, ByVal sConnect As String, ByVal sQ As String)
@@ -327,7 +327,7 @@ Public Class clsPersonnel
             Load_PersonnelSalary = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsPersonnel\Load_PersonnelSalary", "sQ:" & sQ, sSQL, 7, 1)
-            If cn.State = 1 Then cn.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
     Public Function Load_PersonnelDes(ByVal iUId As Integer, ByVal sConnect As String)
@@ -354,7 +354,7 @@ Public Class clsPersonnel
             Load_PersonnelDes = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsPersonnel\Load_PersonnelDes", "iUId:" & iUId, sSQL, 7, 1)
-            If cn.State = 1 Then cn.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
     Public Function Save_PersonnelDes(ByVal iUId As Integer, ByVal sConnect As String, ByVal chDay As String, ByVal iDate As String, ByVal chDes As String)
@@ -390,7 +390,7 @@ Public Class clsPersonnel
             Save_PersonnelDes = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsPersonnel\Save_PersonnelDes", "iUId:" & iUId & ",iUserId:" & iUId & ",chDay:" & chDay & ",iDate:" & iDate & ",chDes:" & chDes, sSQL, 7, 1)
-            If cn.State = 1 Then cn.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
     Public Function Update_PersonnelDes(ByVal iUId As Integer, ByVal sConnect As String, ByVal iId As Integer, ByVal chDay As String, ByVal iDate As String, ByVal chDes As String)
@@ -411,7 +411,7 @@ Public Class clsPersonnel
             Update_PersonnelDes = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsPersonnel\Update_PersonnelDes", "iId:" & iId & ",iUserId=" & iUId & ",chDay:" & chDay & "',iDate:" & iDate & ",chDes:" & chDes, sSQL, 7, 1)
-            If cn.State = 1 Then cn.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
     Public Function Save_PersonnelSalary(ByVal iUId As Integer, ByVal sConnect As String, ByVal chDay As String, ByVal iDate As String, ByVal iFix As Integer, ByVal iHour As Integer, ByVal iIncreaseHour As Integer, ByVal iByLawGeneral As Integer, ByVal iByLawUnit As Integer, ByVal bInsurance As Integer, ByVal bSalesProfit As Integer, ByVal chDes As String)
@@ -447,7 +447,7 @@ Public Class clsPersonnel
             Save_PersonnelSalary = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsPersonnel\Save_PersonnelSalary", "iUserId:" & iUId & ",iId:" & iId & ",iUId:" & iUId & ",chDay:" & chDay & ",iDate:" & iDate & ",iFix:" & iFix & ",iHour:" & iHour & ",iIncreaseHour:" & iIncreaseHour & ",iByLawGeneral:" & iByLawGeneral & ",iByLawUnit:" & iByLawUnit & ",bInsurance:" & bInsurance, sSQL, 7, 1)
-            If cn.State = 1 Then cn.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
     Public Function Delete_DesSalary(ByVal iUId As Integer, ByVal sConnect As String, ByVal tblName As String, ByVal iId As Integer)
@@ -466,7 +466,7 @@ Public Class clsPersonnel
             Delete_DesSalary = "Error"
         Finally
             bug.SaveHistory(iUId, sConnect, My.User.Name, "clsPersonnel\Delete_DesSalary", "tblName:" & tblName & ",iId:" & iId, sSQL, 7, 1)
-            If cn.State = 1 Then cn.Close()
+            If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Function
 End Class
