@@ -145,7 +145,6 @@ Public Class clsDebug
     Public Function Load_Inf(ByVal iUId As Integer, ByVal sConnect As String, ByVal iDebugId As Integer)
         Try
             Dim Dr As SqlDataReader
-            Dim sW As String = ""
 
             cn = Connect.ConnectDB(sConnect)
 
@@ -174,7 +173,6 @@ Public Class clsDebug
     Public Function Load_Proposal(ByVal iUId As Integer, ByVal sConnect As String, ByVal iDebugId As Integer)
         Try
             Dim Dr As SqlDataReader
-            Dim sW As String = ""
 
             cn = Connect.ConnectDB(sConnect)
 

@@ -13,7 +13,6 @@ Public Class clsFactor
             rReader = cmd.ExecuteReader
             Dim iSum As Long = 0
             If rReader.HasRows = True Then
-                Dim clsG As New clsGenaral
                 Dim clsD As New clsConvertDate
                 Dim Income, Debt, Remain, TotalRemain As Long, Sdate, PayDate As Date, BankName, ReportC As String
                 ReportC = ""
@@ -212,7 +211,6 @@ Public Class clsFactor
             Dim ipurchaserCPID As Long
 
             If rReader.HasRows = True Then
-                Dim clsG As New clsGenaral
                 Dim clsD As New clsConvertDate
                 Do While rReader.Read
                     ipurchaserCPID = rReader.Item("PurchaserCPID")
@@ -256,7 +254,6 @@ Public Class clsFactor
             Dim ipurchaserCPID As Long
 
             If rReader.HasRows = True Then
-                Dim clsG As New clsGenaral
                 Dim clsD As New clsConvertDate
                 Do While rReader.Read
                     ipurchaserCPID = rReader.Item("PurchaserCPID")
@@ -295,7 +292,6 @@ Public Class clsFactor
             rReader = cmd.ExecuteReader
             Dim iSum As Long = 0
             If rReader.HasRows = True Then
-                Dim clsG As New clsGenaral
                 Dim clsD As New clsConvertDate
                 Dim Income, Debt, Remain, TotalRemain As Long, Sdate, PayDate As Date, BankName, ReportC As String
                 ReportC = ""
