@@ -16,7 +16,7 @@ Public Class clsIMS_Module
     Public Sub DTMF(ByVal iCd As Integer, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         If iCd = 8 Or iCd = 13 Then
 
-        ElseIf iCd < 47 Or iCd > 57 Then
+        ElseIf iCd < 48 Or iCd > 57 Then
             e.Handled = True
         End If
 
