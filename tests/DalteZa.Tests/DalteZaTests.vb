@@ -157,4 +157,13 @@ Public Class DalteZaTests
         Assert.Equal("Z", c.TestConnection(Cs))
         Assert.NotEqual("Z", c.TestConnection(Replace(Cs, "DalteZaTest", "NoSuchDb")))
     End Sub
+
+    ' A component given again for the same product keeps its one link; the id of that component comes back.
+    <Fact>
+    Public Sub GroupComponentProduct_ProductSaveKeepsOneLinkPerComponent()
+        Assert.Equal("Z", New clsGroupComponentProduct().Product_Save(1, Cs, 30, "31|2~"))
+        Assert.Equal("31", New clsGroupComponentProduct().Product_Save(1, Cs, 30, "31|5~"))
+        Assert.Equal("1", New clsGenaral().GeneralQuery_asM(0, Cs, "select count(*) M from tblIMS_ProductComponentR where iProductId=30 and iComponentId=31"))
+    End Sub
+
 End Class
