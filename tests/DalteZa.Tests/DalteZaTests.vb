@@ -166,4 +166,13 @@ Public Class DalteZaTests
         Assert.Equal("1", New clsGenaral().GeneralQuery_asM(0, Cs, "select count(*) M from tblIMS_ProductComponentR where iProductId=30 and iComponentId=31"))
     End Sub
 
+    ' A grid that Fill_dg has bound is bound again to the next query (090's personnel search), without a message.
+    <Fact>
+    Public Sub IMS_Module_FillDgRebindsAFilledGrid()
+        Dim dg As New DataGridView
+        Dim m As New clsIMS_Module
+        Assert.Equal(0, OfficeDb.WithMessages(Sub() m.Fill_dg(0, Cs, dg, "select 1 as n")))
+        Assert.Equal(0, OfficeDb.WithMessages(Sub() m.Fill_dg(0, Cs, dg, "select 2 as n")))
+        Assert.Equal(2, CInt(dg.DataSource.Rows(0)("n")))
+    End Sub
 End Class
