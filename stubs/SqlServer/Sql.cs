@@ -503,7 +503,7 @@ namespace SqlServer
         string Rewrite(string s)
         {
             s = Regex.Replace(s, @"\[([^\]]*?)\s+\]", "[$1]"); // trailing blanks in a bracketed name don't count
-            s = Regex.Replace(s, @"\bWITH\s*\(\s*NOLOCK\s*\)|\(\s*NOLOCK\s*\)|\bCOLLATE\s+\w+", "", I);
+            s = Regex.Replace(s, @"\bWITH\s*\(\s*(?:NOLOCK|UPDLOCK|HOLDLOCK|ROWLOCK)(?:\s*,\s*(?:NOLOCK|UPDLOCK|HOLDLOCK|ROWLOCK))*\s*\)|\(\s*NOLOCK\s*\)|\bCOLLATE\s+\w+", "", I); // SQLite locks the whole file
             if (Regex.IsMatch(s, @"^CREATE\s+TABLE\b", I)) s = Columns(s);
             s = Regex.Replace(s, @"(?:(?<db>\[[^\]]+\]|[A-Za-z_]\w*)\.(?:\[?dbo\]?)?\.?)?\b(?<v>sysobjects|sysdatabases|sys\.(?:objects|all_objects|tables|views|databases)|INFORMATION_SCHEMA\.(?:TABLES|COLUMNS|TABLE_CONSTRAINTS))\b", SysView, I);
             s = Regex.Replace(s, @"(?<![\w\]\.])(\[[^\]]+\]|[A-Za-z_]\w*)\s*\.\s*(?:\[dbo\]|dbo)?\s*\.(?=\s*[\[A-Za-z_])", m => Attach(m.Groups[1].Value), I);
