@@ -172,6 +172,8 @@ Public Class clsGeneralSetting
             Return ""
         Catch ex As Exception
             Return ex.Message
+        Finally
+            If m_cn IsNot Nothing Then m_cn.Close()
         End Try
 
     End Function
@@ -191,6 +193,8 @@ Public Class clsGeneralSetting
             Return ""
         Catch ex As Exception
             Return ex.Message
+        Finally
+            If m_cn IsNot Nothing Then m_cn.Close()
         End Try
 
     End Function
@@ -207,6 +211,8 @@ Public Class clsGeneralSetting
             Return ""
         Catch ex As Exception
             Return ex.Message
+        Finally
+            If m_cn IsNot Nothing Then m_cn.Close()
         End Try
 
     End Function
