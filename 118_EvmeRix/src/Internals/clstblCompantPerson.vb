@@ -154,6 +154,7 @@ Public Class clstblCompantPerson
     Catch ex As Exception
       main.Addlog("clsCompanyPerson_Save " & iUId & "|" & iId & "|" & chName & "|" & iCType & "|" & iCJobGroupCd & "|" & iCityCd & "|" & chFax & "|" & chE_Mail & "|" & chWeb_Page & "|" & chPostalCode & "|" & chAddress & "|" & chNote & "|" & iDate & "|" & bC & "|" & iCId & "|" & iPJobTitleCd & "   --" & sSQL, main.LogLevel)
       main.Addlog(sSQL, LogState.Errors)
+      If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
       ' tr may hold a finished transaction from an earlier call. Its Connection is Nothing after
       ' commit or rollback, so the guard skips it.
       If tr IsNot Nothing AndAlso tr.Connection IsNot Nothing Then tr.Rollback()
