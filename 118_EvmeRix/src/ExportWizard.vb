@@ -96,6 +96,7 @@ Public Class ExportWizard
                 ' The connection is made on the UI thread before the worker starts. If it throws,
                 ' the export never begins, and the timer stops itself on its next tick.
                 mwab.ConnectToSqlServer(lblServerName.Text)
+                If Not rbshare.Checked Then sfdExport.FileName = txtWabFile.Text
                 bkwExport.RunWorkerAsync()
                 btnFinish.Enabled = False
                 btnStop.Select()
@@ -146,7 +147,8 @@ Public Class ExportWizard
     End Sub
     Private Sub bkwExport_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkwExport.DoWork
         If mwab IsNot Nothing Then
-            ' The shared-book option clears FileName, so Export then receives an empty path.
+            ' Finish copies the text box path into FileName; the shared-book option clears it, so
+            ' Export then receives an empty path.
             mwab.Export(sfdExport.FileName)
         End If
     End Sub
