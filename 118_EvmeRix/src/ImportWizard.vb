@@ -190,6 +190,7 @@ Public Class ImportWizard
             ' Runs on the worker thread. The dialog's FileName is passed; Finish copies the text
             ' box path into it before the worker starts.
             mwab.Import(Me.ofdlgImport.FileName)
+            e.Cancel = bkwImport.CancellationPending
         End If
     End Sub
 
