@@ -150,6 +150,7 @@ Public Class ExportWizard
             ' Finish copies the text box path into FileName; the shared-book option clears it, so
             ' Export then receives an empty path.
             mwab.Export(sfdExport.FileName)
+            e.Cancel = bkwExport.CancellationPending
         End If
     End Sub
     Delegate Sub ProccessOnrow(ByVal Contact As ExportReport, ByVal success As Boolean, ByVal index As Integer)
