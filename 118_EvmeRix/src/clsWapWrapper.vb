@@ -214,13 +214,12 @@ Public Class clsWapWrapper
         nCount = objProps.Count
 
         For Each objProperty In objProps
+            If objProperty.Value Is Nothing Then Continue For
             ' Ids with no Case below are skipped; the first Case leaves its property unused on
             ' purpose.
             Select Case CType(objProperty.Id, enumSchema)
                 Case enumSchema.cAutoDoorServcieme ' I am not sure what number this is so I assumed there is no primary phone.  AUTO_DOOR_SERVICE_ME
                 Case enumSchema.cDisplayName ' Display name
-                    ' A property whose Value is Nothing throws here, and InitContact then returns
-                    ' Nothing.
                     c.DisplayName = objProperty.Value.ToString
                 Case enumSchema.cWorkAddress
                     c.BusinessAddress = objProperty.Value.ToString 'Business address
