@@ -615,6 +615,7 @@ bayad:
                 If reader IsNot Nothing Then
                     reader.Close()
                 End If
+                wp.Close()
                 Return
             End Try
 
