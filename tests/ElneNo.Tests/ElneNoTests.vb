@@ -74,6 +74,38 @@ Public Class ElneNoTests
         f.Close()
     End Sub
 
+    ' Deleting is confirmed at the start: ticking it while the run goes on deletes nothing.
+    <Fact>
+    Public Sub Archive_DeletesNothing_WhenDeletingIsTickedAfterTheStart()
+        Try
+            Dim c As New clsElneNo
+            c.Init(Cs, 1, "", Grid(1), Calls("d1"), New ArrayList, False)
+            Dim f As frmArchive = c.ArchiveForm
+            f.Show()
+            Dim sTarget As String = Path.Combine(Path.GetTempPath(), "ElneNoArchive2")
+            Directory.CreateDirectory(sTarget)
+            For Each s As String In Directory.GetFiles(sTarget)
+                File.Delete(s)
+            Next
+            CType(OfficeDb.Ctl(f, "txtPath"), TextBox).Text = sTarget
+            Dim chkDel As CheckBox = OfficeDb.Ctl(f, "chkDel")
+            Dim btn As Button = OfficeDb.Ctl(f, "btnArchive")
+            Assert.Equal(1, Shown.Run(Sub()
+                                          btn.PerformClick()
+                                          chkDel.Checked = True
+                                          Dim t As Date = Now.AddSeconds(30)
+                                          While Not btn.Enabled AndAlso Now < t
+                                              Application.DoEvents()
+                                          End While
+                                      End Sub).Count)
+            Assert.Equal("d1,1,0", String.Join("|", From r As DataRow In Fill("select CallId, IsArchived, IsDeleted from OfflineCallInfo where CallId = 'd1'").Rows Select String.Join(",", r.ItemArray)))
+            Assert.True(File.Exists(Path.Combine(Src, "d1.wav")))
+            f.Close()
+        Finally
+            OfficeDb.Run(Cs, "delete from OfflineCallInfo where CallId = 'd1'; delete from tblPlayLog where CallId = 'd1'")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Init_HidesDeleting_FromAUserWhoMayNotDelete()
         Dim c As New clsElneNo
