@@ -52,6 +52,26 @@ Public Class EvmeRixTests
         Assert.Equal(1, OfficeDb.Run(cs, "select count(*) from tblIMS_CompanyPerson where chName='Karimi' and chPFName='Sara' and bC=0 and iCId=0 and chTel1='0912'"))
     End Sub
 
+    ' A person without a company is written without a first name too, with its job group as the job title.
+    <Fact>
+    Public Sub Export_WritesAPersonWithoutCompanyOrFirstName_WithItsJobGroup()
+        Dim cs As String = OfficeDb.Create("EvmeRixTest4")
+        OfficeDb.Run(cs, "insert into tblIMS_CJobGroup (iCd,chDes) values (9002,'Driver9')")
+        OfficeDb.Run(cs, "insert into tblIMS_CompanyPerson (iId,iUserId,chName,chPFName,iCJobGroupCd,iCityCd,iPJobTitleCd,iCId,bC,bDelete) values (1,1,'Rezaei',NULL,9002,-1,-1,0,0,0)")
+        Call New ExportWizard(Dir, "").Dispose()
+        WabManager.Login = "User ID=sa;Password=sa;Encrypt=false;Initial Catalog=EvmeRixTest4"
+        Dim m As New WabManager(1, 14030101) With {.LogFilePath = Dir}
+        Assert.True(m.ConnectToSqlServer("127.0.0.1," & Port))
+        Dim sWab As String = IO.Path.Combine(Dir, "persons.wab")
+        m.Export(sWab)
+
+        Dim wp As New clsWapWrapper
+        Assert.True(wp.Open(sWab, ""))
+        Assert.Equal(1, wp.ContactCount)
+        Assert.Equal("Rezaei", wp(0).LastName)
+        Assert.Equal("Driver9", wp(0).JobTitle)
+    End Sub
+
     <Fact>
     Public Sub Import_SkipsOneLetterNames_MovesLongNumbersToTheNote_AndAsksBeforeAddingDuplicates()
         Dim cs As String = OfficeDb.Create("EvmeRixTest3")
