@@ -231,7 +231,7 @@ L0:
                         Report.dispalyName = ct.DisplayName
                         Report.Contact = ct
                         Report.Description = "Groups not imported"
-                        GoTo esatir
+                        GoTo QueueFailure
 
                     End If
                     'Proccess the contact information
@@ -334,13 +334,13 @@ L0:
 
                             Report.Description = IIf(pres = -1, "The error is saved in log file", " Alreay added to the database")
 
-                            ' Failures are queued through esatir and successes through daad.
+                            ' Failures are queued through QueueFailure and successes through QueueSuccess.
                             ' The company branch queues its own reports instead.
-                            GoTo esatir
+                            GoTo QueueFailure
 
                         Else
                             ''the persons is added to the db
-                            GoTo daad
+                            GoTo QueueSuccess
 
                         End If
 
@@ -433,24 +433,24 @@ L0:
                     End If
                     ' Skips the shared report tails, since the company branch has already
                     ' queued its reports.
-                    GoTo bayad
+                    GoTo NextContact
 
 ' Shared failure tail. Report and its Description must already be set before jumping here.
-esatir:
+QueueFailure:
                     Report.Status = False
                     Report.index = i
                     mproccessed.Enqueue(Report)
                     Addlog("insert " & ct.DisplayName & "in the company successfully.", LogState.All)
-                    GoTo bayad
+                    GoTo NextContact
                     ''the persons is added to the db
-daad:
+QueueSuccess:
                     Report.Description = "Succeed"
                     Report.Status = True
                     Report.index = i
                     mproccessed.Enqueue(Report)
 
 ' End of one contact. Exceptions above are still caught by the handler below.
-bayad:
+NextContact:
                 Catch ex As Exception
                     ' Any exception for one contact is queued as a failed report, and the loop
                     ' moves on to the next contact.
