@@ -87,7 +87,7 @@ Public Class ExportWizard
         Try
             mwab = New WabManager
             mwab.LogFilePath = LogFilepath
-            ImportWizard_Resize(Nothing, Nothing)
+            ExportWizard_Resize(Nothing, Nothing)
             Timer1.Enabled = True
             Try
 
@@ -119,7 +119,7 @@ Public Class ExportWizard
         Me.Height = chkDetail.Bottom + (chkDetail.Height * 2) + 100
     End Sub
 
-    Private Sub ImportWizard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub ExportWizard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         pnlArray.Item(0).visible = True
         pnlArray.Item(1).visible = False
@@ -222,7 +222,7 @@ Public Class ExportWizard
         bkwExport.CancelAsync()
     End Sub
 
-    Private Sub ImportWizard_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub ExportWizard_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Keeps the button bar 60 px above the form's bottom edge. btnFinish also calls this
         ' directly to lay out before the export starts.
         flpnl.Top = Me.Height - flpnl.Height - 60
