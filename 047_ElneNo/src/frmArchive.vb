@@ -209,7 +209,7 @@ Public Class frmArchive
         Catch ex As Exception
         End Try
     End Function
-    Private m_bDefaultPath As String = ""
+    Private m_sDefaultPath As String = ""
     Private m_arch As clsAccessMgr
     Private m_CallInfo As clsRecordsArchive
     Private m_ar As Data.DataRow() = Nothing
@@ -280,7 +280,7 @@ Public Class frmArchive
     End Sub
     Private Sub checkDefaultPath()
         Try
-            If m_bDefaultPath.Length > 0 Then
+            If m_sDefaultPath.Length > 0 Then
                 If Not My.Computer.FileSystem.DirectoryExists(txtPath.Text) Then
                     My.Computer.FileSystem.CreateDirectory(txtPath.Text)
                 End If
@@ -413,14 +413,14 @@ Public Class frmArchive
             ' The name has the form yymmddhhmm on the Persian calendar with 1300 taken off the
             ' year. For example, year 1402, month 7, day 5 at 14:30 gives "10207051430". Two runs
             ' in the same minute share one folder.
-            m_bDefaultPath = (.GetYear(Now) - 1300).ToString _
+            m_sDefaultPath = (.GetYear(Now) - 1300).ToString _
                    & .GetMonth(Now).ToString("00") _
                    & .GetDayOfMonth(Now).ToString("00") _
                    & Now.Hour.ToString("00") _
                    & Now.Minute.ToString("00")
         End With
 
-        txtPath.Text = My.Computer.FileSystem.SpecialDirectories.Desktop & "\" & m_bDefaultPath
+        txtPath.Text = My.Computer.FileSystem.SpecialDirectories.Desktop & "\" & m_sDefaultPath
         txtPath.Enabled = False
     End Sub
 
