@@ -230,9 +230,6 @@ Public Class frmArchive
         If dgv Is Nothing Then
             Return False
         End If
-        Dim s As String = ""
-        Dim sVal As String = 0
-        Dim sHex As Long = 0
         Dim i As Integer = 0
         If bselected Then
             i = dgv.SelectedRows.Count
