@@ -101,8 +101,7 @@ Public Class clsGeneralSetting
         GetFaxSetting = ""
         Try
             m_cn = m_sql.SimpleConnectToDB(m_cn)
-            ' Despite its name, FaxDetection holds the total channel count.
-            Dim FaxDetection As Integer = 0
+            Dim ChannelCount As Integer = 0
             Dim CountFaxDetection As Integer = 0
             Dim CountFaxDecoding As Integer = 0
             Dim result As Object = Nothing
@@ -112,7 +111,7 @@ Public Class clsGeneralSetting
             If IsDBNull(result) Then
                 Return "0|0"
             Else
-                FaxDetection = CInt(result)
+                ChannelCount = CInt(result)
             End If
 
             cmd.CommandText = "Select COUNT(*) as M FROM " & _
@@ -130,7 +129,7 @@ Public Class clsGeneralSetting
             End If
 
             Dim s As String = ""
-            If CountFaxDetection = FaxDetection Then
+            If CountFaxDetection = ChannelCount Then
                 s += "1"
             ElseIf CountFaxDetection = 0 Then
                 s += "0"
@@ -138,7 +137,7 @@ Public Class clsGeneralSetting
                 s += "2"
             End If
             s += "|"
-            If CountFaxDecoding = FaxDetection Then
+            If CountFaxDecoding = ChannelCount Then
                 s += "1"
             ElseIf CountFaxDecoding = 0 Then
                 s += "0"
