@@ -72,7 +72,7 @@ Public Class clstblCompantPerson
           ' dialog shows only while no answer is stored and the existing row has a chPFName.
           If main.addAllreadyExist = enmAlreadyExitststate.None And IIf(IsDBNull(dr("chpfName")), "", dr("chpfName")).ToString.Length > 0 Then
             Warning.lblExistContact.Text = IIf(IsDBNull(dr("chPFName")), "", dr("chPFName") & " ") & IIf(IsDBNull(dr("chName")), "", dr("chName"))
-            Warning.lblNewContact.Text = IIf(Not String.IsNullOrEmpty(chPFName), chPFName & " ", chPFName & " ") & chName
+            Warning.lblNewContact.Text = chPFName & " " & chName
             Dim res As DialogResult = Warning.ShowDialog
             ' Cancel refuses this add and later ones. Yes adds this one only, and OK adds this and
             ' later ones. Any other result refuses this one.
