@@ -209,9 +209,6 @@ Public Class clsWapWrapper
     End Sub
     Sub DumpProperties(ByRef c As clsContact, ByVal objProps As WABACCESS.Properties)
         Dim objProperty As WABACCESS.Property
-        Dim nCount As Integer
-
-        nCount = objProps.Count
 
         For Each objProperty In objProps
             If objProperty.Value Is Nothing Then Continue For
