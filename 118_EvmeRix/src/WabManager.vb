@@ -582,7 +582,6 @@ NextContact:
         End Try
 
         Dim wp As New clsWapWrapper
-        Dim ErrorName As String = ""
         Dim reader As SqlClient.SqlDataReader = Nothing
 
         Dim Sphone_num As String = ""
@@ -634,10 +633,10 @@ NextContact:
                 End If
                 'read the companies
 
-                Dim cCompanies As CompanyInfo = Companies(i)
+                Dim cCompany As CompanyInfo = Companies(i)
 
                 'update the persons of companies
-                cmd.CommandText = "Select * From tblIMS_companyPerson Where bDelete = 0 AND bC = 0 And iCid = " & cCompanies.iId.ToString
+                cmd.CommandText = "Select * From tblIMS_companyPerson Where bDelete = 0 AND bC = 0 And iCid = " & cCompany.iId.ToString
 
                 reader = cmd.ExecuteReader
 
@@ -655,54 +654,54 @@ NextContact:
                                 ' carrying the company's business fields. The first person's
                                 ' email fills an empty company email, and later emails are
                                 ' appended to the comment.
-                                If cCompanies.Company.E_Mail.Length < 1 Then
+                                If cCompany.Company.E_Mail.Length < 1 Then
 
-                                    cCompanies.Company.E_Mail = reader("chE_Mail")
+                                    cCompany.Company.E_Mail = reader("chE_Mail")
 
                                 Else
-                                    cCompanies.Company.Comment += vbNewLine + "Email : " + reader("chE_Mail")
+                                    cCompany.Company.Comment += vbNewLine + "Email : " + reader("chE_Mail")
                                 End If
 
                                 ' The display name is "First Last _Company", for example "A B
                                 ' _C". A null chPFName or chName still leaves its separating
                                 ' space.
-                                cCompanies.Company.DisplayName = reader("chPFName") & " " & reader("chName") & " _" & cCompanies.Company.CompanyName
-                                cCompanies.Company.FirstName = IIf(IsDBNull(reader("chPFName")), "", reader("chPFName"))
-                                cCompanies.Company.LastName = IIf(IsDBNull(reader("chName")), "", reader("chName"))
-                                cCompanies.Company.HomeAddress = IIf(IsDBNull(reader("chAddress")), "", reader("chAddress"))
-                                cCompanies.Company.HomeCity = fdes.GetchDes("tblIMS_City", IIf(IsDBNull(reader("iCityCd")), -1, reader("iCityCd")))
-                                cCompanies.Company.HomeFaxNumber = IIf(IsDBNull(reader("chFax")), "", reader("chFax"))
-                                cCompanies.Company.HomePostalCode = IIf(IsDBNull(reader("chPostalCode")), "", reader("chPostalCode"))
-                                cCompanies.Company.HomeTelephoneNumber = ""
-                                cCompanies.Company.JobTitle = fdes.GetchDes("tblIMS_PJobTitle", IIf(IsDBNull(reader("iPJobTitleCd")), -1, reader("iPJobTitleCd")))
-                                cCompanies.Company.MoblieTelephoneNumber = IIf(IsDBNull(reader("chMobile")), "", reader("chMobile"))
-                                cCompanies.Company.PersonalHomePage = IIf(IsDBNull(reader("chWeb_page")), "", reader("chWeb_page"))
+                                cCompany.Company.DisplayName = reader("chPFName") & " " & reader("chName") & " _" & cCompany.Company.CompanyName
+                                cCompany.Company.FirstName = IIf(IsDBNull(reader("chPFName")), "", reader("chPFName"))
+                                cCompany.Company.LastName = IIf(IsDBNull(reader("chName")), "", reader("chName"))
+                                cCompany.Company.HomeAddress = IIf(IsDBNull(reader("chAddress")), "", reader("chAddress"))
+                                cCompany.Company.HomeCity = fdes.GetchDes("tblIMS_City", IIf(IsDBNull(reader("iCityCd")), -1, reader("iCityCd")))
+                                cCompany.Company.HomeFaxNumber = IIf(IsDBNull(reader("chFax")), "", reader("chFax"))
+                                cCompany.Company.HomePostalCode = IIf(IsDBNull(reader("chPostalCode")), "", reader("chPostalCode"))
+                                cCompany.Company.HomeTelephoneNumber = ""
+                                cCompany.Company.JobTitle = fdes.GetchDes("tblIMS_PJobTitle", IIf(IsDBNull(reader("iPJobTitleCd")), -1, reader("iPJobTitleCd")))
+                                cCompany.Company.MoblieTelephoneNumber = IIf(IsDBNull(reader("chMobile")), "", reader("chMobile"))
+                                cCompany.Company.PersonalHomePage = IIf(IsDBNull(reader("chWeb_page")), "", reader("chWeb_page"))
                                 contct = New ExportReport
                                 contct.dispalyName = reader("chName")
-                                contct.Contact = cCompanies.Company
+                                contct.Contact = cCompany.Company
 
                             Catch ex As Exception
                                 contct = New ExportReport
                                 contct.Description = "contact already added in Address book" & ex.Message
                                 contct.Status = False
-                                contct.index = cCompanies.iId
+                                contct.index = cCompany.iId
                                 mproccessed.Enqueue(contct)
                                 Continue While
 
                             End Try
 
                             Try
-                                wp.AddContact(cCompanies.Company, contct.Description)
+                                wp.AddContact(cCompany.Company, contct.Description)
                                 contct.Description = "Success"
                                 contct.Status = True
 
-                                contct.index = cCompanies.iId
+                                contct.index = cCompany.iId
                                 mproccessed.Enqueue(contct)
 
                             Catch ex As Exception
                                 contct.Description = "contact already added in Address book" & ex.Message
                                 contct.Status = False
-                                contct.index = cCompanies.iId
+                                contct.index = cCompany.iId
                                 mproccessed.Enqueue(contct)
                             End Try
 
@@ -717,23 +716,23 @@ NextContact:
                     Try
                         'Export the company that have not persons
                         contct = New ExportReport
-                        contct.Contact = cCompanies.Company
+                        contct.Contact = cCompany.Company
 
-                        contct.dispalyName = cCompanies.Company.CompanyName
-                        wp.AddContact(cCompanies.Company, contct.Description)
+                        contct.dispalyName = cCompany.Company.CompanyName
+                        wp.AddContact(cCompany.Company, contct.Description)
                         contct.Description = "Success"
                         contct.Status = True
 
-                        contct.index = cCompanies.iId
+                        contct.index = cCompany.iId
                         mproccessed.Enqueue(contct)
 
                     Catch ex As Exception
 
                         contct.Description = "contact already added in Address book" & ex.Message
                         contct.Status = False
-                        contct.dispalyName = cCompanies.Company.CompanyName
+                        contct.dispalyName = cCompany.Company.CompanyName
 
-                        contct.index = cCompanies.iId
+                        contct.index = cCompany.iId
                         mproccessed.Enqueue(contct)
                     End Try
 
