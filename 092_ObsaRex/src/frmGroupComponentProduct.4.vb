@@ -167,7 +167,8 @@ Partial Public Class frmGroupComponentProduct
                     Exit Sub
             End Select
             If e.Node.Checked Then
-                sC = Replace(sC, e.Node.Tag & "|" & e.Node.Text & "|", "")
+                Dim iP As Integer = InStr("~" & sC, "~" & e.Node.Tag & "|" & e.Node.Text & "|")
+                If iP > 0 Then sC = Strings.Left(sC, iP - 1) & Mid(sC, InStr(iP, sC, "~") + 1)
                 Dim nC As Integer
                 For nC = 0 To lvComponent.Items.Count - 1
                     If lvComponent.Items(nC).SubItems(1).Text = e.Node.Tag Then
