@@ -181,7 +181,7 @@ Partial Public Class frmGroupComponentProduct
     Private Sub dgW2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgW2.KeyDown
         Try
             If dgW2.SelectedRows.Count = 0 Then Exit Sub
-            If dgW2.SelectedRows.Item(0).Cells("c2iId").Value = "" Then Exit Sub
+            If Convert.ToString(dgW2.SelectedRows.Item(0).Cells("c2iId").Value) = "" Then Exit Sub
             If e.KeyCode = System.Windows.Forms.Keys.Delete Then
                 Dim clsAcc As New clsPersonnelAccess
                 If Not clsAcc.AccessType(sUserAccess, Me.Name, 3) Then e.Handled = True : Exit Sub
