@@ -47,6 +47,7 @@ Partial Public Class frmGroupComponentProduct
                             cmd = New SqlCommand(sql, cn)
                             cmd.Parameters.AddWithValue("@chNote", Trim(.Cells("chNote").Value))
                             cmd.ExecuteNonQuery()
+                            cn.Close()
                             ' Keeping the new id in the row makes the next edit an update, not a
                             ' second insert.
                             .Cells("c1iId").Value = iId
@@ -59,10 +60,12 @@ Partial Public Class frmGroupComponentProduct
                             cmd = New SqlCommand(sql, cn)
                             cmd.Parameters.AddWithValue("@chNote", Trim(.Cells("chNote").Value))
                             cmd.ExecuteNonQuery()
+                            cn.Close()
                         End If
                     End With
             End Select
         Catch ex As Exception
+            If cn IsNot Nothing Then cn.Close()
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\dgW1_CellValueChanged", "Sender:" & sender.ToString, "", 7, 0, "", True, 0)
         End Try
     End Sub
@@ -109,6 +112,7 @@ Partial Public Class frmGroupComponentProduct
                             cmd.Parameters.AddWithValue("@chNote1", Trim(.Cells("chNote1").Value))
                             cmd.Parameters.AddWithValue("@chNote2", Trim(.Cells("chNote2").Value))
                             cmd.ExecuteNonQuery()
+                            cn.Close()
                             .Cells("c2iId").Value = iId
                         Else
                             ' A stored row may keep one note empty, but not both.
@@ -119,10 +123,12 @@ Partial Public Class frmGroupComponentProduct
                             cmd.Parameters.AddWithValue("@chNote1", Trim(.Cells("chNote1").Value))
                             cmd.Parameters.AddWithValue("@chNote2", Trim(.Cells("chNote2").Value))
                             cmd.ExecuteNonQuery()
+                            cn.Close()
                         End If
                     End With
             End Select
         Catch ex As Exception
+            If cn IsNot Nothing Then cn.Close()
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\dgW2_CellValueChanged", "Sender:" & sender.ToString, "", 7, 0, "", True, 0)
         End Try
     End Sub
