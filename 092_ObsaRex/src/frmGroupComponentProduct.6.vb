@@ -392,6 +392,7 @@ Partial Public Class frmGroupComponentProduct
             Dim productCode = GetProductCodeList(CInt(tv1.SelectedNode.Tag.ToString()))
             Dim frmMain As New NorvivexProducCodeDefine.frmMain(sConnect, Convert.ToInt32(tv1.SelectedNode.Tag), tv1.SelectedNode.Text)
             frmMain.ShowDialog()
+            frmMain.Dispose()
             ' Reloads product codes after the dialog closes so edits made there are shown.
             LoadProductCode()
         Catch ex As Exception
