@@ -378,19 +378,19 @@ Public Class clsFenvaRos
     End Function
 
 
-    Public Declare Function NetGetDCName Lib "NETAPI32.DLL" (ByVal ServerName As Byte, ByVal DomainName As Byte, ByRef DCNPtr As Int64) As Int64
+    Public Declare Function NetGetDCName Lib "NETAPI32.DLL" (ByRef ServerName As Byte, ByRef DomainName As Byte, ByRef DCNPtr As Int64) As Int64
     Public Declare Function NetUserDel Lib "NETAPI32.DLL" (ByRef ServerName As Byte, ByRef UserName As Byte) As Int64
     Public Declare Function NetGroupAddUser Lib "NETAPI32.DLL" (ByRef ServerName As Byte, ByRef GroupName As Byte, ByRef UserName As Byte) As Int64
     Public Declare Function NetGroupDelUser Lib "NETAPI32.DLL" (ByRef ServerName As Byte, ByRef GroupName As Byte, ByRef UserName As Byte) As Int64
-    Public Declare Function NetUserAdd1 Lib "NETAPI32.DLL" Alias "NetUserAdd" (ByVal ServerName As Byte, ByVal Level As Int64, ByVal Buffer As TUser1, ByVal ParmError As Int64) As Int64
-    Public Declare Function NetUserEnum0 Lib "NETAPI32.DLL" Alias "NetUserEnum" (ByVal ServerName As Byte, ByVal Level As Int64, ByVal lFilter As Int64, ByVal Buffer As Int64, ByVal PrefMaxLen As Int64, ByVal EntriesRead As Int64, ByVal TotalEntries As Int64, ByVal ResumeHandle As Int64) As Int64
-    Public Declare Function NetGroupEnumUsers0 Lib "NETAPI32.DLL" Alias "NetGroupGetUsers" (ByVal ServerName As Byte, ByVal GroupName As Byte, ByVal Level As Int64, ByVal Buffer As Int64, ByVal PrefMaxLen As Int64, ByVal EntriesRead As Int64, ByVal TotalEntries As Int64, ByVal ResumeHandle As Int64) As Int64
-    Public Declare Function NetGroupEnum0 Lib "NETAPI32.DLL" Alias "NetGroupEnum" (ByVal ServerName As Byte, ByVal Level As Int64, ByVal Buffer As Int64, ByVal PrefMaxLen As Int64, ByVal EntriesRead As Int64, ByVal TotalEntries As Int64, ByVal ResumeHandle As Int64) As Int64
-    Public Declare Function NetUserGetGroups0 Lib "NETAPI32.DLL" Alias "NetUserGetGroups" (ByVal ServerName As Byte, ByVal UserName As Byte, ByVal Level As Int64, ByVal Buffer As Int64, ByVal PrefMaxLen As Int64, ByVal EntriesRead As Int64, ByVal TotalEntries As Int64) As Int64
+    Public Declare Function NetUserAdd1 Lib "NETAPI32.DLL" Alias "NetUserAdd" (ByRef ServerName As Byte, ByVal Level As Int64, ByRef Buffer As TUser1, ByRef ParmError As Int64) As Int64
+    Public Declare Function NetUserEnum0 Lib "NETAPI32.DLL" Alias "NetUserEnum" (ByRef ServerName As Byte, ByVal Level As Int64, ByVal lFilter As Int64, ByRef Buffer As Int64, ByVal PrefMaxLen As Int64, ByRef EntriesRead As Int64, ByRef TotalEntries As Int64, ByRef ResumeHandle As Int64) As Int64
+    Public Declare Function NetGroupEnumUsers0 Lib "NETAPI32.DLL" Alias "NetGroupGetUsers" (ByRef ServerName As Byte, ByRef GroupName As Byte, ByVal Level As Int64, ByRef Buffer As Int64, ByVal PrefMaxLen As Int64, ByRef EntriesRead As Int64, ByRef TotalEntries As Int64, ByRef ResumeHandle As Int64) As Int64
+    Public Declare Function NetGroupEnum0 Lib "NETAPI32.DLL" Alias "NetGroupEnum" (ByRef ServerName As Byte, ByVal Level As Int64, ByRef Buffer As Int64, ByVal PrefMaxLen As Int64, ByRef EntriesRead As Int64, ByRef TotalEntries As Int64, ByRef ResumeHandle As Int64) As Int64
+    Public Declare Function NetUserGetGroups0 Lib "NETAPI32.DLL" Alias "NetUserGetGroups" (ByRef ServerName As Byte, ByRef UserName As Byte, ByVal Level As Int64, ByRef Buffer As Int64, ByVal PrefMaxLen As Int64, ByRef EntriesRead As Int64, ByRef TotalEntries As Int64) As Int64
     Public Declare Function NetApiBufferFree Lib "NETAPI32.DLL" (ByVal Ptr As Int64) As Int64
     Public Declare Function NetAPIBufferAllocate Lib "NETAPI32.DLL" Alias "NetApiBufferAllocate" (ByVal ByteCount As Int64, ByRef Ptr As Int64) As Int64
-    Public Declare Function PtrToStr Lib "Kernel32" Alias "lstrcpyW" (ByVal RetVal As Byte, ByVal Ptr As Int64) As Int64
-    Public Declare Function StrToPtr Lib "Kernel32" Alias "lstrcpyW" (ByVal Ptr As Int64, ByVal Source As Byte) As Int64
+    Public Declare Function PtrToStr Lib "Kernel32" Alias "lstrcpyW" (ByRef RetVal As Byte, ByVal Ptr As Int64) As Int64
+    Public Declare Function StrToPtr Lib "Kernel32" Alias "lstrcpyW" (ByVal Ptr As Int64, ByRef Source As Byte) As Int64
     Public Declare Function PtrToInt Lib "Kernel32" Alias "lstrcpynW" (ByVal RetVal As Int64, ByVal Ptr As Int64, ByVal nCharCount As Int64) As Int64
     Public Declare Function StrLen Lib "Kernel32" Alias "lstrlenW" (ByVal Ptr As Int64) As Int64
 
@@ -463,8 +463,8 @@ Public Class clsFenvaRos
         Dim LenBuffer As Int64
         Dim S As MungeInt
         Dim SS As MungeLong
-        ServerName = System.Text.Encoding.ASCII.GetBytes(SName + vbNullChar)
-        UserName = System.Text.Encoding.ASCII.GetBytes(UName + vbNullChar)
+        ServerName = System.Text.Encoding.Unicode.GetBytes(SName + vbNullChar)
+        UserName = System.Text.Encoding.Unicode.GetBytes(UName + vbNullChar)
         LenBuffer = 255
         Resumed = 0
         Do
@@ -515,8 +515,6 @@ Public Class clsFenvaRos
         Dim SS As MungeLong
         ' "(local)", in any letter case, stands for this computer.
         If UCase(SName) = "(LOCAL)" Then SName = My.Computer.Name
-        ' Names here are encoded as UTF-16, while EnumerateGroups, GetPrimaryDCName and AddUser
-        ' encode them as ASCII.
         ServerName = System.Text.Encoding.Unicode.GetBytes(SName + vbNullChar)
         LName = System.Text.Encoding.Unicode.GetBytes(GName + vbNullChar)
         LenBuffer = 255
@@ -571,8 +569,8 @@ Public Class clsFenvaRos
         Dim Buffer(100) As Byte
         Dim MachineName() As Byte
         Dim DomainName() As Byte
-        MachineName = System.Text.Encoding.ASCII.GetBytes(MName + vbNullChar)
-        DomainName = System.Text.Encoding.ASCII.GetBytes(DName + vbNullChar)
+        MachineName = System.Text.Encoding.Unicode.GetBytes(MName + vbNullChar)
+        DomainName = System.Text.Encoding.Unicode.GetBytes(DName + vbNullChar)
         Stat = NetGetDCName(MachineName(0), DomainName(0), PBuf)
         If Stat <> 0 Then
             Debug.Print("Error: " + CStr(Stat))
@@ -601,11 +599,11 @@ Public Class clsFenvaRos
         Dim UI As TUser1
         Dim PtrError As Int64
 
-        ServerName = System.Text.Encoding.ASCII.GetBytes(SName + vbNullChar)
-        UserName = System.Text.Encoding.ASCII.GetBytes(UName + vbNullChar)
-        Password = System.Text.Encoding.ASCII.GetBytes(PWD + vbNullChar)
+        ServerName = System.Text.Encoding.Unicode.GetBytes(SName + vbNullChar)
+        UserName = System.Text.Encoding.Unicode.GetBytes(UName + vbNullChar)
+        Password = System.Text.Encoding.Unicode.GetBytes(PWD + vbNullChar)
 
-        ' Each buffer holds the encoded name plus its terminating null. For example, "bob" needs 4
+        ' Each buffer holds the encoded name plus its terminating null. For example, "bob" needs 8
         ' bytes.
         Result = NetAPIBufferAllocate(UBound(UserName) + 1, PtrUName)
         Result = NetAPIBufferAllocate(UBound(Password) + 1, PtrPWD)
