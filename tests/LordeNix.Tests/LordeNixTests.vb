@@ -56,6 +56,24 @@ Public Class LordeNixTests
     End Sub
 
     <Fact>
+    Public Sub ReloadedRights_KeepAChannelOff_AndDropARevokedCartable()
+        Dim iId As Integer = NewUser("listener", enmSecurityUserLevel.Custom)
+        Dim so As New clsSecurityObjects
+        so.Save("CHANNELS", 0, iId, "srv~1~2~TRUE|srv~1~3~FALSE")
+        so.Save("CARTABLS", 0, iId, "7~True~False~True~False")
+        Dim sm As New clsSecurityManager
+        ' The first login stores the channel list back with the looked-up ids.
+        Assert.True(sm.InitUsers(iId))
+        Assert.True(sm.InitUsers(iId))
+        Assert.Equal({True, False}, sm.m_UserInfo.arChannels.Select(Function(c) c.m_bActive))
+
+        so.Save("CARTABLS", 0, iId, "7~False~False~False~False")
+        sm.GetUserAccesses(iId.ToString, sm.m_UserInfo)
+        Assert.Equal(1, sm.m_UserInfo.arCartabls.Count)
+        Assert.False(sm.GetCartablAccessiblility("7").m_bRead)
+    End Sub
+
+    <Fact>
     Public Sub IsAccessed_ComparesTheModesDigits()
         Assert.True(clsSecurityManager.IsAccessed(1325, enmSecurityAccessMod.Write))
         Assert.False(clsSecurityManager.IsAccessed(305, enmSecurityAccessMod.Write))
