@@ -70,13 +70,13 @@ Partial Public Class frmGroupComponentProduct
         End Try
     End Sub
     ''' <summary>
-    ''' Keyboard delete for a stored web note in the first grid. Key code 46 is the Delete key.
+    ''' Keyboard delete for a stored web note in the first grid.
     ''' </summary>
     Private Sub dgW1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgW1.KeyDown
         If dgW1.SelectedRows.Count = 0 Then Exit Sub
         ' Rows with no id were never stored, so there is nothing to delete.
         If Convert.ToString(dgW1.SelectedRows.Item(0).Cells("c1iId").Value) = "" Then Exit Sub
-        If e.KeyCode = 46 Then
+        If e.KeyCode = Keys.Delete Then
             Dim clsAcc As New clsPersonnelAccess
             If Not clsAcc.AccessType(sUserAccess, Me.Name, 3) Then e.Handled = True : Exit Sub
             If msg.ShowMessage(0, "آيا براي حذف " & dgW1.SelectedRows.Item(0).Cells("chNote").Value & " اطمينان داريد ؟", "حذف", "خير", "بلي", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign) <> Windows.Forms.DialogResult.Yes Then
