@@ -132,13 +132,11 @@ Partial Public Class frmGroupComponentProduct
             Dim sResult As String
             Dim s As Integer, sR() As String
             Dim ir As Integer
-            Dim sC As String
             Dim ss(), ssi() As String
             sResult = e.Result
 
 
-            sC = sResult
-            Select Case sC
+            Select Case sResult
                 Case "Z1"
 
                 Case "Error"
@@ -150,7 +148,7 @@ Partial Public Class frmGroupComponentProduct
                     s = 0
 
                     Dim c As Color = Color.White
-                    sR = Split(sC, "~")
+                    sR = Split(sResult, "~")
                     Dim g As New DalteZa.clsGenaral
                     Dim Sp As String = ""
                     Dim w As String = ""
