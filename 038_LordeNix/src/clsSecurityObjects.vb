@@ -486,7 +486,7 @@ Public Class clsSecurityObjects
             If m_cn Is Nothing Then Return True
             Dim cmd As New SqlCommand("Select chAdv from tblSecurityObjects where iUserId = @iUserId and chObjectName = 'CARTABLS' and chProject = 'ElririxntactManager'", m_cn)
             cmd.Parameters.AddWithValue("@iUserId", sUserId)
-            Dim iId As Integer = 0
+            Dim iRows As Integer = 0
             Try
                 Dim sAdv As Object
                 sAdv = cmd.ExecuteScalar()
@@ -503,11 +503,11 @@ Public Class clsSecurityObjects
                 ' nothing is written.
                 cmd.CommandText = "Update tblSecurityObjects Set chAdv = @chAdv where iUserId = @iUserId and chObjectName = 'CARTABLS' and chProject = 'ElririxntactManager'"
                 cmd.Parameters.AddWithValue("@chAdv", sAdv)
-                iId = cmd.ExecuteNonQuery()
+                iRows = cmd.ExecuteNonQuery()
             Catch ex As Exception
                 Return False
             End Try
-            Return (iId <> 0)
+            Return (iRows <> 0)
         Catch ex As Exception
         End Try
     End Function
