@@ -148,7 +148,9 @@ SearchAgian:
                     If sTQ = "Error" Then Exit Try
                     sTQ &= sGQ
                 Else
-                    sTQ = SearchHalf() & sGQ
+                    sTQ = SearchHalf()
+                    If sTQ = "Error" Then Exit Try
+                    sTQ &= sGQ
                 End If
             End If
             Me.Cursor = Cursors.WaitCursor
