@@ -91,9 +91,9 @@ SearchAgian:
             Me.Cursor = Cursors.Default
             tv.EndUpdate()
         Catch ex As Exception
-            Me.Cursor = Cursors.Default
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\SearchById", "strTFId:" & strTFId, strQuery & "sQuery:" & sTQ, 7, 1, "", True, 0)
         Finally
+            Me.Cursor = Cursors.Default
             If cn.State = ConnectionState.Open Then cn.Close()
         End Try
     End Sub
