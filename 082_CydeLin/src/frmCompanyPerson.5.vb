@@ -78,7 +78,7 @@ SearchAgian:
                         "حذف", "خير", "بلي", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign) = Windows.Forms.DialogResult.Yes Then
                         Exit Try
                     Else
-                        sGQ = ""
+                        sGQ = "" : cn.Close()
                         GoTo SearchAgian
                     End If
                 End If
@@ -197,7 +197,7 @@ SearchAgian:
                         "حذف", "خير", "بلي", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign) = Windows.Forms.DialogResult.Yes Then
                         Exit Try
                     Else
-                        sGQ = ""
+                        sGQ = "" : cn.Close()
                         GoTo SearchAgian
                     End If
                 End If
