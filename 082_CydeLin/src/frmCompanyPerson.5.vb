@@ -406,6 +406,7 @@ SearchAgian:
                     Return "Error"
                 End If
             Else
+                If chkP.Checked And (cmbC.SelectedIndex <> 0 And cmbC.SelectedIndex <> -1) Then sQuery &= " and P.iCId=" & cmbCCd.SelectedItem
                 sQuery = "  where  P.bDelete=0  " & sQuery
             End If
             Return sQuery
