@@ -86,7 +86,7 @@ Partial Public Class frmCompanyPerson
                 ' This runs only when no other criterion was given. It filters by the chosen
                 ' company alone and uses cmbCCd at the same index as cmbC.
                 If chkP.Checked = True And cmbC.SelectedIndex <> 0 And cmbC.SelectedIndex <> -1 Then
-                    sSQL1 = "  where P.iCId=" & cmbCCd.SelectedItem
+                    sSQL1 = "  where P.bDelete=0 and P.iCId=" & cmbCCd.SelectedItem
                 Else
                     msg.ShowMessage(0, ".لطفاًً موردی را برای جستجو مشخص نمایید ", "خطا", "تاًييد", "", "", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Exclamation, Windows.Forms.MessageBoxDefaultButton.Button1, Windows.Forms.MessageBoxOptions.RightAlign)
                     txtName.Focus() : Return "Error"
