@@ -105,6 +105,7 @@ Public Class frmTelleBex
             conn.Open()
 
             If ConnectionState.Open = conn.State Then
+                conn.Close()
                 Return True
             End If
         Catch ex As Exception
@@ -116,8 +117,9 @@ Public Class frmTelleBex
 
     Private Function RenameElriRixDatabase(strConnectionString As String) As Boolean
         Try
+            Using conn As New SqlConnection(strConnectionString)
             Dim cmd As New SqlCommand
-            cmd.Connection = New SqlConnection(strConnectionString)
+            cmd.Connection = conn
             cmd.Connection.Open()
 
             cmd.CommandText = "ALTER DATABASE ElriRix_v0_ SET SINGLE_USER WITH ROLLBACK IMMEDIATE; "
@@ -128,6 +130,7 @@ Public Class frmTelleBex
 
             cmd.CommandText = "ALTER DATABASE ElriRix_v0 SET MULTI_USER WITH ROLLBACK IMMEDIATE; "
             cmd.ExecuteNonQuery()
+            End Using
 
             Return True
         Catch ex As Exception
