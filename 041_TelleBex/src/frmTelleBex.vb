@@ -495,8 +495,9 @@ Public Class frmTelleBex
                 If CheckIsNullPassword(cmbBoxUsers.Text) = True Then
                     bCheck = True
                     If MsgBox(" آیا برای نام کاربری خود، مایل به تعیین رمز عبور می باشید؟", vbYesNo) = vbYes Then
-                        Dim frmChang As New frmChangPassword
-                        frmChang.ShowDialog()
+                        Using frmChang As New frmChangPassword
+                            frmChang.ShowDialog()
+                        End Using
                         txtBoxPassword.Text = g_strPassword
                     Else
 
@@ -549,9 +550,9 @@ Public Class frmTelleBex
     Private Sub btnSetting_Click(sender As Object, e As EventArgs) Handles btnSetting.Click
         StopUdpToFindNorvivexServer()
 
-        Dim frmSetting As New frmSetting
-
-        frmSetting.ShowDialog()
+        Using frmSetting As New frmSetting
+            frmSetting.ShowDialog()
+        End Using
         LoadSqlServerNameAndConnectionString()
         txtBoxPassword.Text = ""
 
