@@ -414,8 +414,9 @@ Partial Public Class frmCompanyPerson
 
     Private Sub btnCall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCall.Click
         ' Val sends 0 when no customer is loaded.
-        Dim frm As New frmCallInfo(sConnect, iUserId, Val(Me.lblId.Text))
-        frm.ShowDialog()
+        Using frm As New frmCallInfo(sConnect, iUserId, Val(Me.lblId.Text))
+            frm.ShowDialog()
+        End Using
     End Sub
     Private Sub ToolStripMenuItemCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemCopy.Click
         Dim x As String = ""
