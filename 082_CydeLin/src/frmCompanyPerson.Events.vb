@@ -119,7 +119,7 @@ Partial Public Class frmCompanyPerson
         If lblId.Text = "" Then Exit Sub
         If Not New clsPersonnelAccess().AccessType(sUserAccess, "frmCompanyPerson", enumAccess.Delete) Then Exit Sub
         Dim f As New frmDelete
-        f.ShowDialog()
+        f.ShowDialog() : f.Dispose()
         Using c As New SqlConnection(sConnect)
             c.Open()
             Dim k As New SqlCommand(IIf(f.m_bRealDelete, "delete from tblIMS_CompanyPerson where iId=@iId", "update tblIMS_CompanyPerson set bDelete=1 where iId=@iId"), c)
