@@ -73,6 +73,34 @@ Public Class CydeLinTests
     End Sub
 
     <Fact>
+    Public Sub Search_CompanyAloneListsItsUndeletedPersons_NothingGivenRunsNoQuery()
+        OfficeDb.Run(Cs, "insert into tblIMS_CompanyPerson (iId,iUserId,chName,chPFName,iCJobGroupCd,iCityCd,iPJobTitleCd,iCId,bC,bDelete) values (70,1,'Abad Co','',-1,-1,-1,0,1,0),(71,1,'Nima','N',-1,-1,-1,70,0,0),(72,1,'Omid','O',-1,-1,-1,70,0,1)")
+        For Each bComplete In {False, True}
+            For Each bCompanies In {False, True}
+                Dim f As frmCompanyPerson = Card(1)
+                C(f, "chkComplate").Checked = bComplete
+                C(f, "chkC").Checked = bCompanies
+                C(f, "rbP").Checked = True
+                C(f, "btnR").PerformClick()
+                C(f, "cmbC").SelectedItem = "Abad Co"
+                OfficeDb.WithMessages(Sub() C(f, "btnSearchCP").PerformClick())
+                Dim g As DataGridView = C(f, "dgNo")
+                Assert.Equal({"Nima N"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("نام").Value)))
+                f.Close()
+            Next
+        Next
+        ' Nothing to search for: the message alone, no query run and no error logged.
+        Dim iErrors As Integer = OfficeDb.Run(Cs, "select count(*) from tblIMS_Error")
+        For Each bComplete In {False, True}
+            Dim f As frmCompanyPerson = Card(1)
+            C(f, "chkComplate").Checked = bComplete
+            Assert.Equal(1, OfficeDb.WithMessages(Sub() C(f, "btnSearchCP").PerformClick()))
+            f.Close()
+        Next
+        Assert.Equal(iErrors, OfficeDb.Run(Cs, "select count(*) from tblIMS_Error"))
+    End Sub
+
+    <Fact>
     Public Sub Delete_NeedsLevel3_ThenMarksCardDeleted()
         Dim f As frmCompanyPerson = Card(1)
         Save(f, True, "Gone Co", "031999")
