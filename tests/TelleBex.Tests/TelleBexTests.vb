@@ -39,7 +39,7 @@ Public Class TelleBexTests
         Dim sErr As String = ""
         Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(sServer & "Initial Catalog=master", "CREATE DATABASE " & sDb, sErr, "master"), sErr)
         Dim sUser As String = File.ReadAllLines(Path.Combine(sBin, "Scripts", "ElriRix", "ElriRix.sql")).First(Function(l) l.StartsWith("CREATE TABLE [dbo].[User]"))
-        For Each sSql In {sUser, File.ReadAllText(Path.Combine(sBin, "DraleDor.sql")), "insert into [User] (Id, NickName, Password) values (1, 'Admin', '" & TelleBex.clsHSA.ComputeHash("secret", "SHA256", Nothing) & "')"}
+        For Each sSql In {sUser, File.ReadAllText(Path.Combine(sBin, "DraleDor.sql")), "insert into [User] (Id, NickName, Password) values (1, 'Admin', '" & TelleBex.clsHSA.ComputeHash("secret", "SHA256", Nothing) & "'), (2, 'Old', 'plain')"}
             Assert.True(BRADATEC.clsGeneralTools.ExecuteCommand(sConn, sSql, sErr), sErr)
         Next
         Try
@@ -61,6 +61,18 @@ Public Class TelleBexTests
             Run(AddressOf Ctl(frm, "btnOk").PerformClick)
             Assert.Equal({"نام کاربری و یا رمز عبور صحیح نمی باشد."}, m_lstMessages)
             Assert.True(frm.Visible)
+
+            ' A wrong password is refused against a stored one that is no hash, which stays as it is.
+            Ctl(frm, "cmbBoxUsers").SelectedIndex = 1
+            Ctl(frm, "txtBoxPassword").Text = "wrong"
+            Run(AddressOf Ctl(frm, "btnOk").PerformClick)
+            Assert.Equal(2, m_lstMessages.Count)
+            Assert.True(frm.Visible)
+            Using cn As New SqlClient.SqlConnection(sConn)
+                cn.Open()
+                Assert.Equal("plain", New SqlClient.SqlCommand("select Password from [User] where Id=2", cn).ExecuteScalar())
+            End Using
+            Ctl(frm, "cmbBoxUsers").SelectedIndex = 0
 
             Ctl(frm, "txtBoxPassword").Text = "secret"
             Run(AddressOf Ctl(frm, "btnOk").PerformClick)
