@@ -19,7 +19,7 @@ Public Class QuaraLorTests
 
     <Fact>
     Public Sub Main_ListsPersonnelWithOnlineStateAndShowsEachOnesLog()
-        Dim sNodes As String = "", iRows As Integer = -1, sForm As String = "", sMatrix As String = "", iEmptyDateMsgs As Integer = -1
+        Dim sNodes As String = "", iChecked As Integer = -1, iRows As Integer = -1, sForm As String = "", sMatrix As String = "", iEmptyDateMsgs As Integer = -1
         Dim forms = OfficeDb.WithForms(Sub() Call New QuaraLor.clsQuaraLor().Main(cs, 1, "pw1"),
             Sub(f)
                 If TypeOf f IsNot QuaraLor.frmPersonnelState Then f.Close() : Exit Sub
@@ -27,6 +27,10 @@ Public Class QuaraLorTests
                 For Each n As TreeNode In tv.Nodes
                     sNodes &= n.Text & ":" & n.ImageIndex & ";"
                 Next
+                ' Both checked: the log of both.
+                tv.Nodes(0).Checked = True : tv.Nodes(1).Checked = True
+                iChecked = OfficeDb.Ctl(Of DataGridView)(f, "dg1").Rows.Count
+                tv.Nodes(0).Checked = False : tv.Nodes(1).Checked = False
                 tv.SelectedNode = tv.Nodes(1)
                 Dim dg As DataGridView = OfficeDb.Ctl(Of DataGridView)(f, "dg1")
                 iRows = dg.Rows.Count
@@ -44,6 +48,7 @@ Public Class QuaraLorTests
                 f.Close()
             End Sub)
         Assert.Equal("Ali X:1;Reza X:0;", sNodes)
+        Assert.Equal(3, iChecked)
         Assert.Equal(2, iRows)
         Assert.Equal("phones", sForm)
         ' Columns: name, then one per form in the log (phones, this report as Ali opened it); last row totals.
