@@ -530,8 +530,8 @@ Public Class frmTelleBex
                     Dim localCon As New TFCustomerAcceptance.clsLocalConnectionManager(g_strConnectionString)
                     localCon.LoginNumberPlus()
 
-                    Dim elriRixntact As New Norvivex3ContactManager.clsNorvivex3ContactManager
-                    elriRixntact.Main(g_strConnectionString, g_strUserId, g_iUserId, GetDatabasePassword(cmbBoxUsers.Text, txtBoxPassword.Text))
+                    Dim contactManager As New Norvivex3ContactManager.clsNorvivex3ContactManager
+                    contactManager.Main(g_strConnectionString, g_strUserId, g_iUserId, GetDatabasePassword(cmbBoxUsers.Text, txtBoxPassword.Text))
 
                 Else
                     Me.Close()
