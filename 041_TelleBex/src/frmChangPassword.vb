@@ -43,8 +43,6 @@ Public Class frmChangPassword
     End Function
 
     Private Function HashPassword(ByVal strPass As String) As String
-        Dim strTemp As String = ""
-        strTemp = clsHSA.ComputeHash(strPass, "SHA256", Nothing)
-        Return (strTemp)
+        Return clsHSA.ComputeHash(strPass, "SHA256", Nothing)
     End Function
 End Class
