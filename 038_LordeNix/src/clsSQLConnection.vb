@@ -83,7 +83,7 @@ Next_Try:
                         End If
                         cnn.ConnectionString = sConnectionString
                         cnn.Open()
-                    ElseIf i < 4 Then
+                    ElseIf cnn.State <> ConnectionState.Open AndAlso i < 4 Then
                         cnn.Close()
                         GoTo Next_Try
                     End If
