@@ -371,7 +371,7 @@ Public Class repPersonnelStrap
                     tLbl = lblHourSum
                     tLbl.Text = tLbl.Text - .Cells("ساعت کار").Value
                     tLbl = lblSalarySum
-                    tLbl.Text = tLbl.Text - .Cells("حقوق").Value
+                    tLbl.Text = IIf(tLbl.Text = "", "0", tLbl.Text) - .Cells("حقوق").Value
                     tLbl = lblWorkDateNo
                     tLbl.Text = tLbl.Text - .Cells("تعدادروز").Value
                     ' Only hours above iWH count as overtime. For example, with iWH = 176 and a
