@@ -200,6 +200,8 @@ Public Class repPersonnelStrap
             e.Result = DT
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\bwOffLineCallInfo_DoWork", "", "", 7, 0, "", True, 0)
+        Finally
+            If cn IsNot Nothing Then cn.Close()
         End Try
     End Sub
 
