@@ -303,8 +303,9 @@ Public Class NorvivexWebSiteUpdater
     ''' taken as relative to norvivexFolder.
     ''' </summary>
     Private Sub CopyCartablFiles()
+        Dim myConnection As SqlConnection = Nothing
         Try
-            Dim myConnection As New SqlConnection(strSQLConnectionString)
+            myConnection = New SqlConnection(strSQLConnectionString)
             Dim myCommand As New SqlCommand("SELECT chFilePath FROM tblIMS_Work where iCartablId <> 0 and bDelete <> 1 and chFilePath <> ''", myConnection)
             myConnection.Open()
             Dim myDataReader As SqlDataReader = myCommand.ExecuteReader()
@@ -319,7 +320,9 @@ Public Class NorvivexWebSiteUpdater
                     If Trim(myDataReader.Item(counter).ToString) <> "" Then
                         sourceFile = norvivexFolder & myDataReader.Item(counter).ToString
                         destinationFile = norvivexFolder & "\NorvivexWebFiles\CartablFiles\" & myDataReader.Item(counter).ToString
-                        My.Computer.FileSystem.CopyFile(sourceFile, destinationFile, True)
+                        If File.Exists(sourceFile) Then
+                            My.Computer.FileSystem.CopyFile(sourceFile, destinationFile, True)
+                        End If
                     End If
                 Next
             Loop
@@ -328,6 +331,8 @@ Public Class NorvivexWebSiteUpdater
             myConnection.Close()
 
         Catch ex As Exception
+        Finally
+            If myConnection IsNot Nothing Then myConnection.Close()
         End Try
     End Sub
 
