@@ -34,5 +34,7 @@ Public Class NorreRenTests
     Public Sub Init_UnknownMessage_SaysNotFound()
         Dim c As New clNorreRen()
         Assert.Equal(1, OfficeDb.WithMessages(Sub() Assert.False(c.Init(Cs, 1, "", "select 99"))))
+        ' Main shows only that box, not an empty message dialog after it.
+        Assert.Equal(1, OfficeDb.WithMessages(Sub() c.Main(Cs, 1, "", "select 99")))
     End Sub
 End Class
