@@ -39,6 +39,15 @@ Public Class VelnoLorTests
                                                        OfficeDb.Ctl(s, "btnSearch").PerformClick()
                                                    End Sub)
         Assert.Equal({"call bank"}, f.dgWork.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(7).Value)))
+        ' Only unfinished works, not only all users' requests, and a product name typed but not looked up.
+        Shown.Run(Sub() f.btnSearch.PerformClick(), Sub(s)
+                                                       CType(OfficeDb.Ctl(s, "chBoxAllUser"), CheckBox).Checked = False
+                                                       CType(OfficeDb.Ctl(s, "chBoxFinished"), CheckBox).Checked = False
+                                                       OfficeDb.Ctl(s, "cmbBoxProductName").Text = "modem"
+                                                       OfficeDb.Ctl(s, "txtBoxDescription").Text = "bank"
+                                                       OfficeDb.Ctl(s, "btnSearch").PerformClick()
+                                                   End Sub)
+        Assert.Equal({"call bank"}, f.dgWork.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(7).Value)))
         f.Close()
     End Sub
 End Class
