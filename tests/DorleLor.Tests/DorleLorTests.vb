@@ -66,6 +66,37 @@ Public Class DorleLorTests
         f.Dispose()
     End Sub
 
+    ' Sima's slips: month 1 hidden, month 2 with no salary, so the salary total shows blank.
+    <Fact>
+    Public Sub Report_HidesAndUnhidesSlipsWhileTheSalaryTotalIsBlank()
+        OfficeDb.AddUser(cs, 3, "pw3", "Sima", False)
+        For Each v In {"10,3,1,20,150,2000,1", "11,3,2,0,0,0,0"}
+            OfficeDb.Run(cs, "insert into tblIMS_PersonnelStrap (iId,iUserId,iMonth,iWorkDateNo,iHourSum,iSalary,bAccHidden,iYear,iHourPrice,iBaseSalary,iLateOkNo,iLateNo,iEndOkNo,iEndNo,iDailyWorkOkNo,iDailyWorkNo,iKartOkNo,iKartNo,iParticularDayNo,iIncreaseHour,iEidi) values (" & v & ",1404,0,0,0,0,0,0,0,0,0,0,0,0,0)")
+        Next
+        Try
+            Dim f As DorleLor.repPersonnelStrap = NewReport("~bFullAccess|3~")
+            f.Fill_U()
+            OfficeDb.Ctl(Of RadioButton)(f, "rbPersonnel").Checked = True
+            OfficeDb.Ctl(Of RadioButton)(f, "rbAll").Checked = True
+            OfficeDb.Ctl(Of ComboBox)(f, "cmbUCd").SelectedItem = "3"
+            WaitForReport(f)
+            Dim dg As DataGridView = OfficeDb.Ctl(Of DataGridView)(f, "dgRep")
+            Assert.Equal("", OfficeDb.Ctl(Of Label)(f, "lblSalarySum").Text)
+            Try
+                dg.Rows(1).Cells("م").Value = True
+            Catch ex As ArgumentOutOfRangeException
+            End Try
+            WaitForReport(f)
+            Assert.Equal("True", New DalteZa.clsGenaral().GeneralQuery_asM(0, cs, "select bAccHidden M from tblIMS_PersonnelStrap where iId=11"))
+            dg.Rows(0).Cells("م").Value = False
+            Assert.Equal("False", New DalteZa.clsGenaral().GeneralQuery_asM(0, cs, "select bAccHidden M from tblIMS_PersonnelStrap where iId=10"))
+            Assert.Equal("2000", OfficeDb.Ctl(Of Label)(f, "lblSalarySum").Text)
+            f.Dispose()
+        Finally
+            OfficeDb.Run(cs, "delete from tblIMS_PersonnelStrap where iUserId=3")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Report_OfOnePersonRefusedUntilOneIsChosen()
         Dim f As DorleLor.repPersonnelStrap = NewReport("~bFullAccess|3~")
