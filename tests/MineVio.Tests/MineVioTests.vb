@@ -38,6 +38,12 @@ Public Class MineVioTests
         OfficeDb.Run(cs, "insert into tblIMS_Version (iId,chProjectName,chFilePath) values (2,'IMS','" & Dir & "/data/')")
         OfficeDb.Run(cs, "insert into tblIMS_GroupComponentProduct (iId,chName,iParentId,iType,bActive,iPrice,bService,bWebShow,chPic1,chPic2,chNote) values (1,'Phone',0,1,1,100,0,1,'a.png','','it''s new'),(2,'Hidden',0,1,1,5,0,0,'','','')")
         OfficeDb.Run(cs, "insert into tblIMS_WebInf1 (iId,iProductId,chNote) values (1,1,'note')")
+        ' A product whose first picture and a work whose file are missing, each before one that is there.
+        File.WriteAllText(Dir & "/data/product/b.png", "png b")
+        File.WriteAllText(Dir & "/data/c.txt", "work file")
+        OfficeDb.Run(cs, "insert into tblIMS_GroupComponentProduct (iId,chName,iParentId,iType,bActive,iPrice,bService,bWebShow,chPic1,chPic2,chNote) values (3,'Old',0,1,1,5,0,0,'gone.png','b.png','')")
+        OfficeDb.Run(cs, "insert into tblIMS_Work (iId,iRow,iUserId,chWorkTime,dWork,iPId,chDes,iCPId,bDelete,chDay,bFinish,chAlarmDate,chWorkDate,bSee,CallId,chFilePath,bAlarmSee,chAlarmTime,chKartablCd,iCartablId,SerialNumber,ProductId) values " &
+                     "(1,1,1,'10:00','2024-03-20',1,'old',1,0,'x',0,'','1403/01/01',0,'','lost.txt',0,'','',1,'',0),(2,1,1,'10:00','2024-03-20',1,'new',1,0,'x',0,'','1403/01/01',0,'','c.txt',0,'','',1,'',0)")
         Directory.CreateDirectory(Dir & "/ftp")
         Dim sHost As String = "127.0.0.1:" & Start("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.1 -p {port} -w -d " & Dir & "/ftp -u web -P pw")
 
@@ -57,6 +63,8 @@ Public Class MineVioTests
         update()
         Assert.Equal(18, lst.Items.Count)
         Assert.Equal("png", File.ReadAllText(Dir & "/ftp/IMSImages/a.png"))
+        Assert.Equal("png b", File.ReadAllText(Dir & "/ftp/IMSImages/b.png"))
+        Assert.Equal("work file", File.ReadAllText(Dir & "/ftp/CartablFiles/c.txt"))
         Dim ds As New DataSet
         ds.ReadXml(Dir & "/ftp/App_Data/NorvivexWebDatabase.mdb")
         Assert.Equal("Phone", ds.Tables("tblIMS_GroupComponentProduct").Rows.Cast(Of DataRow).Single()("chName"))
