@@ -36,7 +36,7 @@ Public Class frmMessageInfo
 
     Private Sub btnSaveComment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveComment.Click
         ' If Init never ran, Tag is Nothing and the click does nothing.
-        If Me.Tag Is Nothing OrElse Me.Tag.ToString.Length = 0 OrElse Me.Tag.ToString.Length = 0 Then Exit Sub
+        If Me.Tag Is Nothing OrElse Me.Tag.ToString.Length = 0 Then Exit Sub
         Dim mm As LordeNix.clsSQLConnection = New LordeNix.clsSQLConnection
         Dim sqlConn As Data.SqlClient.SqlConnection
 
