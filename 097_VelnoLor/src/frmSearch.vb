@@ -102,8 +102,6 @@ Public Class frmSearch
         cmbBoxUsersName.Enabled = chBoxRequest.Checked
         chBoxAllUser.Checked = chBoxRequest.Checked
 
-        Exit Sub
-
     End Sub
 
     Private Sub chBoxAllUser_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chBoxAllUser.CheckedChanged
@@ -191,17 +189,17 @@ Public Class frmSearch
 
         If Me.txtBoxSerialNumber.Text.Length > 0 Then
             If strSearch.Length > 0 Then strSearch += " and "
-            strSearch += " W.SerialNumber like '%" & Me.txtBoxSerialNumber.Text.ToString.Replace("'", "''") & "%'"
+            strSearch += " W.SerialNumber like '%" & Me.txtBoxSerialNumber.Text.Replace("'", "''") & "%'"
         End If
 
         If Me.cmbBoxProductName.Text.Length > 0 And Me.cmbBoxProductId.Text.Length > 0 Then
             If strSearch.Length > 0 Then strSearch += " and "
-            strSearch += " W.ProductId = " & Me.cmbBoxProductId.Text.ToString
+            strSearch += " W.ProductId = " & Me.cmbBoxProductId.Text
         End If
 
         If Me.txtBoxDescription.Text.Length > 0 Then
             If strSearch.Length > 0 Then strSearch += " and "
-            strSearch += " W.chDes like '%" & Me.txtBoxDescription.Text.ToString.Replace("'", "''") & "%' "
+            strSearch += " W.chDes like '%" & Me.txtBoxDescription.Text.Replace("'", "''") & "%' "
         End If
 
         If cmbBoxCompanyPersonName.Text.Length > 0 And cmbBoxCompanyPersonId.Text.Length > 0 Then
