@@ -364,23 +364,18 @@ Public Class repPersonnelStrap
                 Exit Sub
             End If
             Dim iI As Integer = e.RowIndex, iC As Integer = 1, sRes As String
-            Dim tLbl As Label
             Dim tGen As New DalteZa.clsGenaral
             With dgRep.Rows(iI)
 
                 If .Cells("م").Value Then
                     .DefaultCellStyle.BackColor = Color.Pink
-                    tLbl = lblHourSum
-                    tLbl.Text = tLbl.Text - .Cells("ساعت کار").Value
-                    tLbl = lblSalarySum
-                    tLbl.Text = IIf(tLbl.Text = "", "0", tLbl.Text) - .Cells("حقوق").Value
-                    tLbl = lblWorkDateNo
-                    tLbl.Text = tLbl.Text - .Cells("تعدادروز").Value
+                    lblHourSum.Text = lblHourSum.Text - .Cells("ساعت کار").Value
+                    lblSalarySum.Text = IIf(lblSalarySum.Text = "", "0", lblSalarySum.Text) - .Cells("حقوق").Value
+                    lblWorkDateNo.Text = lblWorkDateNo.Text - .Cells("تعدادروز").Value
                     ' Only hours above iWH count as overtime. For example, with iWH = 176 and a
                     ' row of 190 hours, 14 comes off the overtime label.
                     If .Cells("ساعت کار").Value > iWH Then
-                        tLbl = lblIncreaseHour
-                        tLbl.Text = tLbl.Text - (.Cells("ساعت کار").Value - iWH)
+                        lblIncreaseHour.Text = lblIncreaseHour.Text - (.Cells("ساعت کار").Value - iWH)
                     End If
                     ' Hiding re-runs the whole report, so the label arithmetic above is replaced
                     ' by freshly computed totals. Un-hiding below does not refresh and instead
@@ -389,15 +384,11 @@ Public Class repPersonnelStrap
                     btnRefresh_Click(sender, e)
                 Else
                     .DefaultCellStyle.BackColor = Color.White
-                    tLbl = lblHourSum
-                    tLbl.Text = tLbl.Text + .Cells("ساعت کار").Value
-                    tLbl = lblSalarySum
-                    tLbl.Text = IIf(tLbl.Text = "", "0", tLbl.Text) + .Cells("حقوق").Value
-                    tLbl = lblWorkDateNo
-                    tLbl.Text = tLbl.Text + .Cells("تعدادروز").Value
+                    lblHourSum.Text = lblHourSum.Text + .Cells("ساعت کار").Value
+                    lblSalarySum.Text = IIf(lblSalarySum.Text = "", "0", lblSalarySum.Text) + .Cells("حقوق").Value
+                    lblWorkDateNo.Text = lblWorkDateNo.Text + .Cells("تعدادروز").Value
                     If .Cells("ساعت کار").Value > iWH Then
-                        tLbl = lblIncreaseHour
-                        tLbl.Text = tLbl.Text + (.Cells("ساعت کار").Value - iWH)
+                        lblIncreaseHour.Text = lblIncreaseHour.Text + (.Cells("ساعت کار").Value - iWH)
                     End If
                     iC = 0
                     sRes = tGen.ExecuteQuery(iUserId, sConnect, "update tblIMS_PersonnelStrap set bAccHidden=" & iC & " where iId=" & CInt(.Cells("iId").Value))
