@@ -274,7 +274,7 @@ Public Class NorvivexWebSiteUpdater
             End If
 
             Do While (myDataReader.Read())
-                For counter As Object = 0 To myDataReader.FieldCount - 1
+                For counter As Integer = 0 To myDataReader.FieldCount - 1
                     ' Both picture columns are handled the same way. Each value is a file name
                     ' relative to the product folder.
                     If Trim(myDataReader.Item(counter).ToString) <> "" Then
@@ -316,7 +316,7 @@ Public Class NorvivexWebSiteUpdater
             End If
 
             Do While (myDataReader.Read())
-                For counter As Object = 0 To myDataReader.FieldCount - 1
+                For counter As Integer = 0 To myDataReader.FieldCount - 1
                     If Trim(myDataReader.Item(counter).ToString) <> "" Then
                         sourceFile = norvivexFolder & myDataReader.Item(counter).ToString
                         destinationFile = norvivexFolder & "\NorvivexWebFiles\CartablFiles\" & myDataReader.Item(counter).ToString
