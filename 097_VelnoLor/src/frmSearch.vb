@@ -182,7 +182,7 @@ Public Class frmSearch
             End If
         End If
 
-        If Me.txtBoxCartabl.Text.Length > 0 Then
+        If Me.txtBoxCartabl.Text.Length > 0 And Me.txtBoxCartabl.Tag IsNot Nothing Then
             If strSearch.Length > 0 Then strSearch += " and "
             strSearch += " W.iCartablId = " & Me.txtBoxCartabl.Tag.ToString
         End If
