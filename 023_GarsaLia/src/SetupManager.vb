@@ -40,7 +40,7 @@ Public Class clsReadFiles
         ElseIf c = eCommand.eFile Then
             ReadFile(strPath.Substring(0, strPath.LastIndexOf(My.Computer.FileSystem.GetFileInfo(strPath).Name, StringComparison.Ordinal)), m_strTartgetDir, My.Computer.FileSystem.GetFileInfo(strPath).Name, iOrder, strIDRoot)
         ElseIf c = eCommand.eJustContent Then
-            ReadContentOfFolder(strPath.Replace(My.Computer.FileSystem.GetFileInfo(strPath).Name, ""), m_strTartgetDir, My.Computer.FileSystem.GetFileInfo(strPath).Name, iOrder, strIDRoot)
+            ReadContentOfFolder(strPath.Substring(0, strPath.LastIndexOf(My.Computer.FileSystem.GetFileInfo(strPath).Name, StringComparison.Ordinal)), m_strTartgetDir, My.Computer.FileSystem.GetFileInfo(strPath).Name, iOrder, strIDRoot)
         End If
 
     End Sub
