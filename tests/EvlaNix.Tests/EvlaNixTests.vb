@@ -97,6 +97,21 @@ Public Class EvlaNixTests
         f.Dispose()
     End Sub
 
+    ' Reworking the slip (btnNewStrap) pays the hours at the hourly amount the slip shows, not at
+    ' the overtime rate of the salary row.
+    <Fact>
+    Public Sub PaySlip_ReworkPaysTheSlipsHourlyAmount()
+        OfficeDb.Run(cs, "update tblIMS_PersonnelSalary set iIncreaseHour=1500 where iId=1")
+        Try
+            Dim f = Open(2)
+            OfficeDb.WithForms(Sub() OfficeDb.Fire(f, "btnNewStrap_Click"))
+            Assert.Contains("|مبلغ ساعتی|1000|" & vbLf & "|ساعت کاری|20.5|" & vbLf & "|قسمت1:حقوق|20500|", Grid(f, "dgStrap"))
+            f.Dispose()
+        Finally
+            OfficeDb.Run(cs, "update tblIMS_PersonnelSalary set iIncreaseHour=0 where iId=1")
+        End Try
+    End Sub
+
     ' Editing Ali's clock-out saves the row and its duration; a wrong time format is refused.
     <Fact>
     Public Sub Attendance_EditSavesTimeAndRefusesBadFormat()
@@ -107,6 +122,21 @@ Public Class EvlaNixTests
         OfficeDb.WithForms(Sub() dg.Rows(0).Cells("chOut").Value = "17:15")
         Assert.Equal("17:15|08:15", New DalteZa.clsGenaral().GeneralQuery_asM(0, cs, "select chOut M1,chDef M2 from tblIMS_PersonnelTime where iId=4", 2).ToString.TrimEnd("~"))
         f.Dispose()
+    End Sub
+
+    ' Ali's on-time arrival edited to a late one counts once as late; no approval is taken back.
+    <Fact>
+    Public Sub Attendance_ArrivalMadeLateCountsAsLate()
+        Dim f = Open(1)
+        Try
+            Dim dg As DataGridView = OfficeDb.Ctl(Of DataGridView)(f, "dgTime")
+            OfficeDb.WithForms(Sub() dg.Rows(0).Cells("chIn").Value = "09:30")
+            Assert.Equal("09:30", Q("select chIn M from tblIMS_PersonnelTime where iId=4"))
+            Assert.Equal({"1", "0"}, {OfficeDb.Ctl(Of TextBox)(f, "txtLateNo").Text, OfficeDb.Ctl(Of TextBox)(f, "txtLateOkNo").Text})
+        Finally
+            f.Dispose()
+            OfficeDb.Run(cs, "update tblIMS_PersonnelTime set chIn='09:00' where iId=4")
+        End Try
     End Sub
 
     ' From the slip: the month's invoices (TeltaRo), the leave calculator (JalveNix) and the print preview.
