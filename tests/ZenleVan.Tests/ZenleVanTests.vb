@@ -79,6 +79,16 @@ Public Class ZenleVanTests
         f.Close()
     End Sub
 
+    ' End of work ticked without its date (and no user name typed): one message, nothing saved.
+    <Fact>
+    Public Sub Save_RefusesAnEndOfWorkWithoutItsDate()
+        Dim f = Open()
+        CType(Ctl(f, "chkEndWork"), CheckBox).Checked = True
+        Assert.Equal("Form;", NewStaff(f, "Rahimi", "Sara"))
+        Assert.Equal("Z1", Q("select iId M from tblIMS_CompanyPerson where chName='Rahimi'"))
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub F6_FindsStaffByPartOfNameAndGroupsSplitFormerStaff()
         Dim f = Open()
