@@ -253,4 +253,20 @@ Public Class GarsaLiaTests
             Directory.Delete(sDir, True)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub SetupCopiesAFolderWhoseNameStartsItsParentsName()
+        Dim sRoot As String = Node("Pkg" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Dim sParent As String = Path.Combine(Path.GetTempPath(), "Docs" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Directory.CreateDirectory(Path.Combine(sParent, "Docs"))
+        File.WriteAllText(Path.Combine(sParent, "Docs", "a.txt"), "x")
+        Dim sDir As String = Path.Combine(Bin, "Setup", Row(sRoot).m_strData)
+        Try
+            Call New GarsaLia.clsReadFiles().Main(GarsaLia.clsReadFiles.eCommand.eFolderContent, Cs, Path.Combine(sParent, "Docs"), sRoot, Row(sRoot).m_strData, 2)
+            Assert.True(File.Exists(Path.Combine(sDir, "Docs", "a.txt")))
+        Finally
+            Directory.Delete(sParent, True)
+            If Directory.Exists(sDir) Then Directory.Delete(sDir, True)
+        End Try
+    End Sub
 End Class
