@@ -10,7 +10,7 @@ Imports System.IO
 ''' assembly, and records each copied folder and file as rows in the framework table TelsaFrameWork.
 ''' </summary>
 Public Class clsReadFiles
-    Private m_strElriRixnnection As String
+    Private m_strElriRixConnection As String
     Private m_NorvivexDBMng As clsNorvivexFramWork
     Private m_strTartgetDir As String
     ''' <summary>
@@ -30,8 +30,8 @@ Public Class clsReadFiles
     ''' </summary>
     Public Sub Main(ByVal c As eCommand, ByVal strConnection As String, ByVal strPath As String, ByVal strIDRoot As String, ByVal strDataRoot As String, ByVal iOrder As Integer)
         Dim strError As String = ""
-        m_strElriRixnnection = strConnection
-        m_NorvivexDBMng = New clsNorvivexFramWork(m_strElriRixnnection)
+        m_strElriRixConnection = strConnection
+        m_NorvivexDBMng = New clsNorvivexFramWork(m_strElriRixConnection)
         CreateTargetDirectory(strDataRoot)
         If c = eCommand.eFolderContent Then
             ' The path is split into a parent and a last name, so "C:\Data\Pkg" gives "C:\Data\"
