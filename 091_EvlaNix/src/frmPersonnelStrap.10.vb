@@ -10,12 +10,12 @@ Partial Public Class frmPersonnelStrap
 
     Private Sub btnNewStrap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewStrap.Click
         Dim iUd As Integer
-        Dim ddd As Integer
+        Dim iPart As Integer
         Dim udRw As String
 
-        Dim iFooD As Integer
+        Dim iParticularDays As Integer
 
-        iFooD = Val(txtParticularDayNo.Text)
+        iParticularDays = Val(txtParticularDayNo.Text)
 
 
         If dgStrap.Rows.Count < 2 Then Exit Sub
@@ -24,7 +24,7 @@ Partial Public Class frmPersonnelStrap
         ' Read before the loop changes any row, so later cases use the second-to-last row's
         ' original value.
         iMohtaviat = dgStrap.Rows.Item(dgStrap.Rows.Count - 2).Cells("col2").Value
-        ddd = 1
+        iPart = 1
         Try
             ' Stays 1 while the cells below are written and is set back to 0 in Finally, even when
             ' an exception is thrown.
@@ -39,16 +39,16 @@ Partial Public Class frmPersonnelStrap
             Next
 
             ' Each special day takes 12 hours off the worked hours, e.g. 3 days lower 180 to 144.
-            HoursBox.Text = Val(HoursBox.Text) - (iFooD * 12)
+            HoursBox.Text = Val(HoursBox.Text) - (iParticularDays * 12)
 
-            If iFooD > 0 And CodeBox.Visible = True Then CodeBox.Text = Val(CodeBox.Text) - (iFooD * 12)
-            Dim iSaat As Integer
+            If iParticularDays > 0 And CodeBox.Visible = True Then CodeBox.Text = Val(CodeBox.Text) - (iParticularDays * 12)
+            Dim iHourRate As Integer
             ' The increased hourly rate is used when it is non-zero; otherwise the base rate is
             ' used.
             If dgSalary.Rows.Item(0).Cells("coliIncreaseHour").Value = 0 Then
-                iSaat = dgSalary.Rows.Item(0).Cells("coliHour").Value
+                iHourRate = dgSalary.Rows.Item(0).Cells("coliHour").Value
             Else
-                iSaat = dgSalary.Rows.Item(0).Cells("coliIncreaseHour").Value
+                iHourRate = dgSalary.Rows.Item(0).Cells("coliIncreaseHour").Value
             End If
             ' Captured before any row is added, then copied into the new description row.
             udRw = dgStrap.Rows.Item(dgStrap.Rows.Count - 1).Cells("col2").Value
@@ -64,30 +64,30 @@ Partial Public Class frmPersonnelStrap
                         Case "اضافه کاری"
                             .Cells("col2").Value = Val(CodeBox.Text)
                         Case "اضافه حقوق"
-                            .Cells("col1").Value = "قسمت " & ddd & ": اضافه حقوق "
-                            .Cells("col2").Value = (Val(CodeBox.Text) * iSaat)
-                            ddd = ddd + 1
+                            .Cells("col1").Value = "قسمت " & iPart & ": اضافه حقوق "
+                            .Cells("col2").Value = (Val(CodeBox.Text) * iHourRate)
+                            iPart = iPart + 1
 
                         Case "مبلغ ساعتی"
-                            iSaat = .Cells("col2").Value
+                            iHourRate = .Cells("col2").Value
                         Case "ساعت کاری"
 
                         Case "حقوق"
                             .Cells("col1").Value = "قسمت" & 1 & ":" & "حقوق"
-                            ddd = ddd + 1
+                            iPart = iPart + 1
 
                             ' Minutes become a fraction of an hour rounded to one decimal, e.g.
                             ' 160 h 30 min at a rate of 1000 gives 160500.
-                            .Cells("col2").Value = iSaat * Math.Round((Val(HoursBox.Text) + (Val(MinutesBox.Text) / 60)), 1)
+                            .Cells("col2").Value = iHourRate * Math.Round((Val(HoursBox.Text) + (Val(MinutesBox.Text) / 60)), 1)
 
                         Case "دریافتی تومان"
-                            If iFooD > 0 Then
-                                .Cells("col1").Value = "قسمت" & ddd & ": "
-                                ddd = ddd + 1
+                            If iParticularDays > 0 Then
+                                .Cells("col1").Value = "قسمت" & iPart & ": "
+                                iPart = iPart + 1
                                 If .Cells("col2").Value <> iMohtaviat Then
                                     .Cells("col2").Value = iMohtaviat - .Cells("col2").Value
                                 Else
-                                    .Cells("col2").Value = (iFooD * 12) * iSaat
+                                    .Cells("col2").Value = (iParticularDays * 12) * iHourRate
                                 End If
 
                                 ' A row must already follow this one; if none does, the exception
@@ -105,8 +105,8 @@ Partial Public Class frmPersonnelStrap
                             ' InStr returns the match position, and any non-zero position counts
                             ' as True.
                             If InStr(.Cells("col1").Value, "اضافه: ") Then
-                                .Cells("col1").Value = Replace(.Cells("col1").Value, "اضافه: ", "قسمت" & ddd & ": ")
-                                ddd = ddd + 1
+                                .Cells("col1").Value = Replace(.Cells("col1").Value, "اضافه: ", "قسمت" & iPart & ": ")
+                                iPart = iPart + 1
                             End If
                     End Select
 
