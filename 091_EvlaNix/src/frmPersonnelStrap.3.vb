@@ -183,6 +183,6 @@ So:
         Dim clsPersonnelTime As New DalteZa.clsPersonnelTime
         ' The card number and filter are captured by Fill_dgTime when the worker starts.
         Dim args As Object() = DirectCast(e.Argument, Object())
-        e.Result = clsPersonnelTime.Load(iUserId, sConnect, CDbl(args(0)), CStr(args(1)))
+        e.Result = clsPersonnelTime.Load(iUserId, sConnect, args(0), args(1))
     End Sub
 End Class
