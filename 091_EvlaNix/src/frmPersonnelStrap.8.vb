@@ -111,8 +111,7 @@ Partial Public Class frmPersonnelStrap
             ' Saving replaces the slip: everything is written again under a fresh id from MaxNo,
             ' and an existing slip and its gratuity rows are deleted once that has succeeded.
 
-            Dim gen As New DalteZa.clsGenaral
-            iMaxPersonnelStrapId = gen.MaxNo(iUserId, sConnect, "iId", "tblIMS_PersonnelStrap")
+            iMaxPersonnelStrapId = GTools.MaxNo(iUserId, sConnect, "iId", "tblIMS_PersonnelStrap")
             ' A zero from MaxNo is treated as failure, before anything is inserted.
             If iMaxPersonnelStrapId = 0 Then Return False
 
