@@ -83,6 +83,20 @@ Public Class LandaLioTests
     End Sub
 
     <Fact>
+    Public Sub DeleteKey_CancelledKeepsTheRowInTheGrid()
+        Dim iCd As Integer = New DalteZa.cls_CdDes().Save(1, Cs, "tblIMS_City", "Kish")
+        Dim f As CdDesForm = Open(1, "pw", "City")
+        Dim g As DataGridView = OfficeDb.Ctl(f, "ResultGrid")
+        Dim r As DataGridViewRow = g.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells("CodeColumn").Value) = CStr(iCd))
+        g.CurrentCell = r.Cells("DescriptionColumn")
+        r.Selected = True
+        OfficeDb.WithForms(Sub() OfficeDb.Fire(g, "OnKeyDown", New KeyEventArgs(Keys.Delete)), Sub(m) m.DialogResult = DialogResult.Yes)
+        Assert.Equal(1, Count("select count(*) from tblIMS_City where iCd=" & iCd))
+        Assert.Contains(CStr(iCd), g.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells("CodeColumn").Value)))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub CityTelCd_SavesAndUpdatesCodesOfChosenProvince()
         Dim s As String = New DalteZa.clsPersonnelAccess().Search_ENameType(2, Cs)
         Dim f As New frmCityTelCd(Cs, 2, s)
