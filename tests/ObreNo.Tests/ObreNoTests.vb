@@ -35,6 +35,17 @@ Public Class ObreNoTests
         f.Close()
     End Sub
 
+    ' A meeting that runs past midnight ends at the next day's clock time, which the timer can meet.
+    <Fact>
+    Public Sub EndTime_PastMidnightIsTheNextDaysClockTime()
+        Dim f As frmMeeting = Open()
+        Dim t As DateTime = Now.AddMinutes(23 * 60 + 59)
+        OfficeDb.Ctl(f, "h3").Text = "23"
+        OfficeDb.Ctl(f, "m3").Text = "59"
+        Assert.Equal(t.Hour & ":" & t.Minute, OfficeDb.Ctl(f, "h2").Text & ":" & OfficeDb.Ctl(f, "m2").Text)
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub Timer_ShowsFinishPanelOnceAtEndTime()
         Dim f As frmMeeting = Open()
