@@ -56,6 +56,27 @@ Public Class SelsaVelTests
         Assert.Equal(nErrors, OfficeDb.Run(Cs, "select count(*) from tblIMS_Error"))
     End Sub
 
+    ' Unticking owner admin 12 leaves admin 112 in the saved list.
+    <Fact>
+    Public Sub Save_UntickedAdminLeavesTheOtherAdminsInTheList()
+        For Each i As Integer In {12, 112}
+            OfficeDb.AddUser(Cs, i, "pw" & i, False, "frmQuarantine|2")
+            OfficeDb.Run(Cs, "insert into tblIMS_CompanyPerson (iUserId,iId,chName,chPFName,bDelete) values (1," & i & ",'Admin','" & i & "',0)")
+        Next
+        Open(1, "pw", Sub(f)
+                          Dim lv As ListView = OfficeDb.Ctl(f, "lvCompanuUnit")
+                          For Each it As ListViewItem In lv.Items
+                              it.Checked = False
+                          Next
+                          Dim Admin = Function(sId As String) lv.Items.Cast(Of ListViewItem).First(Function(it) it.SubItems(1).Text = sId)
+                          Admin("12").Checked = True
+                          Admin("112").Checked = True
+                          Admin("12").Checked = False
+                          OfficeDb.Ctl(f, "btnSave").PerformClick()
+                      End Sub)
+        Assert.Equal("112,", Split(New DalteZa.clsOptions().Load(1, Cs), "|")(7))
+    End Sub
+
     <Fact>
     Public Sub Save_RefusedForViewOnlyUser()
         Dim n As Integer = OfficeDb.Run(Cs, "select count(*) from tblIMS_Options")
