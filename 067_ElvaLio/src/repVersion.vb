@@ -47,6 +47,8 @@ Public Class repVersion
             e.Result = dt
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\" & "bwLoad_DoWork", "", "", 7, 0, "", True, 0)
+        Finally
+            cn.Close()
         End Try
     End Sub
 
