@@ -406,6 +406,8 @@ Partial Public Class frmCartabl
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Text & "\btnRefresh2_Click", "", "", 7, 0, "", True, 0)
 
+        Finally
+            cn.Close()
         End Try
     End Sub
 
