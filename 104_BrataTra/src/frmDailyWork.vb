@@ -529,6 +529,8 @@ Public Class frmDailyWork
 
         Catch ex As Exception
             bug.Save(iUserId, sConnect, My.User.Name, Me.Text & "\txtCP_TextChanged", "", "", 7, 0, "", True, 0)
+        Finally
+            cn.Close()
         End Try
     End Sub
 
