@@ -83,7 +83,10 @@ Public Class SelsaVelTests
         Open(2, "pw2", Sub(f)
                            OfficeDb.Ctl(f, "nMaxQNo").Value = 9
                            OfficeDb.Ctl(f, "btnSave").PerformClick()
+                           OfficeDb.Ctl(f, "txtBoxDollerPrice").Text = "60000"
+                           OfficeDb.Fire(f, "btnDollorPrice_Click")
                        End Sub)
         Assert.Equal(n, OfficeDb.Run(Cs, "select count(*) from tblIMS_Options"))
+        Assert.Equal(50000, OfficeDb.Run(Cs, "select DollarPrice from tblIMS_GroupComponentProduct where iId=1"))
     End Sub
 End Class
