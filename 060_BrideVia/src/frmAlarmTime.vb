@@ -41,7 +41,6 @@ Public Class frmAlarmTime
             Tag += 1
             lblNo.Text = "یادآوری:" & Tag
             Dim w As Integer = Tag
-            Tag = Tag
             ' Reminders stack in columns of six rows, 100 pixels apart. The 8th gets w = 2, Top =
             ' 200, Left = Width + 20.
             Select Case Tag
