@@ -33,16 +33,16 @@ Public Class repVersion
 
     Private Sub bwLoad_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwLoad.DoWork
         Dim sQuery As String
-        Dim Adappter As SqlDataAdapter
+        Dim Adapter As SqlDataAdapter
         Dim dt As DataTable
         Try
             cn = Connect.ConnectDB(sConnect)
             sQuery = "select chVersion نسخه,chMsg تغییرات from tblIMS_Version order by iId desc"
             cmd = New SqlCommand(sQuery, cn)
-            Adappter = New SqlDataAdapter
+            Adapter = New SqlDataAdapter
             dt = New DataTable()
-            Adappter.SelectCommand = cmd
-            Adappter.Fill(dt)
+            Adapter.SelectCommand = cmd
+            Adapter.Fill(dt)
 
             e.Result = dt
         Catch ex As Exception
