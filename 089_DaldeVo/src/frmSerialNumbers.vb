@@ -149,7 +149,6 @@ Public Class frmSerialNumbers
     End Function
 
     Private Sub LoadWithoutPack()
-        Dim lSerialNo As Long
         Dim TblSNs As New DataSet
         GVal.g_DatabaseMng.Get_tblWithoutPackSNs(TblSNs, m_lStuffID)
         Try
@@ -176,7 +175,6 @@ Public Class frmSerialNumbers
 #Region "tblstore_Sn"
     Private Sub LoadPackSNs()
         Dim TblSns As New DataSet
-        Dim lSerialNo As Long
         GVal.g_DatabaseMng.Get_tblPackSNs(TblSns, m_lStuffID)
         Try
             If TblSns.Tables(0).Rows.Count <> 0 Then
