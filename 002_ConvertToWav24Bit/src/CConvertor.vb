@@ -682,7 +682,7 @@ Public Class CConvertor
             Dim fileRaw As FileInfo = New FileInfo(strRaw16)
             Dim fileWAV24Bit As FileInfo = New FileInfo(strWav24)
             RawStream = fileRaw.OpenRead()
-            Wav24BitStream = fileWAV24Bit.OpenWrite()
+            Wav24BitStream = fileWAV24Bit.Open(FileMode.Create, FileAccess.Write)
             'Get File Length
             Dim nRawBytes As Long
             nRawBytes = My.Computer.FileSystem.GetFileInfo(strRaw16).Length
@@ -725,7 +725,7 @@ Public Class CConvertor
             Dim fileRaw As FileInfo = New FileInfo(strRaw16)
             Dim fileWAV16Bit As FileInfo = New FileInfo(strWav16)
             RawStream = fileRaw.OpenRead()
-            Wav16Stream = fileWAV16Bit.OpenWrite()
+            Wav16Stream = fileWAV16Bit.Open(FileMode.Create, FileAccess.Write)
 
             'get file Length
             nRawBytes = My.Computer.FileSystem.GetFileInfo(strRaw16).Length
