@@ -56,7 +56,28 @@ Public Class ConvertorTests
         Dim samples = Enumerable.Range(0, 13).Select(Function(k) CInt(BitConverter.ToInt16(w, 68 + 3 * k + 1))).ToArray()
         Assert.Equal({0, 100, 200, 300, 400, 500, 600, 300, 0, -300, -600, -900, -1200}, samples)
         Assert.Equal("fact", Encoding.ASCII.GetString(w, 68 + 39, 4))
+        Assert.Equal(13, Int32At(w, 68 + 39 + 8))
         Assert.Equal(w.Length, 68 + 39 + 12)
+    End Sub
+
+    ' Each conversion replaces a longer file left at the output path by an earlier one.
+    <Fact>
+    Public Sub RewritesALongerOutputWhole()
+        Dim raw1 = Raw(), outp = ""
+        Assert.Equal(0, New CConvertor().ConverWavFormat(raw1, outp, TPcmType.Pcm24Bit, 48000))
+        Assert.Equal(0, New CConvertor().ConverWavFormat(raw1, outp, TPcmType.Pcm24Bit, 8000))
+        Assert.Equal(9 + 80, New FileInfo(outp).Length)
+        Assert.Equal(0, New CConvertor().ConverWavFormat(raw1, outp, TPcmType.Pcm16Bit, 8000))
+        Assert.Equal(50, New FileInfo(outp).Length)
+    End Sub
+
+    ' A rate other than 8000 or 48000, and a raw file cut inside a sample, are reported as failed.
+    <Fact>
+    Public Sub ReportsUnsupportedRateAndOddLengthAsFailed()
+        Assert.Equal(1, New CConvertor().ConverWavFormat(Raw(), "", TPcmType.Pcm24Bit, 44100))
+        Dim odd = Raw()
+        File.WriteAllBytes(odd, New Byte() {0, 0, &H58, 2, &H50})
+        Assert.Equal(1, New CConvertor().ConverWavFormat(odd, "", TPcmType.Pcm24Bit, 48000))
     End Sub
 
     <Fact>
