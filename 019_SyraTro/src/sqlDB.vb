@@ -46,8 +46,11 @@ Public Class SqlDB
         da = New SqlClient.SqlDataAdapter(strsql, sqlCnn)
         sqlCnn.Open()
         If ds.Tables.Contains(tablename) Then ds.Tables(tablename).Clear()
-        da.Fill(ds, tablename)
-        sqlCnn.Close()
+        Try
+            da.Fill(ds, tablename)
+        Finally
+            sqlCnn.Close()
+        End Try
 
         If ds.Tables(tablename).Rows.Count <> 1 Then
             Return False
