@@ -19,7 +19,7 @@ Public Class SqlDB
     Public daAccess As New OleDbDataAdapter
     ''' <summary>
     ''' One DataSet lasts for the life of the instance and every fill returns it. Filling a table
-    ''' name already in it adds rows to that table.
+    ''' name already in it replaces that table's rows.
     ''' </summary>
     Dim ds As New DataSet
     Dim cmd As SqlCommand
@@ -58,6 +58,7 @@ Public Class SqlDB
         cnnAccess = New OleDbConnection(strcnn)
         daAccess = New OleDbDataAdapter(strsql, cnnAccess)
         cnnAccess.Open()
+        If ds.Tables.Contains(tablename) Then ds.Tables(tablename).Clear()
         Try
             daAccess.Fill(ds, tablename)
         Finally
@@ -70,6 +71,7 @@ Public Class SqlDB
         cnn = New SqlConnection(strcnn)
         da = New SqlDataAdapter(strsql, cnn)
         cnn.Open()
+        If ds.Tables.Contains(tablename) Then ds.Tables(tablename).Clear()
         Try
             da.Fill(ds, tablename)
         Finally
@@ -82,6 +84,7 @@ Public Class SqlDB
         cnn = New SqlConnection(strcnn)
         da = New SqlDataAdapter(strsql, cnn)
         cnn.Open()
+        If ds.Tables.Contains(tablename) Then ds.Tables(tablename).Clear()
         Try
             da.Fill(ds, tablename)
         Finally
