@@ -70,4 +70,53 @@ Public Class SyraTroTests
             If Directory.Exists(Path.Combine(appDir, "AutoUpdater")) Then Directory.Delete(Path.Combine(appDir, "AutoUpdater"), True)
         End Try
     End Sub
+
+    ' Eleven programs, the first changed and the eleventh new: each change is listed once and the
+    ' update is offered (here declined).
+    <Fact>
+    Public Sub UpdateOffersChangesOfElevenPrograms()
+        Dim host = Assembly.GetEntryAssembly()
+        Dim product = host.GetCustomAttribute(Of AssemblyProductAttribute)()?.Product
+        Dim appDir = Path.GetDirectoryName(host.Location)
+        Dim share = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim others = Enumerable.Range(2, 9).Select(Function(k) "P" & k & "|1|Exe|").ToArray()
+        Directory.CreateDirectory(Path.Combine(share, "setup", product))
+        File.WriteAllText(Path.Combine(share, "setup", product, "Version.xml"), Version({"Setup|2|Setup|"}.Concat(others).Concat({"New|1|Exe|<File>New.exe</File>"}).ToArray()))
+        File.WriteAllText(Path.Combine(appDir, "Version.xml"), Version({"Setup|1|Setup|"}.Concat(others).ToArray()))
+        Dim db2 = Db & "b"
+        Using c As New SqlConnection(Cnn.Replace(Db, "master"))
+            c.Open()
+            Call New SqlCommand("create database " & db2, c).ExecuteNonQuery()
+            c.ChangeDatabase(db2)
+            Dim cmd As New SqlCommand("create table ProjectManagerGeneralSetting (name nvarchar(200), Type int); insert into ProjectManagerGeneralSetting (name, Type) values (@p, 3)", c)
+            cmd.Parameters.AddWithValue("@p", share)
+            cmd.ExecuteNonQuery()
+        End Using
+
+        Dim asked As String = Nothing
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
+                                   asked = box.Text
+                                   box.Controls.OfType(Of Button)().First(Function(b) b.Text.Contains("No")).PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            Call New SyraTro.ClsAutoUpdater With {.Cnn = Cnn.Replace(Db, db2)}.Update()
+            Assert.Equal(" نسخه جدید ", asked)
+        Finally
+            t.Dispose()
+            File.Delete(Path.Combine(appDir, "Version.xml"))
+            If Directory.Exists(Path.Combine(appDir, "AutoUpdater")) Then Directory.Delete(Path.Combine(appDir, "AutoUpdater"), True)
+        End Try
+    End Sub
+
+    ' A timer tick whose check fails (here: no update setting in the database) is left to the next
+    ' tick; an exception on the timer's thread would end the whole program.
+    <Fact>
+    Public Sub TickWithoutUpdateSettingDoesNotThrow()
+        Dim updater As New SyraTro.ClsAutoUpdater With {.Cnn = Cnn.Replace(Db, "master")}
+        Assert.Null(Record.Exception(Sub() updater.TimerTask(New SyraTro.ClsAutoUpdater.TimerObjClass())))
+    End Sub
 End Class
