@@ -123,7 +123,7 @@ Public Class CConvertor
 
         Else
             ' 254, 255 is the format tag 0xFFFE in little-endian order. It requires the fmt size
-            ' of 40 and the block from PutUnkownHeader.
+            ' of 40 and the block from PutFormatExtension.
             ByteWav24Arr(i) = 254
             i += 1
 
@@ -258,7 +258,7 @@ Public Class CConvertor
     ''' The 22-byte extension, preceded by its size of 22: 24 valid bits, a channel mask of 0, then
     ''' a 16-byte sub-format GUID.
     ''' </summary>
-    Private Sub PutUnkownHeader(ByRef i As Integer, ByRef ByteWav24Arr() As Byte)
+    Private Sub PutFormatExtension(ByRef i As Integer, ByRef ByteWav24Arr() As Byte)
         ByteWav24Arr(i) = &H16
         i += 1
 
@@ -392,7 +392,7 @@ Public Class CConvertor
         ' The 24-byte extension belongs only to the 0xFFFE format tag. Writing it moves the data
         ' chunk from offset 36 to 60.
         If nType = TPcmType.Pcm24Bit Then
-            PutUnkownHeader(i, ByteWavArr)
+            PutFormatExtension(i, ByteWavArr)
         End If
         PutSubChunk2ID(i, ByteWavArr)
         PutSubChunk2Size(i, ByteWavArr, nWavBytes)
