@@ -471,15 +471,10 @@ Public Class CConvertor
                     nMidValue4 = nRandValue1 + 4 * (nRandValue2 - nRandValue1) / 6
                     nMidValue5 = nRandValue1 + 5 * (nRandValue2 - nRandValue1) / 6
 
-                    ReDim nRandByteArr1(1)
                     nRandByteArr1 = BitConverter.GetBytes(nMidValue1)
-                    ReDim nRandByteArr2(1)
                     nRandByteArr2 = BitConverter.GetBytes(nMidValue2)
-                    ReDim nRandByteArr3(1)
                     nRandByteArr3 = BitConverter.GetBytes(nMidValue3)
-                    ReDim nRandByteArr4(1)
                     nRandByteArr4 = BitConverter.GetBytes(nMidValue4)
-                    ReDim nRandByteArr5(1)
                     nRandByteArr5 = BitConverter.GetBytes(nMidValue5)
 
                     ByteWav24Arr(nNewRandByteIndex) = 0
