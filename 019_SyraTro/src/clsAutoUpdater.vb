@@ -93,7 +93,7 @@ Public Class ClsAutoUpdater
                 Dim SW As System.IO.StreamWriter = B.CreateText
 
 
-                SW.WriteLine("title(" + My.Application.Info.ProductName.ToString + ")")
+                SW.WriteLine("title(" + My.Application.Info.ProductName + ")")
                 SW.WriteLine("cd /d """ + BatchText(My.Application.Info.DirectoryPath) + """")
                 SW.WriteLine("TaskKill /IM " + My.Application.Info.ProductName + ".exe /F ")
 
@@ -133,10 +133,8 @@ Public Class ClsAutoUpdater
                 Else
 
                     For i = 1 To ColNewFileWhichMustRepalceProjectName.Count
-                        Dim NewProjectName As String
                         For j = 1 To ColFromVersionProectManager.Count
                             Dim BreakArrayString As String() = Split(ColFromVersionProectManager.Item(j), "?><?", -1, CompareMethod.Text)
-                            NewProjectName = ColNewFileWhichMustRepalceProjectName.Item(i)
                             If ColNewFileWhichMustRepalceProjectName.Item(i) = BreakArrayString(0) Then
                                 UpdateXmlFile(My.Application.Info.DirectoryPath + "\Version.xml", ColNewFileWhichMustRepalceProjectName.Item(i), BreakArrayString(1))
                                 Exit For
@@ -162,7 +160,6 @@ Public Class ClsAutoUpdater
     End Function
 
     Public Sub UpdateXmlFile(ByVal AddressXmlFile As String, ByVal ProjectName As String, ByVal NumVersion As String)
-        Dim ColFromVersionProectManager As New Collection
         Dim xmlDocModel As XmlDocument
         Dim xnlNodeModel As XmlNode
         Dim xnlNodeListModel As XmlNodeList
@@ -172,11 +169,9 @@ Public Class ClsAutoUpdater
 
         xnlNodeListModel = xmlDocModel.SelectNodes("/NorvivexVersion/Child")
 
-        Dim BeReaded As Boolean
-        BeReaded = False
         For Each xnlNodeModel In xnlNodeListModel
             If xnlNodeModel.ChildNodes.Item(0).InnerText = ProjectName Then
-                If xnlNodeModel.ChildNodes.Item(2).InnerText.ToString = "LowLevelDLL" = False Then
+                If xnlNodeModel.ChildNodes.Item(2).InnerText = "LowLevelDLL" = False Then
                     xnlNodeModel.ChildNodes.Item(1).InnerText = NumVersion
                 End If
             End If
@@ -207,7 +202,7 @@ Public Class ClsAutoUpdater
                 If xnlNodeModel.ChildNodes.Item(0).InnerText = ProjectName(i) Then
                     NumLen = xnlNodeModel.ChildNodes.Count
                     BeReaded = True
-                    If FlagChangeSetup = True Or xnlNodeModel.ChildNodes.Item(2).InnerText.ToString = "LowLevelDLL" = False Then
+                    If FlagChangeSetup = True Or xnlNodeModel.ChildNodes.Item(2).InnerText = "LowLevelDLL" = False Then
                         Dim TempFilesName As String
                         Dim TempType As String
                         For j = 4 To NumLen - 1
