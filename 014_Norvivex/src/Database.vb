@@ -81,15 +81,7 @@ Public Class SqlDB
     End Function
 
     Private Function count(ByVal strsql As String, ByVal tablename As String) As Boolean
-        cnn = New SqlConnection(strcnn)
-        da = New SqlDataAdapter(strsql, cnn)
-        cnn.Open()
-        If ds.Tables.Contains(tablename) Then ds.Tables(tablename).Clear()
-        Try
-            da.Fill(ds, tablename)
-        Finally
-            cnn.Close()
-        End Try
+        filldataset(strsql, tablename)
         ' The result is True only when the named table holds exactly one row.
         If ds.Tables(tablename).Rows.Count <> 1 Then
             count = False

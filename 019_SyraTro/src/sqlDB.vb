@@ -31,7 +31,6 @@ Public Class SqlDB
             sqlCnn.Open()
             If ds.Tables.Contains(tablename) Then ds.Tables(tablename).Clear()
             da.Fill(ds, tablename)
-            sqlCnn.Close()
             Return ds
 
         Catch ex As Exception
