@@ -231,14 +231,6 @@ Public Class frmTelleBex
         timerCheckUser.Enabled = True
     End Sub
 
-    Private Function HashPassword(ByVal strPass As String) As String
-        Dim strHash As String = ""
-
-        ' Hash it
-        strHash = clsHSA.ComputeHash(strPass, "SHA256", Nothing)
-        Return strHash
-    End Function
-
     Private Function CheckIsNullPassword(ByVal strUsername As String) As Boolean
         Dim sqlSelect As String = "SELECT * FROM [User] WHERE Nickname = @Nickname and Password is null"
         Dim ds As New DataSet
