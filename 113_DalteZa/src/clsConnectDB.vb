@@ -8,7 +8,8 @@ Public Class clsConnectDB
             If (c.State = ConnectionState.Closed) Then
                 c.Open()
             End If
-            cn = c
+            ' The shared cn is not set here: this library's calls set it from the result, and a
+            ' caller's own connection must not become the one that a library call then closes.
             Return c
         Catch ex As Exception
             Return "Error"

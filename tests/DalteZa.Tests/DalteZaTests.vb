@@ -158,6 +158,18 @@ Public Class DalteZaTests
         Assert.NotEqual("Z", c.TestConnection(Replace(Cs, "DalteZaTest", "NoSuchDb")))
     End Sub
 
+    ' A connection another part takes while a library call runs (ElviZa's details worker beside its finance
+    ' worker; here while Fill_dg binds its grid) stays the caller's own: the library call closes only its own.
+    <Fact>
+    Public Sub ConnectDB_CallersConnectionOutlivesALibraryCall()
+        Dim dg As New DataGridView, cOwn As SqlConnection = Nothing
+        AddHandler dg.DataSourceChanged, Sub() cOwn = New clsConnectDB().ConnectDB(Cs)
+        Dim m As New clsIMS_Module
+        m.Fill_dg(0, Cs, dg, "select 1 as n")
+        Assert.Equal(Data.ConnectionState.Open, cOwn.State)
+        cOwn.Close()
+    End Sub
+
     ' A component given again for the same product keeps its one link; the id of that component comes back.
     <Fact>
     Public Sub GroupComponentProduct_ProductSaveKeepsOneLinkPerComponent()
