@@ -145,13 +145,11 @@ SearchAgian:
             Else
                 If chkComplate.Checked Then
                     sTQ = SearchComplate()
-                    If sTQ = "Error" Then Exit Try
-                    sTQ &= sGQ
                 Else
                     sTQ = SearchHalf()
-                    If sTQ = "Error" Then Exit Try
-                    sTQ &= sGQ
                 End If
+                If sTQ = "Error" Then Exit Try
+                sTQ &= sGQ
             End If
             Me.Cursor = Cursors.WaitCursor
             lblTime.Text = ""
