@@ -14,10 +14,8 @@ Public Class Form1
 
         sSplitVar(4) = sVar
 
-        ' No password or permission check runs here. "513" is converted to the integer user id,
-        ' and Show opens the window without blocking.
-        Dim frmOptions As New frmOptions(sSplitVar(1), sSplitVar(0), "~bFullAccess|3")
-        frmOptions.Show()
+        ' Main checks the password and the frmOptions permission before it opens the window.
+        Call New clsSelsaVel().Main(sSplitVar(1), sSplitVar(0), sSplitVar(4))
 
     End Sub
 End Class

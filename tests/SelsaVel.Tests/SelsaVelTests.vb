@@ -77,6 +77,12 @@ Public Class SelsaVelTests
         Assert.Equal("112,", Split(New DalteZa.clsOptions().Load(1, Cs), "|")(7))
     End Sub
 
+    ' Form1's button opens the settings through Main, whose password check refuses its user on a server that doesn't know it.
+    <Fact>
+    Public Sub Form1_OpensNoSettingsWithoutThePasswordCheck()
+        Assert.DoesNotContain("frmOptions", Shown.Run(Sub() OfficeDb.Fire(New Form1(), "Button1_Click")))
+    End Sub
+
     <Fact>
     Public Sub Save_RefusedForViewOnlyUser()
         Dim n As Integer = OfficeDb.Run(Cs, "select count(*) from tblIMS_Options")
