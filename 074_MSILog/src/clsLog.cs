@@ -87,7 +87,7 @@ namespace MSILog
         private string m_strExtention = ".log";
         private StreamWriter m_streamWriter;
         // AddRawLog writes on the caller's thread and the loop on its own; both share the writer
-        // and the masking state, so WriteToFile takes this lock.
+        // and the masking state, so WriteToFile takes this lock, as WriteToTcp does to mask.
         private readonly object m_objWriteLock = new object();
         private Thread m_thLog;
         private ConcurrentQueue<clsLogStruct> m_arrLog = new ConcurrentQueue<clsLogStruct>();
@@ -621,6 +621,7 @@ namespace MSILog
             {
                 if (m_bByTcp)
                 {
+                    lock (m_objWriteLock) str = ConvertPasswordToStartIfHasPassword(str);
                     m_TcpServer.SendMsgToAllAuthenticationClient(str);
                 }
             }

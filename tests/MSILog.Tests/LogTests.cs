@@ -43,8 +43,8 @@ public class LogTests
             Thread.Sleep(500);
             client.SendMsg("LogLevel:2!");
             Assert.True(WaitFor(() => rec.Contains("LogLevel set to 2")));
-            log.AddReportLog("detail entry", 2);
-            Assert.True(WaitFor(() => rec.Any(l => l.Contains("detail entry"))));
+            log.AddReportLog("Password=abc; detail entry", 2);
+            Assert.True(WaitFor(() => rec.Any(l => l.Contains("Password=***; detail entry"))));
             client.SendMsg("LogLevel:x!");
             Assert.True(WaitFor(() => rec.Contains("LogLevel set to 0")));
             log.AddErrorLog("dropped entry", 1);
