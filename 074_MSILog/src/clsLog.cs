@@ -209,6 +209,8 @@ namespace MSILog
             {
                 m_bHeader = bHeader;
                 m_enumCharState = enumCharOfLogState.eNormal;
+                m_thLog = new Thread(new ThreadStart(ReadBuffer));
+                m_thLog.IsBackground = true;
                 m_bByTcp = bByTcp;
                 m_iTcpPort = iTcpPort;
                 m_strFileName = strFileName;
@@ -222,6 +224,7 @@ namespace MSILog
                     m_TcpServer = new clsTcpServer(iTcpPort, strFileName, "<tcp-password>");
                     m_TcpServer.m_eventReceived += M_TcpServer_m_eventReceived;
                 }
+                m_thLog.Start();
             }
             catch
             {

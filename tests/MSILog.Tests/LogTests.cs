@@ -28,6 +28,19 @@ public class LogTests
         Assert.Contains("*         Stop          *", text);
     }
 
+    // The fixed file gets its queued header from the writer thread, before Close.
+    [Fact]
+    public void FixedFileIsWrittenBeforeClose()
+    {
+        string dir = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) + "/";
+        var log = new clsLog(dir, "Fixed", "log", true, false, 0);
+        try
+        {
+            Assert.True(WaitFor(() => new StreamReader(new FileStream(dir + "Fixed.log", FileMode.Open, FileAccess.Read, FileShare.ReadWrite)).ReadToEnd().Contains("*         Start         *")));
+        }
+        finally { log.Close(); }
+    }
+
     [Fact]
     public void TcpMonitorSetsLevelAndPassesCommands()
     {
