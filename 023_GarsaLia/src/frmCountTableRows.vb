@@ -10,6 +10,11 @@ Public Class frmCountTableRows
     ''' <param name="iValue"></param>
     ''' <remarks></remarks>
     Private Sub SetProgressValue(ByVal iValue As Integer) Handles Me.m_eventSetProgress
+        ' Raised on the counting thread; the bar is set on the form's own thread.
+        If Me.ProgressBar1.InvokeRequired Then
+            Me.ProgressBar1.Invoke(New Action(Of Integer)(AddressOf SetProgressValue), iValue)
+            Return
+        End If
         ' iValue is the 1-based number of the table being started, so with 4 tables the bar reads
         ' 25, 50, 75, 100. It is never raised for an empty list.
         Me.ProgressBar1.Value = CInt(iValue * (100 / m_listTables.Count))
@@ -22,6 +27,10 @@ Public Class frmCountTableRows
     ''' <param name="c"></param>
     ''' <remarks></remarks>
     Private Sub SetReport(ByVal strReport As String, ByVal c As Color) Handles Me.m_eventSetReport
+        If Me.lblReport.InvokeRequired Then
+            Me.lblReport.Invoke(New Action(Of String, Color)(AddressOf SetReport), strReport, c)
+            Return
+        End If
         Me.lblReport.Text = strReport
         Me.lblReport.ForeColor = c
     End Sub
@@ -76,17 +85,23 @@ Public Class frmCountTableRows
                 ' counting this tabble
                 Dim m_strCount As String = TableCount(m_listTables(i).m_strData)
                 ' Grid rows were added in list order at load, so row i matches table i.
-                Me.dgvList.Rows(i).Cells(1).Value = m_strCount
+                Me.dgvList.Invoke(Sub() Me.dgvList.Rows(i).Cells(1).Value = m_strCount)
                 ' The name was used for the query before this append. "Orders" becomes
                 ' "Orders(42)", or "Orders(Unknown)" on failure.
                 Me.m_listTables(i).m_strData += "(" + m_strCount + ")"
             Catch ex As Exception
             End Try
         Next
-        Me.lblReport.Text = "Finish"
-        Me.ProgressBar1.Visible = False
-        ' Ok is enabled only after the loop ends, whether it finished or stopped early.
-        Me.btnOk.Enabled = True
+        ' The dialog may be closed before the count ends; Invoke then throws and nothing is left to update.
+        Try
+            Me.lblReport.Invoke(Sub()
+                                    Me.lblReport.Text = "Finish"
+                                    Me.ProgressBar1.Visible = False
+                                    ' Ok is enabled only after the loop ends, whether it finished or stopped early.
+                                    Me.btnOk.Enabled = True
+                                End Sub)
+        Catch ex As Exception
+        End Try
     End Sub
     ''' <summary>
     ''' Calculte the count of rows in this table

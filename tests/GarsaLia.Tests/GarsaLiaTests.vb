@@ -191,15 +191,20 @@ Public Class GarsaLiaTests
         Node("counted")
         Dim list As New List(Of clsSharedColumnTelsaFrameWork_CacheRow) From {New clsSharedColumnTelsaFrameWork_CacheRow With {.m_strData = "NoSuchTable"}, New clsSharedColumnTelsaFrameWork_CacheRow With {.m_strData = "TF_Alarm"}}
         Dim f As New GarsaLia.frmCountTableRows(Cs, list)
-        f.Show()
-        Dim t As DateTime = Now
-        ' The counting thread sets the dialog's controls itself; the test waits without pumping
-        ' messages, as Mono's controls are not safe to repaint from two threads at once.
-        Do Until CType(Ctl(f, "btnOk"), Button).Enabled OrElse (Now - t).TotalSeconds > 20
-            Threading.Thread.Sleep(50)
-        Loop
+        ' The counting thread must leave the dialog's controls to the form's own thread.
+        Control.CheckForIllegalCrossThreadCalls = True
+        Try
+            f.Show()
+            Dim t As DateTime = Now
+            Do Until CType(Ctl(f, "btnOk"), Button).Enabled OrElse (Now - t).TotalSeconds > 20
+                Application.DoEvents() : Threading.Thread.Sleep(50)
+            Loop
+        Finally
+            Control.CheckForIllegalCrossThreadCalls = False
+        End Try
         Assert.Equal({"NoSuchTable", "TF_Alarm(0)"}, list.Select(Function(r) r.m_strData).ToArray())
         Assert.Equal("0", CType(Ctl(f, "dgvList"), DataGridView).Rows(1).Cells(1).Value)
+        Assert.Equal("Finish", Ctl(f, "lblReport").Text)
         f.Close()
     End Sub
 
