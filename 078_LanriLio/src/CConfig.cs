@@ -8,6 +8,7 @@ using System.Timers;
 using System.Data;
 using System.Data.SqlClient;
 using System.Data.Sql;
+using System.Runtime.CompilerServices;
 
 namespace LanriLio
 {
@@ -482,8 +483,9 @@ namespace LanriLio
 
         /// <summary>
         /// Timer callbacks run on pool threads while WriteToXml may change m_Xml at the same time;
-        /// both collections are modified and enumerated without locking.
+        /// the four methods that touch the lists are synchronized, so one waits for the other.
         /// </summary>
+        [MethodImpl(MethodImplOptions.Synchronized)]
         private void TimerWritToFile_Elapsed(object sender, ElapsedEventArgs e)
         {
             m_File.LoadXml2File(m_Xml);
@@ -491,6 +493,7 @@ namespace LanriLio
             LoadXml2Sql();
         }
 
+        [MethodImpl(MethodImplOptions.Synchronized)]
         public bool WriteToXml(string strSubjectName, UInt64 iCard, int iIndex, List<CDataStructure> listData)
         {
             try
@@ -601,6 +604,7 @@ namespace LanriLio
         /// <summary>
         /// Appends to the caller's list without clearing it first.
         /// </summary>
+        [MethodImpl(MethodImplOptions.Synchronized)]
         public bool ReadFromXml(string strSubjectName, UInt64 iCard, int iIndex, ref List<CDataStructure> listData)
         {
             if (m_Xml == null)
@@ -654,6 +658,7 @@ namespace LanriLio
         /// <summary>
         /// Returns false when any single item fails, but every item is still attempted.
         /// </summary>
+        [MethodImpl(MethodImplOptions.Synchronized)]
         public bool LoadXml2Sql()
         {
             bool bResult = true;

@@ -205,4 +205,21 @@ public class SqlTests : IDisposable
         }
         finally { c.Close(); c2.Close(); }
     }
+
+    [Fact]
+    public void ConfigSyncWhileSubjectsAreAddedDoesNotThrow()
+    {
+        string log = "";
+        new ZendeZa.clsXmlSearch().SetLastConnectionString("", ref log);
+        var c = new CConfig();
+        try
+        {
+            Func<int, bool> add = i => c.WriteToXml("S" + i, 1, 0, new List<CDataStructure> { new CDataStructure("D", "1", "") });
+            add(-1);
+            var adder = new Thread(() => { for (int i = 0; i < 2000; i++) add(i); });
+            adder.Start();
+            while (adder.IsAlive) c.LoadXml2Sql();
+        }
+        finally { c.Close(); }
+    }
 }
