@@ -50,9 +50,8 @@ namespace Generals
                 if (SeqNumber > StopNum)
                     SeqNumber = StartNum;
                 updateIniFile();
+                return SeqNumber;
             }
-            // Read outside the lock, so a concurrent call can change it before it is returned.
-            return SeqNumber;
         }
 
         private void updateIniFile()
