@@ -39,11 +39,12 @@ Public Class clsPersonnel
             Dim dr As SqlClient.SqlDataReader = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If dr.HasRows = True Then
                 While dr.Read
+                    ' Field 6 stays for the callers' positions but never carries the password.
                     If IsDBNull(dr("Pas")) Then
                         Des = Des & dr("iUserId") & "|" & LTrim(RTrim(dr("chDadName"))) & "|" & LTrim(RTrim(dr("chShNo"))) & "|" & LTrim(RTrim(dr("chMeliCd"))) & "|" & dr("iBirthDate") & "|" & LTrim(RTrim(dr("UN"))) & "|" & " " & "|" & dr("iCompanyUnitCd") & "|" & dr("bActive") & "|" & dr("iStartWDate") & "|" & dr("iEndWDate") & "|" & LTrim(RTrim(dr("chName"))) & " " & LTrim(RTrim(dr("chPFName"))) & "~"
 
                     Else
-                        Des = Des & dr("iUserId") & "|" & LTrim(RTrim(dr("chDadName"))) & "|" & LTrim(RTrim(dr("chShNo"))) & "|" & LTrim(RTrim(dr("chMeliCd"))) & "|" & dr("iBirthDate") & "|" & LTrim(RTrim(dr("UN"))) & "|" & LTrim(RTrim(dr("Pas"))) & "|" & dr("iCompanyUnitCd") & "|" & dr("bActive") & "|" & dr("iStartWDate") & "|" & dr("iEndWDate") & "|" & LTrim(RTrim(dr("chName"))) & " " & LTrim(RTrim(dr("chPFName"))) & "~"
+                        Des = Des & dr("iUserId") & "|" & LTrim(RTrim(dr("chDadName"))) & "|" & LTrim(RTrim(dr("chShNo"))) & "|" & LTrim(RTrim(dr("chMeliCd"))) & "|" & dr("iBirthDate") & "|" & LTrim(RTrim(dr("UN"))) & "|" & " " & "|" & dr("iCompanyUnitCd") & "|" & dr("bActive") & "|" & dr("iStartWDate") & "|" & dr("iEndWDate") & "|" & LTrim(RTrim(dr("chName"))) & " " & LTrim(RTrim(dr("chPFName"))) & "~"
 
                     End If
                 End While
@@ -281,10 +282,11 @@ Public Class clsPersonnel
                 While dr.Read
                     Des = dr("iUserId") & "|" & LTrim(RTrim(dr("chDadName"))) & "|" & LTrim(RTrim(dr("chShNo"))) & "|" & LTrim(RTrim(dr("chMeliCd"))) & "|" & dr("iBirthDate") & "|" & LTrim(RTrim(dr("UN"))) & "|"
 
+                    ' Field 6 stays for the caller's positions but never carries the password.
                     If IsDBNull(dr("Pas")) Then
                         Des &= ""
                     Else
-                        Des &= LTrim(RTrim(dr("Pas")))
+                        Des &= ""
                     End If
 
 

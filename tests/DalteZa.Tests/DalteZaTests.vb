@@ -55,6 +55,16 @@ Public Class DalteZaTests
     End Sub
 
     <Fact>
+    Public Sub Personnel_ListsAndLoadsStaffWithoutTheirPasswords()
+        NewUser(10, "mina", "secret", 1)
+        Call New clsGenaral().ExecuteQuery(0, Cs, "insert into tblIMS_CompanyPerson (iUserId,iId,chName,chPFName) values (0,10,'Mina','Rad')")
+        Dim r() As String = Split(New clsPersonnel().Personnel(0, Cs, 1, " and P.iUserId=10"), "|")
+        Assert.Equal({"10", "mina", " ", "Mina Rad~"}, {r(0), r(5), r(6), r(11)})
+        r = Split(New clsPersonnel().SearchiUserId(10, Cs, 10), "|")
+        Assert.Equal({"10", "mina", ""}, {r(0), r(5), r(6)})
+    End Sub
+
+    <Fact>
     Public Sub PersonnelAccess_GrantsSavedRightsAndRefusesOthers()
         NewUser(6, "reza", "pw", 1)
         Dim g As New clsGenaral
