@@ -92,15 +92,15 @@ namespace NorlaTor
                     // are read again on every pass.
                     if (m_SqlMng.GetMp3ConversionSetting(iChannelId))
                     {
-                        // Either way the call is marked with the MP3 save type, so a failed call
-                        // is recorded with the error flag, not dropped.
+                        // A converted call gets the MP3 save type. A failed call keeps its own, so
+                        // its recording is still found, and is recorded with the error flag.
                         if (ConverFile(strPath))
                         {
                             m_SqlMng.UpdateCallInfo(strId, clsCallInfo.m_cIsMp3, clsCallInfo.m_cMp3SaveType);
                         }
                         else
                         {
-                            m_SqlMng.UpdateCallInfo(strId, clsCallInfo.m_cError, clsCallInfo.m_cMp3SaveType);
+                            m_SqlMng.UpdateCallInfo(strId, clsCallInfo.m_cError, null);
                         }
                     }
                 }

@@ -109,16 +109,16 @@ namespace NorlaTor
         /// </summary>
         /// <param name="strId">call id</param>
         /// <param name="iIsProcess">1 if the call was converted, 2 if the call was not converted, -1 if mp3 conversion was not set</param>
-        /// <param name="iSaveType">save format</param>
-        public bool UpdateCallInfo(string strId, int iIsProcess, int iSaveType)
+        /// <param name="iSaveType">save format, or null to keep the stored one</param>
+        public bool UpdateCallInfo(string strId, int iIsProcess, int? iSaveType)
         {
             try
             {
                 using (SqlConnection conn = new SqlConnection(m_strConnectionString))
-                using (SqlCommand cmd = new SqlCommand("update [dbo].[OfflineCallInfo] set IsFax=@IsFax, SaveType=@SaveType where TF_Id=@TF_Id", conn))
+                using (SqlCommand cmd = new SqlCommand("update [dbo].[OfflineCallInfo] set IsFax=@IsFax, SaveType=isnull(@SaveType, SaveType) where TF_Id=@TF_Id", conn))
                 {
                     cmd.Parameters.AddWithValue("@IsFax", iIsProcess);
-                    cmd.Parameters.AddWithValue("@SaveType", iSaveType);
+                    cmd.Parameters.AddWithValue("@SaveType", (object)iSaveType ?? DBNull.Value);
                     cmd.Parameters.AddWithValue("@TF_Id", strId);
                     conn.Open();
                     return cmd.ExecuteNonQuery() > 0;
