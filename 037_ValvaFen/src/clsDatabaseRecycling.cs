@@ -49,8 +49,8 @@ namespace ValvaFen
             }
 
             // The month count is read only once, before this loop, so a changed setting takes
-            // effect only after a restart. The cut-off is worked out again on each pass, so it
-            // moves forward when the Persian month changes.
+            // effect only after a restart. The cut-off is worked out again on each pass, every 10
+            // seconds, so it moves forward when the Persian month changes.
             while (m_bContinue)
             {
                 int iDateForDelete = GetDateForSetting(iMonthForSetting);
@@ -114,6 +114,7 @@ namespace ValvaFen
                         }
                     }
                 }
+                System.Threading.Thread.Sleep(10000);
             }
         }
 

@@ -2,6 +2,7 @@ using System;
 using System.Diagnostics;
 using System.Globalization;
 using System.IO;
+using System.Linq;
 using Xunit;
 
 /// <summary>The recycler started with its connection string: folders and monthly tables up to the limit go, later ones stay.</summary>
@@ -39,6 +40,11 @@ public class ValvaFenTests
             Assert.True(Directory.Exists(Path.Combine(strArchive, "CallCenterRecord", "1390")));
             Assert.True(RecorderDb.WaitFor(() => db.Scalar("select count(*) from INFORMATION_SCHEMA.TABLES where TABLE_NAME like '%" + strLimit + "'").ToString() == "0"));
             Assert.Equal("2", db.Scalar("select count(*) from INFORMATION_SCHEMA.TABLES where TABLE_NAME like '%" + strAfter + "'").ToString());
+            // The tables are checked every 10 seconds, not in a loop that floods the log.
+            string strLog = Directory.GetFiles(Path.Combine(RecorderDb.Bin, "Log", "ValvaFen"), "*.log", SearchOption.AllDirectories).OrderBy(File.GetLastWriteTime).Last();
+            System.Threading.Thread.Sleep(2000);
+            using (StreamReader r = new StreamReader(new FileStream(strLog, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)))
+                Assert.True(r.ReadToEnd().Split('\n').Count(l => l.Contains("delete the tables before")) < 3);
             Assert.Contains("UpdateSetting!   : Update Setting from SQL", RecorderDb.Console(2031, new[] { "?" }));
         }
         finally { p.Kill(); p.WaitForExit(); }
