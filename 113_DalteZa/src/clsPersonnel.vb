@@ -39,14 +39,8 @@ Public Class clsPersonnel
             Dim dr As SqlClient.SqlDataReader = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If dr.HasRows = True Then
                 While dr.Read
-                    ' Field 6 stays for the callers' positions but never carries the password.
-                    If IsDBNull(dr("Pas")) Then
-                        Des = Des & dr("iUserId") & "|" & LTrim(RTrim(dr("chDadName"))) & "|" & LTrim(RTrim(dr("chShNo"))) & "|" & LTrim(RTrim(dr("chMeliCd"))) & "|" & dr("iBirthDate") & "|" & LTrim(RTrim(dr("UN"))) & "|" & " " & "|" & dr("iCompanyUnitCd") & "|" & dr("bActive") & "|" & dr("iStartWDate") & "|" & dr("iEndWDate") & "|" & LTrim(RTrim(dr("chName"))) & " " & LTrim(RTrim(dr("chPFName"))) & "~"
-
-                    Else
-                        Des = Des & dr("iUserId") & "|" & LTrim(RTrim(dr("chDadName"))) & "|" & LTrim(RTrim(dr("chShNo"))) & "|" & LTrim(RTrim(dr("chMeliCd"))) & "|" & dr("iBirthDate") & "|" & LTrim(RTrim(dr("UN"))) & "|" & " " & "|" & dr("iCompanyUnitCd") & "|" & dr("bActive") & "|" & dr("iStartWDate") & "|" & dr("iEndWDate") & "|" & LTrim(RTrim(dr("chName"))) & " " & LTrim(RTrim(dr("chPFName"))) & "~"
-
-                    End If
+                    ' Field 6, the password, stays blank at its place for the callers' positions.
+                    Des = Des & dr("iUserId") & "|" & LTrim(RTrim(dr("chDadName"))) & "|" & LTrim(RTrim(dr("chShNo"))) & "|" & LTrim(RTrim(dr("chMeliCd"))) & "|" & dr("iBirthDate") & "|" & LTrim(RTrim(dr("UN"))) & "|" & " " & "|" & dr("iCompanyUnitCd") & "|" & dr("bActive") & "|" & dr("iStartWDate") & "|" & dr("iEndWDate") & "|" & LTrim(RTrim(dr("chName"))) & " " & LTrim(RTrim(dr("chPFName"))) & "~"
                 End While
             Else
                 Des = "Z1"
@@ -282,12 +276,7 @@ Public Class clsPersonnel
                 While dr.Read
                     Des = dr("iUserId") & "|" & LTrim(RTrim(dr("chDadName"))) & "|" & LTrim(RTrim(dr("chShNo"))) & "|" & LTrim(RTrim(dr("chMeliCd"))) & "|" & dr("iBirthDate") & "|" & LTrim(RTrim(dr("UN"))) & "|"
 
-                    ' Field 6 stays for the caller's positions but never carries the password.
-                    If IsDBNull(dr("Pas")) Then
-                        Des &= ""
-                    Else
-                        Des &= ""
-                    End If
+                    ' Field 6, the password, stays empty at its place for the caller's positions.
 
 
 
