@@ -355,7 +355,7 @@ namespace ValdaLin
                 else
                 {
                     clsMain.g_SqlMng.InsertIntoPath(ref strLocationTFId, strGeneralSetingPointer, strFullPath);
-                    InitArchiveFolder(strArchiveRootDirectory, strArchiveDirectory);
+                    InitArchiveFolder(strArchiveRootDirectory + (strArchiveRootDirectory.EndsWith("\\") ? "" : "\\"), strArchiveDirectory);
                 }
                 return true;
             }
