@@ -180,8 +180,8 @@ namespace ValdaLin
             }
         }
         /// <summary>
-        /// Adds iDuration seconds to the HHmmss part but keeps the start date. There is no carry
-        /// into the next day, so 23:59:00 plus 120 s gives hour "24" (240100) on the same date.
+        /// Adds iDuration seconds to the HHmmss part, carrying whole days into the date, so
+        /// 20240320235900 plus 120 s gives 20240321000100.
         /// </summary>
         static public string GetStopSaveDateTime(string strStartSaveDateTime,long iDuration)
         {
@@ -189,12 +189,12 @@ namespace ValdaLin
             string strStartSaveTime = strStartSaveDateTime.Substring(8, 6);
             int   iStartSaveTimeInSecond = Convert.ToInt32(strStartSaveTime.Substring(0, 2))*60*60 + Convert.ToInt32(strStartSaveTime.Substring(2, 2))*60 + Convert.ToInt32(strStartSaveTime.Substring(4, 2));
             int iPowerIsOffStopSaveInSecond = iStartSaveTimeInSecond + (int)iDuration;
-            // Example: 86460 s gives h = 24, m = 1, s = 0.
-            int h = iPowerIsOffStopSaveInSecond / 3600;
+            // Example: 86460 s gives one day on, h = 0, m = 1, s = 0.
+            int h = (iPowerIsOffStopSaveInSecond / 3600) % 24;
             int m = (iPowerIsOffStopSaveInSecond % 3600) / 60;
             int s = (iPowerIsOffStopSaveInSecond % 3600) % 60;
             string strStopSaveTime = h.ToString("00") + m.ToString("00") + s.ToString("00");
-            return strStartSaveDate + strStopSaveTime;
+            return DateTime.ParseExact(strStartSaveDate, "yyyyMMdd", CultureInfo.InvariantCulture).AddDays(iPowerIsOffStopSaveInSecond / 86400).ToString("yyyyMMdd", CultureInfo.InvariantCulture) + strStopSaveTime;
         }
         static private bool GetGregorianDateTime(long idt, ref DateTime gdt)
         {

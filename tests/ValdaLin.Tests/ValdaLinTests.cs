@@ -67,6 +67,8 @@ public class ValdaLinTests
             .Invoke(null, new object[] { strWav, 58L, Encoding.ASCII.GetBytes("Ref:r1") });
         Assert.Equal("RIFF" + new string(' ', 54) + "Ref:r1voice", File.ReadAllText(strWav));
         File.Delete(strWav);
+        // A call that runs past midnight stops on the next day.
+        Assert.Equal("20240321000100", typeof(ValdaLin.clsAsteriskManager).Assembly.GetType("ValdaLin.clsRSShare").GetMethod("GetStopSaveDateTime").Invoke(null, new object[] { "20240320235900", 120L }));
     }
 
     [Fact]
