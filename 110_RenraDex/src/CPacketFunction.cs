@@ -275,15 +275,15 @@ namespace RenraDex
                 return;
             }
 
-            // Same 254 "all" expansion as SendToService. Each concrete packet is dispatched to the
-            // control that GetCtrl finds for it.
+            // Same 254 "all" expansion as SendToService, over the server's cards or over the
+            // channels or buffers of the packet's card. Each concrete packet goes to the same server
+            // control, whose handlers find the card, channel or buffer by jumper and index.
             if (packet.m_iIndexValue == 254 || packet.m_iCardJumper == 254ul)
             {
-                List<CMsgPacket> _List = CreatePacketListForAllIndex(parentCtrl, packet, bDataMustBeInclude); //get packet list
+                List<CMsgPacket> _List = CreatePacketListForAllIndex(packet.m_Subject.Index.Name == "Card" ? parentCtrl : ((ucServer)parentCtrl).m_listCards.Find(c => c.m_JsonCardModel.CardJumper_UInt64 == packet.m_iCardJumper), packet, bDataMustBeInclude); //get packet list
 
                 for (int i = 0; i < _List.Count; i++)
                 {
-                    ctrl = GetCtrl(parentCtrl, _List[i]);
                     ReceiveFromService(parentCtrl, ctrl, tcp, _List[i], bDataMustBeInclude, objParam);
                 }
 

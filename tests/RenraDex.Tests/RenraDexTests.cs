@@ -83,6 +83,16 @@ public class RenraDexTests : IClassFixture<ServiceFixture>
         Assert.NotEqual(Color.Red, Find(s.Server.m_listCards[0].m_listReadVoiceChannels[1], "lblIndex").BackColor);
     }
 
+    // The service's packet for all channels of the card (index 254) reaches each channel, as the server hands it on.
+    [Fact]
+    public void ServiceLedPacketForAllChannelsColoursEach()
+    {
+        var data = new List<CDataStructure> { new CDataStructure("Value", "1", "") };
+        var packet = new CMsgPacket(null, CMsgPacket.eTypeProject.Service, CMsgPacket.eTypeProject.Service, s.Groups.GroupList, 2, 9, 5, 254, false, data);
+        CPacketFunction.ReceiveFromService(s.Server, s.Server, s.Server.m_tcp, packet, true);
+        Assert.All(s.Server.m_listCards[0].m_listReadVoiceChannels, ch => Assert.Equal(Color.Green, Find(ch, "lblIndex").BackColor));
+    }
+
     [Fact]
     public void ReportsOpenOnePopupPerSubjectAndIndex()
     {
