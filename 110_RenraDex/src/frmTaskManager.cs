@@ -136,7 +136,7 @@ namespace RenraDex
                 for (int i = 0; i < subject.DataList.Count; i++)
                 {
                     if (subject.DataList[i].SW_LEDList.Count > 0)
-                        count++;
+                        count = i + 1;
                 }
 
                 CheckAndCreateColumn(count, false);

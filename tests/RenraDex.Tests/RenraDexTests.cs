@@ -265,6 +265,21 @@ public class TaskManagerTests
         Assert.Equal(Color.FromArgb(128, 128, 128), answer("Off"));
         f.Close();
     }
+
+    // A task's item without LEDs keeps its place, so the LED item after it gets the second columns.
+    [Fact]
+    public void AnItemWithoutLedsKeepsItsColumns()
+    {
+        var groups = new SubjectXmlDoc();
+        string log = "";
+        Assert.True(CMsgXmlReader.Read(ref log, ref groups, "RenraDexTest"), log);
+        var f = new frmTaskManager(groups, "Card", " Card 0x5");
+        f.Show();
+        var grid = (DataGridView)f.Controls.Find("dgvTaskManager", true)[0];
+        DataGridViewRow row = grid.Rows.Cast<DataGridViewRow>().Single(r => "Gain".Equals(r.Cells[0].Value));
+        Assert.Equal("Status", row.Cells[5].Value);
+        f.Close();
+    }
 }
 
 public class ShowSignalTests
