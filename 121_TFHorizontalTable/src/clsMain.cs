@@ -100,8 +100,8 @@ namespace TFHorizontalTable
             m_bShowReportingForm = bShowReportingForm;
             m_strConnectionString = strConnectionString;
             m_TFMng = new clsTFTools(strConnectionString);
-            // Every job thread calls m_frmReport.Start, so the jobs need this form. Without
-            // bShowReportingForm it stays null.
+            // Every job thread reports to this form when it is shown. Without bShowReportingForm
+            // it stays null and the jobs run without a report.
             if (m_bShowReportingForm)
             {
                 m_frmReport = new TFUITools.frmWaitAndReport();
@@ -1666,61 +1666,61 @@ namespace TFHorizontalTable
         {
             // Start and Finish surround the job, so the form shows it as running until the job
             // returns.
-            m_frmReport.Start("Delete and Create HZ Tables from Site...");
+            m_frmReport?.Start("Delete and Create HZ Tables from Site...");
             thJob_DeleteAndCreateHZTablesFromSite(strUnlimitedCommandId, strSiteConnectionString, strSiteDatabaseName);
-            m_frmReport.Finish();
+            m_frmReport?.Finish();
         }
 
         void th_CreateUnlilitedCommandTablesInTF(string strUnlimitedCommandId)
         {
-            m_frmReport.Start("Create Horizontal Table in TF");
+            m_frmReport?.Start("Create Horizontal Table in TF");
             thJob_CreateUnlilitedCommandTablesInTF(strUnlimitedCommandId);
-            m_frmReport.Finish();
+            m_frmReport?.Finish();
         }
         void th_DeleteUnlimitedCommandTableFromTF(string strUnlimitedCommandId)
         {
-            m_frmReport.Start("Delete Horizontal Table from TF");
+            m_frmReport?.Start("Delete Horizontal Table from TF");
             thJob_DeleteUnlimitedCommandTableFromTF(strUnlimitedCommandId);
-            m_frmReport.Finish();
+            m_frmReport?.Finish();
         }
         void th_CreateUnlimitedCommandTablesInSQL(string strUnlimitedCommandId)
         {
-            m_frmReport.Start("Create Horizontal Table in SQL");
+            m_frmReport?.Start("Create Horizontal Table in SQL");
             thJob_CreateUnlimitedCommandTablesInSQL(strUnlimitedCommandId);
-            m_frmReport.Finish();
+            m_frmReport?.Finish();
         }
 
         void th_DeleteUnlimitedCommandTableFromSQL(string strUnlimitedCommandId)
         {
-            m_frmReport.Start("Delete Horizontal Table from SQL");
+            m_frmReport?.Start("Delete Horizontal Table from SQL");
             thJob_DeleteUnlimitedCommandTableFromSQL(strUnlimitedCommandId);
-            m_frmReport.Finish();
+            m_frmReport?.Finish();
         }
         void th_DataEntry(string strUnlimitedCommandId)
         {
-            m_frmReport.Start("DataEntry");
+            m_frmReport?.Start("DataEntry");
             thJob_DataEntry(strUnlimitedCommandId);
-            m_frmReport.Finish();
+            m_frmReport?.Finish();
         }
 
         void th_DeleteData(string strUnlimitedCommandId)
         {
-            m_frmReport.Start("Delete Data");
+            m_frmReport?.Start("Delete Data");
             thJob_DeleteData(strUnlimitedCommandId);
-            m_frmReport.Finish();
+            m_frmReport?.Finish();
         }
 
         void th_CreateUnlimitedCommand_TF_Sql_DataEntry(string strUnlimitedCommandId)
         {
-            m_frmReport.Start("Create in TF & Sql & DataEntry");
+            m_frmReport?.Start("Create in TF & Sql & DataEntry");
             thJob_CreateUnlimitedCommand_TF_Sql_DataEntry(strUnlimitedCommandId);
-            m_frmReport.Finish();
+            m_frmReport?.Finish();
         }
         void th_DeleteUnlimitedCommand_DeleteData_Sql_TF(string strUnlimitedCommandId)
         {
-            m_frmReport.Start("Delete Data & Sql & TF");
+            m_frmReport?.Start("Delete Data & Sql & TF");
             thJob_DeleteUnlimitedCommand_DeleteData_Sql_TF(strUnlimitedCommandId);
-            m_frmReport.Finish();
+            m_frmReport?.Finish();
         }
 
         #endregion
@@ -1833,11 +1833,11 @@ namespace TFHorizontalTable
         {
             // The calling thread method has already called Start with this same text, and it calls
             // Finish again after this job ends.
-            m_frmReport.Start("Create in TF & Sql & DataEntry");
+            m_frmReport?.Start("Create in TF & Sql & DataEntry");
             thJob_CreateUnlilitedCommandTablesInTF(strUnlimitedCommandId);
             thJob_CreateUnlimitedCommandTablesInSQL(strUnlimitedCommandId);
             thJob_DataEntry(strUnlimitedCommandId);
-            m_frmReport.Finish();
+            m_frmReport?.Finish();
         }
         void thJob_DeleteUnlimitedCommand_DeleteData_Sql_TF(string strUnlimitedCommandId)
         {

@@ -51,6 +51,22 @@ public class TFHorizontalTableTests
     }
 
     [Fact]
+    public void AJobRunsWithoutItsReportWindow()
+    {
+        FrameWorkDb db = new FrameWorkDb("TFHorizontalTable");
+        string strPerson = db.Node("Person", "", 1);
+        db.Node("Ann", strPerson, 1);
+        string strCommand = db.Node(clsUnlimitedCommand.CodeUnlimitedCommand(new List<clsUnlimitedCommand.clsDecodedUnlimitedCommandString> {
+            new clsUnlimitedCommand.clsDecodedUnlimitedCommandString(ZennoLin.eCommandType.DETAIL_OF, strPerson, "Person", "", "") }), "", 1);
+
+        new clsMain(db.m_strConn, false).CreateUnlimitedCommandIn_TF_Sql_DataEntry(strCommand);
+        DataTable dt = null;
+        for (int i = 0; i < 1200 && (dt = Select(db, "select * from HZTbl_Detail_Person")).Rows.Count == 0; i++)
+            Thread.Sleep(50);
+        Assert.Equal("Ann", dt.Rows.Cast<DataRow>().Single()["Data"]);
+    }
+
+    [Fact]
     public void ACodedCommandDecodesWithTheRelativeInPlaceOfR()
     {
         string strCoded = clsUnlimitedCommand.CodeUnlimitedCommand(new List<clsUnlimitedCommand.clsDecodedUnlimitedCommandString> {
