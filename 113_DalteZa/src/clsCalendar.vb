@@ -61,7 +61,7 @@ Public Class clsCalendar
                             Return er
                         End If
 
-                        If sr("bfix") = False Then MsgBox("miladi")
+                        If sr("bfix") = False Then Debug.Print("miladi")
 
                         ' Movable dates after 12/19 get a second row in month 01, e.g. day 25
                         ' becomes 25 + 11 - 29 = 7, stored as "07".

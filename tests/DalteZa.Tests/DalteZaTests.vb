@@ -115,9 +115,10 @@ Public Class DalteZaTests
         Dim g As New clsGenaral
         g.ExecuteQuery(0, Cs, "insert into tblIMS_Calendar (iId,chDate,chMDate,iYear,chDes,chSMS,bHoliday,bFix) values (1,'1402/01/01','2023/03/21',1402,'Nowruz','',1,1)")
         g.ExecuteQuery(0, Cs, "insert into tblIMS_Calendar (iId,chDate,chMDate,iYear,chDes,chSMS,bHoliday,bFix) values (2,'1402/05/10','2023/08/01',1402,'Ashura','',1,0)")
-        ' The movable one: 1403/05/10 is 2024/07/31, 11 days back 2024/07/20 is 1403/04/30 (the "miladi" box is closed).
+        ' The movable one: 1403/05/10 is 2024/07/31, 11 days back 2024/07/20 is 1403/04/30; no box stops the copy.
         Dim n As Integer
         Assert.Equal("Z", OfficeDb.WithMessages(Function() New clsCalendar().CalculateCAlendar(1, Cs, 1402, 1403, 14030101), n))
+        Assert.Equal(0, n)
         Assert.Equal("1403/01/01|Nowruz~1403/04/30|Ashura~", g.GeneralQuery_asM(0, Cs, "select chDate M1,chDes M2 from tblIMS_Calendar where iYear=1403 order by chDate", 2))
         Assert.Equal("Z1", New clsCalendar().CalculateCAlendar(1, Cs, 1390, 1391, 13910101))
     End Sub
