@@ -161,23 +161,24 @@ Partial Public Class frmGroupComponentProduct
                     Dim clsG As New clsGenaral
                     Select Case iP
                         Case 1
-                            ' The old file is removed first. If the new file has the same name,
-                            ' the copy below puts it back.
-                            If sImageName1 <> "" Then IO.File.Delete(sImagePath & sImageName1)
+                            ' The old file is removed first, unless it is the file picked. If the new
+                            ' file has the same name, the copy below puts it back.
+                            If sImageName1 <> "" AndAlso String.Compare(IO.Path.GetFullPath(sImagePath & sImageName1), IO.Path.GetFullPath(strfileName), True) <> 0 Then IO.File.Delete(sImagePath & sImageName1)
                             sImageName1 = strfileImage
                             ' Single quotes are doubled so the name stays inside the SQL literal.
                             clsG.ExecuteQuery(iUserId, sConnect, "update tblIMS_GroupComponentProduct set chPic1='" & Replace(strfileImage, "'", "''") & "' where iId=" & txtName.Tag)
                             P1.ImageLocation = sImagePath & sImageName1
                         Case 2
 
-                            If sImageName2 <> "" Then IO.File.Delete(sImagePath & sImageName2)
+                            If sImageName2 <> "" AndAlso String.Compare(IO.Path.GetFullPath(sImagePath & sImageName2), IO.Path.GetFullPath(strfileName), True) <> 0 Then IO.File.Delete(sImagePath & sImageName2)
                             sImageName2 = strfileImage
                             clsG.ExecuteQuery(iUserId, sConnect, "update tblIMS_GroupComponentProduct set chPic2='" & Replace(strfileImage, "'", "''") & "' where iId=" & txtName.Tag)
                             P2.ImageLocation = sImagePath & sImageName2
                     End Select
 
-                    ' Overwrite is allowed, so a file of the same name in sImagePath is replaced.
-                    IO.File.Copy(oDialog1.FileName.ToString, sImagePath & strfileImage, True)
+                    ' Overwrite is allowed, so a file of the same name in sImagePath is replaced. A file
+                    ' picked in sImagePath itself is already in place and is not copied onto itself.
+                    If String.Compare(IO.Path.GetFullPath(sImagePath & strfileImage), IO.Path.GetFullPath(strfileName), True) <> 0 Then IO.File.Copy(oDialog1.FileName.ToString, sImagePath & strfileImage, True)
                 End If
             End If
         Catch ex As Exception
