@@ -63,6 +63,7 @@ Public Class clsElneNo
                 bRet = False
             End If
         Catch ex As Exception
+            bRet = False
             MsgBox(ex.Message + " in hear 6")
         End Try
         If bRet = False Then

@@ -106,14 +106,17 @@ Public Class ElneNoTests
         End Try
     End Sub
 
+    ' A user whose rights cannot be loaded (9 is in no [User] row) is refused deleting too.
     <Fact>
     Public Sub Init_HidesDeleting_FromAUserWhoMayNotDelete()
-        Dim c As New clsElneNo
-        c.Init(Cs, 2, "", Grid(0), Calls(), New ArrayList, False)
-        Dim f As frmArchive = c.ArchiveForm
-        f.Show()
-        Assert.False(CType(OfficeDb.Ctl(f, "chkDel"), CheckBox).Visible)
-        f.Close()
+        For Each iUser As Integer In {2, 9}
+            Dim c As New clsElneNo
+            OfficeDb.WithMessages(Sub() c.Init(Cs, iUser, "", Grid(0), Calls(), New ArrayList, False))
+            Dim f As frmArchive = c.ArchiveForm
+            f.Show()
+            Assert.False(CType(OfficeDb.Ctl(f, "chkDel"), CheckBox).Visible)
+            f.Close()
+        Next
     End Sub
 
     <Fact>
