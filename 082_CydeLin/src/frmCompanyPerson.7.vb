@@ -151,8 +151,8 @@ Partial Public Class frmCompanyPerson
                     btnCallInfo.Enabled = True
                 Else
                     btnCallInfo.Enabled = False
-                    ' Denied users keep whatever rows the grid already holds, since the grid is
-                    ' cleared only later.
+                    ' Denied users see no work rows, not those of the customer shown before.
+                    dgWork.Rows.Clear()
                     Exit Sub
                 End If
             Else

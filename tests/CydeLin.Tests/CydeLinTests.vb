@@ -100,6 +100,26 @@ Public Class CydeLinTests
         Assert.Equal(iErrors, OfficeDb.Run(Cs, "select count(*) from tblIMS_Error"))
     End Sub
 
+    ' User 2 sees the work on the person he made; the next person, made by user 1, leaves the work grid empty.
+    <Fact>
+    Public Sub WorkHistory_ShownToTheMaker_NotKeptForACustomerDenied()
+        For Each u In {1, 2}
+            Dim fu As frmCompanyPerson = Card(u)
+            Save(fu, False, If(u = 1, "Zx Other", "Zx Own"), "04" & u & "777")
+            fu.Close()
+        Next
+        OfficeDb.Run(Cs, "insert into tblIMS_Work (iId,iRow,iUserId,iPId,iCPId,chDes,bDelete,chWorkDate,chWorkTime,chFilePath,iCartablId) select 80,0,2,2,iId,'Called',0,'1403/01/01','10:00','',0 from tblIMS_CompanyPerson where chName='Zx Own'")
+        Dim f As frmCompanyPerson = Card(2)
+        C(f, "txtName").Text = "Zx"
+        C(f, "btnSearchCP").PerformClick()
+        Dim g As DataGridView = C(f, "dgNo")
+        For Each v In {New Object() {"Zx Own", 1}, New Object() {"Zx Other", 0}}
+            g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) Trim(r.Cells("نام").Value) = v(0)).Cells("نام")
+            Assert.Equal(CInt(v(1)), CType(C(f, "dgWork"), DataGridView).Rows.Count)
+        Next
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub Delete_NeedsLevel3_ThenMarksCardDeleted()
         Dim f As frmCompanyPerson = Card(1)
