@@ -60,11 +60,11 @@ Partial Public Class frmPersonnelStrap
                 Case lblEnd.Text
                     .Cells("bEndOk").Value = False
                     txtEndOkNo.Text = Val(txtEndOkNo.Text) - 1
-                    txtEndOkNo.Text = Val(txtEndOkNo.Text) + 1
+                    txtEndNo.Text = Val(txtEndNo.Text) + 1
                 Case lblEndOk.Text
                     .Cells("bEndOk").Value = True
                     txtEndOkNo.Text = Val(txtEndOkNo.Text) + 1
-                    txtEndOkNo.Text = Val(txtEndOkNo.Text) - 1
+                    txtEndNo.Text = Val(txtEndNo.Text) - 1
                 ' This case matches a fixed menu text rather than a label, and it changes only the
                 ' particular-day count.
                 Case "غیر ویژه"

@@ -139,6 +139,26 @@ Public Class EvlaNixTests
         End Try
     End Sub
 
+    ' Ali's exit after the end time, cut back on load, approved and then unapproved from the
+    ' right-click menu, moves between the unapproved and approved end counters.
+    <Fact>
+    Public Sub Attendance_LateExitApprovalMovesBetweenEndCounters()
+        OfficeDb.Run(cs, "insert into tblIMS_PersonnelTime (iId,iKartNo,iDay,chDate,chDateOld,chIn,chInOld,chOut,chOutOld,chDef,chDes,bLateOk,bInKartOk,bOutKartOk,bEndOk,bDailyWorkOk,bParticularDay,iDeviceNo,bChange) values (9,501,1,'1403/02/05','1403/02/05','09:00','09:00','18:30','18:30','9:30','',0,0,0,0,0,0,1,0)")
+        Dim f = Open(1)
+        Try
+            Dim dg As DataGridView = OfficeDb.Ctl(Of DataGridView)(f, "dgTime")
+            Dim iRow As Integer = dg.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("iId").Value) = "9").Index
+            For Each sCounts In {"1|0", "0|1"}
+                OfficeDb.Fire(f, "dgTime_CellMouseClick", dg, New DataGridViewCellMouseEventArgs(dg.Columns("chOut").Index, iRow, 1, 1, New MouseEventArgs(MouseButtons.Right, 1, 1, 1, 0)))
+                OfficeDb.Fire(f, "tool0_Click")
+                Assert.Equal(sCounts, OfficeDb.Ctl(Of TextBox)(f, "txtEndOkNo").Text & "|" & OfficeDb.Ctl(Of TextBox)(f, "txtEndNo").Text)
+            Next
+        Finally
+            f.Dispose()
+            OfficeDb.Run(cs, "delete from tblIMS_PersonnelTime where iId=9")
+        End Try
+    End Sub
+
     ' From the slip: the month's invoices (TeltaRo), the leave calculator (JalveNix) and the print preview.
     <Fact>
     Public Sub PaySlip_OpensInvoicesLeaveCalculatorAndPrintPreview()
