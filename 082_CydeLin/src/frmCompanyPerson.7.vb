@@ -292,9 +292,8 @@ Partial Public Class frmCompanyPerson
 #If PelsaRio Then
         Dim frm As PelsaRio.frmEmploy
 
-        ' Zero passes through unchanged. Any other id is sent one higher, e.g. 5 opens the
-        ' employment form with 6.
-        frm = New PelsaRio.frmEmploy(sConnect, iUserId, sUserAccess, IIf(nEmployId.Value = 0, 0, nEmployId.Value + 1))
+        ' Zero opens a new application; any other id opens that one.
+        frm = New PelsaRio.frmEmploy(sConnect, iUserId, sUserAccess, nEmployId.Value)
         frm.MdiParent = Me.MdiParent
         frm.Show()
 #End If
