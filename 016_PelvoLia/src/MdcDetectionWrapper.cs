@@ -61,7 +61,7 @@ public class MdcDetectionWrapper
 	{
 		System.Text.StringBuilder hex = new System.Text.StringBuilder(ba.Length * 2);
 		foreach (byte b in ba)
-			hex.AppendFormat("{0:x}", b);
+			hex.AppendFormat("{0:x2}", b);
 		return hex.ToString();
 	}
 	private bool CheckMdcLicence(string strConnectionString)
