@@ -438,7 +438,7 @@ namespace DCSearchEngine
 
                     }
 
-                    bFoundAll = true;
+                    bFoundAll = m_nProcess[0].nMspIndex != -1;
                     // Test to can set the data
                     if (j == m_nMspCount)
                     {
@@ -460,7 +460,7 @@ namespace DCSearchEngine
                 }
 
                 // End of while (lSize)
-                if (lSize <= 0 && j != m_nMspCount)
+                if (lSize <= 0 && !bFoundAll)
                 {
                     plCompileResult = TCompileResult.crCantCompile;
                     return 1;

@@ -51,6 +51,10 @@ public class DCSearchEngineTests
         var buf = Enumerable.Repeat((byte)0x55, 300).ToArray(); var dc = new short[200]; var r = TCompileResult.crCompiledSuccessfully;
         Assert.Equal(-1, Engine().CompileData3(buf, buf.Length, ref r, ref dc));
         Assert.Equal(TCompileResult.crCantCompile, r);
+        // The search of the 255 form finds no header in noise either.
+        int lSize = buf.Length, lsig = 0; r = TCompileResult.crCompiledSuccessfully;
+        Assert.Equal(1, Engine().CompileData2554(buf, ref lSize, ref lsig, ref r));
+        Assert.Equal(TCompileResult.crCantCompile, r);
     }
 
     // DC3: 16 FPGA header bytes 0xAA, then 4 MSP parts of 4 x 0xBB and 8 data bytes.
