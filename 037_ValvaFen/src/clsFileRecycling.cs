@@ -55,9 +55,17 @@ namespace ValvaFen
                 int iDateForDelete = GetDateForSetting(iMonthForSetting);
                 clsMain.g_LogMng.AddReportLog("It must be delete the files before "+ iDateForDelete, (sbyte)MSILog.clsLog.MessageTypes.TRACE, (Int64)MSILog.clsLog.MessageDestination.FILE_CONSOLE);
 
-                // Reading the directory list is outside the try blocks, so an IO error here
-                // escapes the thread.
-                string[] strDirYear = Directory.GetDirectories(strArchivePath);
+                // An archive that can't be read (share away, path missing or empty) is logged and
+                // read again on the next pass.
+                string[] strDirYear = new string[0];
+                try
+                {
+                    strDirYear = Directory.GetDirectories(strArchivePath);
+                }
+                catch (Exception ex)
+                {
+                    clsMain.g_LogMng.AddExceptionLog("Directory Archive : " + strArchivePath + ", " + ex.Message);
+                }
                 foreach (string strYear in strDirYear)
                 {
                     string strYearName = new DirectoryInfo(strYear).Name;
@@ -94,8 +102,7 @@ namespace ValvaFen
                                         else
                                         {
                                             // Each month folder that is not yet due adds a
-                                            // 10-second pause. This also paces the outer loop,
-                                            // which has no other sleep.
+                                            // 10-second pause to the pass.
                                             System.Threading.Thread.Sleep(10000);
                                         }
                                     }
@@ -113,6 +120,7 @@ namespace ValvaFen
                         }
                     }
                 }
+                System.Threading.Thread.Sleep(10000);
             }
         }
 

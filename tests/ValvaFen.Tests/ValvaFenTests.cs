@@ -46,6 +46,20 @@ public class ValvaFenTests
             using (StreamReader r = new StreamReader(new FileStream(strLog, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)))
                 Assert.True(r.ReadToEnd().Split('\n').Count(l => l.Contains("delete the tables before")) < 3);
             Assert.Contains("UpdateSetting!   : Update Setting from SQL", RecorderDb.Console(2031, new[] { "?" }));
+            // The archive share goes away for a pass: cleanup goes on when it is back, and the passes keep their pace.
+            Func<int> passes = () =>
+            {
+                using (StreamReader r = new StreamReader(new FileStream(strLog, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)))
+                    return r.ReadToEnd().Split('\n').Count(l => l.Contains("delete the files before"));
+            };
+            int iPasses = passes();
+            Directory.Move(strArchive, strArchive + "away");
+            Directory.CreateDirectory(Path.Combine(strArchive + "away", "1391"));
+            Assert.True(RecorderDb.WaitFor(() => passes() > iPasses, 40));
+            System.Threading.Thread.Sleep(1000);
+            Directory.Move(strArchive + "away", strArchive);
+            Assert.True(RecorderDb.WaitFor(() => !Directory.Exists(Path.Combine(strArchive, "1391")), 40));
+            Assert.True(passes() < iPasses + 5);
         }
         finally { p.Kill(); p.WaitForExit(); }
     }
