@@ -146,6 +146,7 @@ namespace AlbeRex
                 for (int i = 0; i < m_iChannelCount && bAllChannelEnd; i++)
                 {
                     bool bChannelEnd = true;
+                    int iHookEnquiry = 0;
                     while (bChannelEnd)
                     {
                         try
@@ -242,6 +243,9 @@ namespace AlbeRex
                                     clsMain.m_LogMng.AddReportLog(String.Format("Channel {0}, State : SendHookStatus > {1}", i, strPackToServerSendHookInterval), MSILog.CCommon.eReportServerity.Normal, MSILog.CCommon.eReportType.Task);
                                     m_tcpServer.SendMsgToClient(c, String.Format("Channel {0}, State : SendHookStatus > {1}", i, strPackToServerSendHookInterval));
                                     System.Threading.Thread.Sleep(1000);
+                                    // A channel whose hook state is not answered within 5 enquiries is taken as not on hook.
+                                    if (++iHookEnquiry == 5 && m_eState == eSenarioState.SendHookStatus)
+                                        m_eState = eSenarioState.NoOnHook;
                                     break;
                             }
                         }

@@ -39,7 +39,11 @@ public class AlbeRexTests
             string[] console = RecorderDb.Console(2027, new[] { "?" }, 12);
             Assert.Contains("cs?              : Get ConnectionString", console);
             Assert.Contains(console, l => l.Contains("No AVR_AutoCall License"));
+            // With the recorder gone no hook answer comes: each channel is given up as not on hook and the check ends.
+            recorder.Stop();
+            client.SendMsg("201|5551234");
+            Assert.True(RecorderDb.WaitFor(() => steps.Any(s => s == "Channel 1, State : Finish"), 30), string.Join("\n", steps));
         }
-        finally { client?.Disconnect(); p.Kill(); p.WaitForExit(); recorder.Stop(); }
+        finally { client?.Disconnect(); p.Kill(); p.WaitForExit(); if (!recorder.m_Process.HasExited) recorder.Stop(); }
     }
 }
