@@ -342,6 +342,9 @@ namespace JalvoVex
                     sr.Close();
                 svrTelsaCallCenterPhsicalLayer.m_Log.AddExceptionLog("Read File : " + strFileName + ". ex: " + ex.Message,
                                                                         PELRAVELLog.clsLog.REPORT, PELRAVELLog.clsLog.LEVEL_THREE);
+                // The pause stops a file that fails on every pass from spinning the scan loop at
+                // full speed.
+                Thread.Sleep(1000);
             }
         }
 

@@ -134,6 +134,16 @@ public class JalvoVexTests
                 File.WriteAllText(Path.Combine(strDay, "a.txt"), "no link\n" + strId + ">>" + Line.Replace("101 6", "101 7") + "\n");
                 Assert.True(Landed(strId, Line.Replace("101 6", "101 7")));
                 Assert.True(RecorderDb.WaitFor(() => !File.Exists(Path.Combine(strDay, "a.txt"))));
+                // A file whose day folder is not a date stays, and the scan keeps its pace instead of retrying it at full speed.
+                string strBad = Path.Combine(Path.GetDirectoryName(strDay), "xx");
+                Directory.CreateDirectory(strBad);
+                File.WriteAllText(Path.Combine(strBad, "b.txt"), strId + ">>" + Line + "\n");
+                Assert.True(RecorderDb.WaitFor(() => !Directory.Exists(strDay)));
+                Thread.Sleep(3000);
+                svrNorvivexCallCenterPhsicalLayer.m_Log.Close();
+                string strLog = Directory.GetFiles(Path.Combine(RecorderDb.Bin, "Log", "JalvoVexTests"), "*.log", SearchOption.AllDirectories).OrderBy(File.GetLastWriteTime).Last();
+                using (StreamReader rLog = new StreamReader(new FileStream(strLog, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)))
+                    Assert.InRange(rLog.ReadToEnd().Split('\n').Count(l => l.Contains("b.txt. ex:")), 1, 10);
             }
         }
         finally
