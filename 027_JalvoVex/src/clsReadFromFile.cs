@@ -113,7 +113,17 @@ namespace JalvoVex
             while (m_bContinu)
             {
                 // first we have year   , like \2018\
-                string[] strYearDirectory = Directory.GetDirectories(m_strDirectory);
+                // A folder that can't be read (archive share away) is logged and counts as empty.
+                string[] strYearDirectory = new string[0];
+                try
+                {
+                    strYearDirectory = Directory.GetDirectories(m_strDirectory);
+                }
+                catch (Exception ex)
+                {
+                    svrTelsaCallCenterPhsicalLayer.m_Log.AddExceptionLog("Directory for Read : " + m_strDirectory + ". ex: " + ex.Message,
+                                                                            PELRAVELLog.clsLog.REPORT, PELRAVELLog.clsLog.LEVEL_THREE);
+                }
 
                 // second we have month , like \2018\4
                 if (strYearDirectory.Count() != 0)

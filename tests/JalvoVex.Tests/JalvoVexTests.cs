@@ -134,6 +134,14 @@ public class JalvoVexTests
                 File.WriteAllText(Path.Combine(strDay, "a.txt"), "no link\n" + strId + ">>" + Line.Replace("101 6", "101 7") + "\n");
                 Assert.True(Landed(strId, Line.Replace("101 6", "101 7")));
                 Assert.True(RecorderDb.WaitFor(() => !File.Exists(Path.Combine(strDay, "a.txt"))));
+                // The link's folder goes away for a while (the archive share is away): the reader reads it again once it is back.
+                string strLink = Path.GetDirectoryName(Path.GetDirectoryName(Path.GetDirectoryName(strDay)));
+                Directory.Move(strLink, strLink + "away");
+                Thread.Sleep(12000);
+                Directory.Move(strLink + "away", strLink);
+                Directory.CreateDirectory(strDay);
+                File.WriteAllText(Path.Combine(strDay, "c.txt"), strId + ">>" + Line.Replace("101 6", "101 8") + "\n");
+                Assert.True(Landed(strId, Line.Replace("101 6", "101 8")));
                 // A file whose day folder is not a date stays, and the scan keeps its pace instead of retrying it at full speed.
                 string strBad = Path.Combine(Path.GetDirectoryName(strDay), "xx");
                 Directory.CreateDirectory(strBad);
