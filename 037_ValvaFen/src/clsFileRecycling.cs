@@ -56,7 +56,7 @@ namespace ValvaFen
                 clsMain.g_LogMng.AddReportLog("It must be delete the files before "+ iDateForDelete, (sbyte)MSILog.clsLog.MessageTypes.TRACE, (Int64)MSILog.clsLog.MessageDestination.FILE_CONSOLE);
 
                 // An archive that can't be read (share away, path missing or empty) is logged and
-                // read again on the next pass.
+                // read again 10 seconds later.
                 string[] strDirYear = new string[0];
                 try
                 {
@@ -65,6 +65,7 @@ namespace ValvaFen
                 catch (Exception ex)
                 {
                     clsMain.g_LogMng.AddExceptionLog("Directory Archive : " + strArchivePath + ", " + ex.Message);
+                    System.Threading.Thread.Sleep(10000);
                 }
                 foreach (string strYear in strDirYear)
                 {
@@ -102,7 +103,7 @@ namespace ValvaFen
                                         else
                                         {
                                             // Each month folder that is not yet due adds a
-                                            // 10-second pause to the pass.
+                                            // 10-second pause. This also paces the outer loop.
                                             System.Threading.Thread.Sleep(10000);
                                         }
                                     }
@@ -120,7 +121,6 @@ namespace ValvaFen
                         }
                     }
                 }
-                System.Threading.Thread.Sleep(10000);
             }
         }
 
