@@ -280,7 +280,7 @@ namespace RenraDex
             // control, whose handlers find the card, channel or buffer by jumper and index.
             if (packet.m_iIndexValue == 254 || packet.m_iCardJumper == 254ul)
             {
-                List<CMsgPacket> _List = CreatePacketListForAllIndex(packet.m_Subject.Index.Name == "Card" ? parentCtrl : ((ucServer)parentCtrl).m_listCards.Find(c => c.m_JsonCardModel.CardJumper_UInt64 == packet.m_iCardJumper), packet, bDataMustBeInclude); //get packet list
+                List<CMsgPacket> _List = CreatePacketListForAllIndex(packet.m_Subject.Index.Name == "Card" ? parentCtrl : ((ucServer)parentCtrl).GetCard(packet.m_iCardJumper), packet, bDataMustBeInclude); //get packet list
 
                 for (int i = 0; i < _List.Count; i++)
                 {

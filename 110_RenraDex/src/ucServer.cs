@@ -245,7 +245,7 @@ namespace RenraDex
             f.Show();
         }
 
-        private ucCard GetCard(ulong iCardJumper)
+        internal ucCard GetCard(ulong iCardJumper)
         {
             return m_listCards.FirstOrDefault(c => c.m_JsonCardModel.CardJumper_UInt64 == iCardJumper);
         }
