@@ -178,6 +178,8 @@ Public Class clsSecurityManager
             Dim first As Integer = sc1.IndexOf("(")
             sc &= " ( " & sc1.Substring(first, sc1.Length - first) & " ) "
         End If
+        ' With no fax or cartable grant and no channel exclusion the user may read no record.
+        If sc.Length = 0 Then sc = " 1 = 0 "
         Return " ( " & sc & " ) "
     End Function
     ''' <summary>

@@ -31,6 +31,7 @@ Public Class LordeNixTests
         Assert.True(g.InitUsers(NewUser("guest", enmSecurityUserLevel.Guest)))
         Assert.Equal(enmSecurityUserLevel.Guest, g.m_UserInfo.iLevel)
         Assert.False(g.m_UserInfo.bAccessToRRecordsList)
+        Assert.Equal(0, CInt(OfficeDb.Run(Cs, "select count(*) from [User] where" & g.GetSecurity())))
     End Sub
 
     <Fact>
