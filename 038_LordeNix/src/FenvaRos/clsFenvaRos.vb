@@ -7,16 +7,17 @@ Public Class clsFenvaRos
     End Structure
 
     ''' <summary>
-    ''' Field order follows the level-1 user record that NetUserAdd reads.
+    ''' Field order and widths follow the level-1 user record that NetUserAdd reads in a 64-bit
+    ''' process: 8-byte pointers, 4-byte DWORDs.
     ''' </summary>
     Public Structure TUser1
         Dim ptrName As Int64
         Dim ptrPassword As Int64
-        Dim dwPasswordAge As Int64
-        Dim dwPriv As Int64
+        Dim dwPasswordAge As Integer
+        Dim dwPriv As Integer
         Dim ptrHomeDir As Int64
         Dim ptrComment As Int64
-        Dim dwFlags As Int64
+        Dim dwFlags As Integer
         Dim ptrScriptPath As Int64
     End Structure
 
