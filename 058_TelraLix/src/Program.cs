@@ -142,8 +142,9 @@ namespace TelraLix
                     if (service["StartMode"].ToString() != "Disabled")
                     {
                         controlNorvivexHW.Start();
-                        // Waits with no timeout until the service reports Running.
-                        controlNorvivexHW.WaitForStatus(ServiceControllerStatus.Running);
+                        // Waits up to 30 seconds for the service to report Running; a service that
+                        // fails to start is logged and the next one is still started.
+                        controlNorvivexHW.WaitForStatus(ServiceControllerStatus.Running, TimeSpan.FromSeconds(30));
                         m_log.AddReportLog("Start NorvivexHW service", 1);
                     }
                 }
@@ -160,7 +161,7 @@ namespace TelraLix
                     if (service["StartMode"].ToString() != "Disabled")
                     {
                         controlNorvivexServer.Start();
-                        controlNorvivexServer.WaitForStatus(ServiceControllerStatus.Running);
+                        controlNorvivexServer.WaitForStatus(ServiceControllerStatus.Running, TimeSpan.FromSeconds(30));
                         m_log.AddReportLog("Start NorvivexServer service", 1);
                     }
                 }
@@ -177,7 +178,7 @@ namespace TelraLix
                     if (service["StartMode"].ToString() != "Disabled")
                     {
                         controlAltaNix.Start();
-                        controlAltaNix.WaitForStatus(ServiceControllerStatus.Running);
+                        controlAltaNix.WaitForStatus(ServiceControllerStatus.Running, TimeSpan.FromSeconds(30));
                         m_log.AddReportLog("Start AltaNix service", 1);
                     }
                 }

@@ -53,6 +53,16 @@ namespace TelraLix
         {
             while (Status != desiredStatus) Thread.Sleep(250);
         }
+
+        public void WaitForStatus(ServiceControllerStatus desiredStatus, TimeSpan timeout)
+        {
+            DateTime end = DateTime.Now + timeout;
+            while (Status != desiredStatus)
+            {
+                if (DateTime.Now > end) throw new System.ServiceProcess.TimeoutException("Time out has expired and the operation has not been completed.");
+                Thread.Sleep(250);
+            }
+        }
     }
 
     public class ManagementObject

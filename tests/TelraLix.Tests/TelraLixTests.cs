@@ -33,7 +33,7 @@ public class TelraLixTests
         var psi = new ProcessStartInfo(Path.Combine(dir, "TelraLix.exe")) { UseShellExecute = false };
         psi.EnvironmentVariables["TMPDIR"] = Path.Combine(dir, "svc");
         psi.EnvironmentVariables["MONO_IOMAP"] = "all";
-        Process.Start(psi).WaitForExit();
+        using (Process p = Process.Start(psi)) if (!p.WaitForExit(90000)) p.Kill();
     }
 
     [Fact]
@@ -64,6 +64,22 @@ public class TelraLixTests
         Assert.Contains("Stop AltaNix service, Not found", log);
         Process.GetProcessById(hwNow).Kill();
         Process.GetProcessById(server).Kill();
+    }
+
+    // A service that dies as it starts again is logged, and the next one is started all the same.
+    [Fact]
+    public void ServiceThatFailsToStartDoesNotHoldUpTheNext()
+    {
+        string dir = Install();
+        File.WriteAllText(Path.Combine(dir, "tmp", "a.txt"), "new");
+        Service(dir, "NorvivexHW64", "Auto");
+        Service(dir, "NorvivexServer", "Auto");
+        File.WriteAllLines(Path.Combine(dir, "svc", "NorvivexHW64.service"), new[] { "Auto", "exit 1" });
+
+        Run(dir);
+
+        Assert.Equal(2, File.ReadAllLines(Path.Combine(dir, "svc", "NorvivexServer.starts")).Length);
+        Process.GetProcessById(int.Parse(File.ReadAllText(Path.Combine(dir, "svc", "NorvivexServer.lock")))).Kill();
     }
 
     [Fact]
