@@ -184,12 +184,14 @@ namespace RenraDex
 
         /// <summary>
         /// Key rules depend on DataType name, case-insensitively. CHAR accepts any key. HEXBYTE to
-        /// HEXBYTE8 accept digits, A–F and one x. Other types accept digits only. Any rejected key
-        /// clears the whole text and shows a message.
+        /// HEXBYTE8 accept digits, A–F and one x. Other types accept digits only. Backspace, Delete
+        /// and the arrow keys pass for every type. Any rejected key clears the whole text and
+        /// shows a message.
         /// </summary>
         private void cmbBoxValueName_KeyDown(object sender, KeyEventArgs e)
         {
-            if (m_dataModel.DataType.Name.ToUpper() == "CHAR")
+            if (m_dataModel.DataType.Name.ToUpper() == "CHAR"
+                || e.KeyCode == Keys.Back || e.KeyCode == Keys.Delete || (e.KeyCode >= Keys.Left && e.KeyCode <= Keys.Down))
             {
             }
             else if (m_dataModel.DataType.Name.ToUpper() == "HEXBYTE" 

@@ -239,6 +239,21 @@ public class RenraDexTests : IClassFixture<ServiceFixture>
         typeof(ucBitFieldData).GetMethod("timer1_Tick", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(field, new object[] { null, EventArgs.Empty });
         Assert.Equal("0x", Find(field, "txtBoxValue").Text);
     }
+
+    // Backspace, Delete and the arrow keys edit a numeric entry; any message box is closed, as a user would.
+    [Fact]
+    public void NumericEntryKeepsItsTextWhileEdited()
+    {
+        var field = new ucConditionalValidData(new DataModel { Name = "Port", DataType = new DataTypeModel { Name = "BYTE" } }, Color.Black);
+        Find(field, "cmbBoxValueName").Text = "12";
+        using (var t = new System.Windows.Forms.Timer { Interval = 200, Enabled = true })
+        {
+            t.Tick += (o, e) => { foreach (Form box in Application.OpenForms.Cast<Form>().Where(x => x.GetType().Name == "MessageBoxForm").ToList()) box.Close(); };
+            foreach (Keys k in new[] { Keys.Back, Keys.Delete, Keys.Left })
+                typeof(ucConditionalValidData).GetMethod("cmbBoxValueName_KeyDown", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(field, new object[] { null, new KeyEventArgs(k) });
+        }
+        Assert.Equal("12", Find(field, "cmbBoxValueName").Text);
+    }
 }
 
 // A card's Task Manager built from the shipped schema: a row for each card task the service
