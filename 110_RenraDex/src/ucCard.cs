@@ -1200,11 +1200,12 @@ namespace RenraDex
         public event GetUIIniDelegate m_eventGetUIIni;
 
         /// <summary>
-        /// Runs on every repaint of panel1, setting the card selected and raising m_eventSelectCard
-        /// each time.
+        /// Runs on the first repaint of panel1 only, setting the card selected and raising
+        /// m_eventSelectCard once; later repaints leave the user's choice alone.
         /// </summary>
         private void panel1_Paint(object sender, PaintEventArgs e)
         {
+            panel1.Paint -= panel1_Paint;
             m_bSelected = true;
             m_eventSelectCard?.Invoke(m_JsonCardModel.CardJumper_UInt64,m_bSelected);
         }

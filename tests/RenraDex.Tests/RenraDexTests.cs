@@ -73,6 +73,18 @@ public class RenraDexTests : IClassFixture<ServiceFixture>
         Assert.Equal(new[] { 0, 1, 2, 3 }, card.m_listReadVoiceChannels.Select(ch => ch.m_iChannelIndex));
     }
 
+    // A click deselects the card, and repaints leave it deselected.
+    [Fact]
+    public void ClickedCardStaysDeselectedOverRepaints()
+    {
+        ucCard card = s.Server.m_listCards[0];
+        Find(card, "panel1").Refresh();
+        Assert.True(card.m_bSelected);
+        typeof(ucCard).GetMethod("pictureBox1_MouseDown", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(card, new object[] { null, new MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0) });
+        Find(card, "panel1").Refresh();
+        Assert.False(card.m_bSelected);
+    }
+
     [Fact]
     public void ServiceLedPacketColoursItsChannel()
     {
