@@ -278,18 +278,19 @@ namespace IxdaTix
 
 
         /// <summary>
-        /// Creates a row holding only the id and channel; the other columns are filled later by
-        /// UpdatePattern, keyed by pattern name.
+        /// Creates a row holding only the id, channel and pattern name; the other columns are
+        /// filled later by UpdatePattern, keyed by pattern name.
         /// </summary>
-        public bool NewPattern(string strPhysicalLayerId, string strId, ref string strLog)
+        public bool NewPattern(string strPhysicalLayerId, string strId, string strPatternName, ref string strLog)
         {
             try
             {
                 SqlCommand myCommand = new SqlCommand();
                 myCommand.Connection = new SqlConnection(m_strConnectionString);
                 myCommand.Connection.Open();
-                myCommand.CommandText = "insert into [dbo].[CallCenterFormat] (TF_Id, PhysicalLayerId) values (@Id, @PhysicalLayerId)";
+                myCommand.CommandText = "insert into [dbo].[CallCenterFormat] (TF_Id, PhysicalLayerId, chPatternName) values (@Id, @PhysicalLayerId, @PatternName)";
                 myCommand.Parameters.AddWithValue("@Id", strId ?? "");
+                myCommand.Parameters.AddWithValue("@PatternName", strPatternName ?? "");
                 myCommand.Parameters.AddWithValue("@PhysicalLayerId", strPhysicalLayerId ?? "");
                 myCommand.ExecuteNonQuery();
                 myCommand.Connection.Close();
