@@ -55,7 +55,7 @@ Public Class clsIMS_Module
                 sFDate = sD(0) & sD(1) & sD(2)
             End If
 
-            Return sFDate
+            Return Replace(sFDate, "/", "")
         Catch ex As Exception
             Return ""
         End Try
