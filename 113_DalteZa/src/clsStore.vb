@@ -26,14 +26,16 @@ Public Class clsStore
             fdate = CDate(cd.persian_civil(iYear, iMonth, 1))
             tDate = CDate(cd.persian_civil(iYear, iMonth, fDay))
             cn = Connect.ConnectDB(sConnect)
-            ' The dates are added as text in the current culture's date format.
+            ' The dates go to the server as date parameters.
             sSqls = "SELECT sum(a.TotalCash + a.TotalCheque + a.TotalTransfer) as Sell " &
                     "FROM tblSTORE_FinanceForm a " &
                     "INNER JOIN  tblSTORE_SellFacture b ON b.FactureNO = a.RelatedID " &
                     "WHERE b.IsDeleted=0 and b.Title = 'فاکتور فروش' and a.CallType like '%Input%' and " &
-                    "a.RelatedType = 'فاکتور فروش' AND b.RequesterID = " & iUId & " and a.FormDate>='" & fdate & "' and a.FormDate<='" & tDate & "'" &
+                    "a.RelatedType = 'فاکتور فروش' AND b.RequesterID = " & iUId & " and a.FormDate>=@fdate and a.FormDate<=@tDate" &
             " GROUP BY RequesterID"
             cmd = New SqlCommand(sSqls, cn)
+            cmd.Parameters.AddWithValue("@fdate", fdate)
+            cmd.Parameters.AddWithValue("@tDate", tDate)
             dr = cmd.ExecuteReader
             ' With no matching rows the total stays 0, so a month without sales or returns gives
             ' "0".
@@ -47,9 +49,11 @@ Public Class clsStore
                     "FROM tblSTORE_FinanceForm a " &
                     "INNER JOIN  tblSTORE_SellFacture b ON b.FactureNO = a.RelatedID " &
                     "WHERE b.IsDeleted=0 and b.Title = 'فاکتور فروش' and a.CallType like '%Output%' and " &
-                    "a.RelatedType = 'فاکتور فروش' AND b.RequesterID = " & iUId & " and a.FormDate>='" & fdate & "' and a.FormDate<='" & tDate & "'" &
+                    "a.RelatedType = 'فاکتور فروش' AND b.RequesterID = " & iUId & " and a.FormDate>=@fdate and a.FormDate<=@tDate" &
             " GROUP BY RequesterID"
             cmd = New SqlCommand(sSqls, cn)
+            cmd.Parameters.AddWithValue("@fdate", fdate)
+            cmd.Parameters.AddWithValue("@tDate", tDate)
             dr = cmd.ExecuteReader
             If dr.HasRows = True Then
                 While dr.Read

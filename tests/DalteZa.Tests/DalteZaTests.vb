@@ -7,7 +7,7 @@ Imports Xunit
 ' Needs the SQL Server stand-in (127.0.0.1, port SQLSERVER_PORT or 1433) and a display (xvfb-run).
 ' An empty database, the program's own tables (clsCreateTables), [User] as BravoVio.sql has it and DalteZa.sql.
 Public Class DalteZaDb
-    Public Shared ReadOnly Cs As String = OfficeDb.Create("DalteZaTest")
+    Public Shared ReadOnly Cs As String = OfficeDb.Create("DalteZaTest", "ObraRix.sql")
     Public ReadOnly Created As String = OfficeDb.Created
 End Class
 
@@ -187,6 +187,23 @@ Public Class DalteZaTests
         Assert.Equal("Z", New clsGroupComponentProduct().Product_Save(1, Cs, 30, "31|2~"))
         Assert.Equal("31", New clsGroupComponentProduct().Product_Save(1, Cs, 30, "31|5~"))
         Assert.Equal("1", New clsGenaral().GeneralQuery_asM(0, Cs, "select count(*) M from tblIMS_ProductComponentR where iProductId=30 and iComponentId=31"))
+    End Sub
+
+    ' A requester's net sales of a solar month (091's pay slip) in the users' own culture, whose date format the server doesn't read.
+    <Fact>
+    Public Sub Store_SaleIsTheMonthsInputLessOutput()
+        Dim g As New clsGenaral
+        g.ExecuteQuery(0, Cs, "insert into tblSTORE_SellFacture (FactureNO,Title,IsDeleted,RequesterID) values (5,'فاکتور فروش',0,4)")
+        For Each s In {"Input',500", "Output',120"}
+            g.ExecuteQuery(0, Cs, "insert into tblSTORE_FinanceForm (FormDate,RelatedType,RelatedID,TotalCheque,TotalTransfer,CallType,TotalCash) values ('2024-04-22','فاکتور فروش',5,0,0,'" & s & ")")
+        Next
+        Dim c As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fa-IR")
+        Try
+            Assert.Equal("380", New clsStore().Sale(4, Cs, 1403, 2))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = c
+        End Try
     End Sub
 
     ' A grid that Fill_dg has bound is bound again to the next query (090's personnel search), without a message.
