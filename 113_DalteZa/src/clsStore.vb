@@ -16,7 +16,7 @@ Public Class clsStore
                 Case 7, 8, 9, 10, 11
                     fDay = 30
                 Case 12
-                    fDay = 29
+                    fDay = New Globalization.PersianCalendar().GetDaysInMonth(iYear, 12)
             End Select
             Dim iSell As Integer = 0
             Dim iRemove As Integer = 0

@@ -194,13 +194,15 @@ Public Class DalteZaTests
     Public Sub Store_SaleIsTheMonthsInputLessOutput()
         Dim g As New clsGenaral
         g.ExecuteQuery(0, Cs, "insert into tblSTORE_SellFacture (FactureNO,Title,IsDeleted,RequesterID) values (5,'فاکتور فروش',0,4)")
-        For Each s In {"Input',500", "Output',120"}
-            g.ExecuteQuery(0, Cs, "insert into tblSTORE_FinanceForm (FormDate,RelatedType,RelatedID,TotalCheque,TotalTransfer,CallType,TotalCash) values ('2024-04-22','فاکتور فروش',5,0,0,'" & s & ")")
+        For Each s In {"2024-04-22','Input',500", "2024-04-22','Output',120", "2025-03-20','Input',700"}
+            g.ExecuteQuery(0, Cs, "insert into tblSTORE_FinanceForm (RelatedType,RelatedID,TotalCheque,TotalTransfer,FormDate,CallType,TotalCash) values ('فاکتور فروش',5,0,0,'" & s & ")")
         Next
         Dim c As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fa-IR")
         Try
             Assert.Equal("380", New clsStore().Sale(4, Cs, 1403, 2))
+            ' 1403 is a leap year: its Esfand has a 30th day (2025-03-20).
+            Assert.Equal("700", New clsStore().Sale(4, Cs, 1403, 12))
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = c
         End Try
