@@ -12,8 +12,8 @@ Public Class clsGroupComponentProduct
     Dim sResult As String
     ''' <summary>
     ''' Reads the conversion rate from the first row of the same table. With no ORDER BY, any row
-    ''' may supply it. No rows, a NULL value or any exception gives 1, so a dollar price is then
-    ''' stored unconverted.
+    ''' may supply it. No rows gives 1; a NULL value or a failed query throws to the caller, which
+    ''' logs it and returns "Error".
     ''' </summary>
     Private Function GetDollarPrice(ByVal strConnectionString As String) As Integer
         Dim strSQL As String = " select top(1) DollarPrice from [dbo].[tblIMS_GroupComponentProduct] "
@@ -25,6 +25,7 @@ Public Class clsGroupComponentProduct
                 Return Convert.ToInt32(dt.Rows(0)(0))
             End If
         Catch ex As Exception
+            Throw
         End Try
         Return 1
     End Function

@@ -189,6 +189,17 @@ Public Class DalteZaTests
         Assert.Equal("1", New clsGenaral().GeneralQuery_asM(0, Cs, "select count(*) M from tblIMS_ProductComponentR where iProductId=30 and iComponentId=31"))
     End Sub
 
+    ' A product priced in dollars (092) is stored at the rate that 065 sets; before any rate is set its save fails and is logged.
+    <Fact>
+    Public Sub GroupComponentProduct_DollarPriceIsStoredAtTheRate()
+        Dim p As New clsGroupComponentProduct, g As New clsGenaral
+        Dim iGroup = p.Save(1, Cs, "Parts", 0, 0, 0, 0, 0, 0, "", "", 0, 0)
+        Assert.Equal("Error", p.Save(1, Cs, "Cable", iGroup, 3, 0, 0, 0, 0, "", "", 0, 12))
+        g.ExecuteQuery(0, Cs, "update tblIMS_GroupComponentProduct set DollarPrice=50")
+        Dim iId = p.Save(1, Cs, "Cable", iGroup, 3, 0, 0, 0, 0, "", "", 0, 12)
+        Assert.Equal("600", g.GeneralQuery_asM(0, Cs, "select iPrice M from tblIMS_GroupComponentProduct where iId=" & iId))
+    End Sub
+
     ' A requester's net sales of a solar month (091's pay slip) in the users' own culture, whose date format the server doesn't read.
     <Fact>
     Public Sub Store_SaleIsTheMonthsInputLessOutput()
