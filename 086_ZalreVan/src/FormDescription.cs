@@ -280,8 +280,11 @@ namespace ZalreVan
                 sqlCom.Connection.Open();
                 sqlCom.ExecuteNonQuery();
             }
-            catch { }
-            // Set even when the update fails, since the catch swallows database errors.
+            catch (Exception ex)
+            {
+                MessageBox.Show("ثبت انجام نشد\n" + ex.Message);
+                return;
+            }
             strCommentsSave = this.textBoxXComments.Text;
 
             System.Data.DataTable DatatableTemp = new System.Data.DataTable();            

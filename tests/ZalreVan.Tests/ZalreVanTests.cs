@@ -94,6 +94,16 @@ public class ZalreVanTests
         Assert.Equal(0, StoreDb.Scalar(Cs, "select count(*) from tblSTORE_SellFacture where FactureNO=900"));
     }
 
+    // A remark that can't be saved (the database is away) is reported, and its window stays open for another try.
+    [Fact]
+    public void Description_RemarkNotSavedIsReportedAndKeptOpen()
+    {
+        var f = Open();
+        var d = new FormDescription(Cs.Replace("ZalreVanTest", "NoSuchDb"), 1);
+        Assert.Equal(1, StoreDb.Answering(DialogResult.OK, () => StoreDb.Call(d, "buttonXSellGridEdit_Click")));
+        Assert.False(f.bleBtnDescription);
+    }
+
     [Fact]
     public void HostStart_ClosesTheInvoiceFormOnAnUnlicensedDatabase()
     {
