@@ -34,6 +34,7 @@ Public Class SqlDB
             Return ds
 
         Catch ex As Exception
+            Throw
         Finally
             If sqlCnn IsNot Nothing Then sqlCnn.Close()
         End Try

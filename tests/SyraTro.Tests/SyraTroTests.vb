@@ -113,10 +113,12 @@ Public Class SyraTroTests
     End Sub
 
     ' A timer tick whose check fails (here: no update setting in the database) is left to the next
-    ' tick; an exception on the timer's thread would end the whole program.
+    ' tick; an exception on the timer's thread would end the whole program. The check itself gets the
+    ' query's error, not Nothing in place of the data.
     <Fact>
     Public Sub TickWithoutUpdateSettingDoesNotThrow()
         Dim updater As New SyraTro.ClsAutoUpdater With {.Cnn = Cnn.Replace(Db, "master")}
         Assert.Null(Record.Exception(Sub() updater.TimerTask(New SyraTro.ClsAutoUpdater.TimerObjClass())))
+        Assert.Throws(Of SqlException)(Function() updater.Update())
     End Sub
 End Class
