@@ -27,6 +27,7 @@ namespace BRIREVEL
         public delegate void ClientDisconnectHandler( clsAcceptableClient c );
         public event ClientDisconnectHandler m_eventClientDisconnect;
         private Thread m_thReceived;
+        private volatile string m_strResponse = null;
 
         public enum eClientState {  eGetPass,  eOk,
             // Names other parts give the state of a client that has given the password.
@@ -116,6 +117,10 @@ namespace BRIREVEL
 
                                     }
 
+                                    if (m_State == eClientState.eOk && m_strResponse == null)
+                                    {
+                                        m_strResponse = strTotal;
+                                    }
                                     if (m_State == eClientState.eOk && m_eventReceived != null)
                                     {
                                         m_eventReceived(this, strTotal);
@@ -152,6 +157,10 @@ namespace BRIREVEL
             try
             {
                 strMsg += "\r\n";
+                if (Thread.CurrentThread != m_thReceived)
+                {
+                    m_strResponse = null;
+                }
                 
                 Byte[] sendBytes = Encoding.UTF8.GetBytes(strMsg);
                 
@@ -181,19 +190,11 @@ namespace BRIREVEL
             try
             {
                 string strResponseData = "";
-                Int32 bytes = 0;
-                Byte[] receivedBytes = new Byte[1000000];
-                NetworkStream stream = m_TCPClient.GetStream();
-                do
+                while ((strResponseData = m_strResponse) == null && m_thReceived.IsAlive)
                 {
-                    bytes = stream.Read(receivedBytes, 0, 1000000);
-                    strResponseData = strResponseData + Encoding.UTF8.GetString(receivedBytes, 0, bytes);
+                    Thread.Sleep(10);
                 }
-                while (bytes > 0);
-                if (m_eventReceived != null)
-                {
-                    m_eventReceived(this, strResponseData);
-                }
+                strResponseData = strResponseData ?? "";
                 if (m_eventLog != null)
                 {
                     m_eventLog("Receive response : " + strResponseData);

@@ -84,6 +84,24 @@ public class TcpTests
     }
 
     [Fact]
+    public void ServerGetsTheClientsAnswerToItsQuestion()
+    {
+        var server = new clsTcpServer(37605);
+        Thread.Sleep(300);
+        using (var raw = new TcpClient("127.0.0.1", 37605))
+        {
+            Assert.True(WaitFor(() => server.GetClientList().Count == 1));
+            new Thread(() => { new StreamReader(raw.GetStream()).ReadLine(); new StreamWriter(raw.GetStream()) { AutoFlush = true }.Write("answer\r\n"); }).Start();
+            string strResponse = "";
+            var ask = new Thread(() => server.SendMsgToClientAndWaitForResponce(server.GetClientList()[0], "question?", ref strResponse));
+            ask.Start();
+            Assert.True(ask.Join(5000));
+            Assert.Equal("answer", strResponse);
+        }
+        server.CloseTcpConnection();
+    }
+
+    [Fact]
     public void DisplayFormShowsServerLinesAndDisconnectsOnClose()
     {
         var server = new clsTcpServer(37604, "Test", "secret");
