@@ -193,9 +193,11 @@ namespace LanriLio
 
             public CConfigSql()
             {
-                // The connection string is polled once a second on its own thread until Close;
-                // until the first non-empty read, every method guarded by m_bIsReaded returns
-                // false.
+                // The connection string is read once here, then polled once a second on its own
+                // thread until Close; until the first non-empty read, every method guarded by
+                // m_bIsReaded returns false.
+                m_strConnectionString = ReadConnectionString();
+                m_bIsReaded = m_strConnectionString.Length > 0;
                 Thread _thread = new Thread(Thread_ReadConnectionString);
                 _thread.Start();
             }
@@ -465,8 +467,7 @@ namespace LanriLio
                 m_File.CreateConfigFile();
             }
 
-            // The SQL seed runs right after the background thread starts, so it usually finds no
-            // connection string yet, and m_Xml stays null.
+            // When SQL has no rows for this machine, m_Xml stays null.
             if (m_File.EmptyConfigFile())
             {
                 LoadSql2Xml();

@@ -185,18 +185,21 @@ public class SqlTests : IDisposable
         Query(cs, "create table OfflineRecordServers (TF_Id int, ServerName nvarchar(100)); " +
                   "create table tblHW64Config (TF_Id int identity(1,1) primary key, RecorderServerPointer int, SubjectName nvarchar(100), CardJumper nvarchar(30), " +
                   "IndexNum nvarchar(10), DataName nvarchar(100), DataValue nvarchar(100), DataValueName nvarchar(100)); " +
-                  "insert into OfflineRecordServers (TF_Id, ServerName) values (7, @Name)", new SqlParameter("@Name", Environment.MachineName));
+                  "insert into OfflineRecordServers (TF_Id, ServerName) values (7, @Name); " +
+                  "insert into tblHW64Config (RecorderServerPointer, SubjectName, CardJumper, IndexNum, DataName, DataValue, DataValueName) values (7, 'Seed', '5', '3', 'Level', '1', '')", new SqlParameter("@Name", Environment.MachineName));
         File.Delete(CGeneral.GetTarget() + "Config\\THW64\\THW64MessageConfig.xml");
         var c = new CConfig();
         var c2 = new CConfig();
         try
         {
+            var seeded = new List<CDataStructure>();
+            Assert.True(c.ReadFromXml("Seed", 5, 3, ref seeded));
             Thread.Sleep(2000);
             Assert.True(c.WriteToXml("Gain", 5, 2, new List<CDataStructure> { new CDataStructure("Level", "7", "") }));
             Assert.True(c.LoadXml2Sql());
             Assert.True(c.WriteToXml("Gain", 5, 2, new List<CDataStructure> { new CDataStructure("Level", "9", "High") }));
             Assert.True(c.LoadXml2Sql());
-            Assert.Single(Query(cs, "select * from tblHW64Config").Rows.Cast<DataRow>());
+            Assert.Single(Query(cs, "select * from tblHW64Config where SubjectName = 'Gain'").Rows.Cast<DataRow>());
 
             Assert.True(c2.LoadSql2Xml());
             var read = new List<CDataStructure>();
