@@ -49,7 +49,7 @@ namespace Telsa4CallCenterDecoder
         }
         /// <summary>
         /// Every 5 seconds creates a decoder for each table not yet covered; decoders are never
-        /// removed or stopped.
+        /// removed, and OnStop stops them.
         /// </summary>
         static void DecoderManager()
         {
@@ -133,10 +133,12 @@ namespace Telsa4CallCenterDecoder
         {
             try
             {
-                // Decoders already running are not stopped here; m_bContinue only ends the manager
-                // loop.
                 m_Mapper.Close();
                 m_bContinue = false;
+                foreach (clsDecoder d in m_listDecoder)
+                {
+                    d.Stop();
+                }
                 m_Log.AddReportLog("Stop", 1, 3);
                 m_Log.Close();
             }
