@@ -66,7 +66,10 @@ namespace QuateDor
                         if (MSIEncryption.clsNorvivexFileCipher.Encrypt(listCallinfo[iCounter].m_strPath, strEncKey, ref strErrMsg))
                         {
                             clsMain.m_LogMng.AddReportLog(m_strTableName + ": The Row '" + listCallinfo[iCounter].m_strTF_Id + "' update to ENCRYPTED SUCCESSFULLY", 1, 3);
-                            m_SqlMng.UpdateCallInfo(m_strTableName, listCallinfo[iCounter].m_strTF_Id, c_iEncryptSucessfully);
+                            // The file is encrypted in place, so the row must be marked before the
+                            // next pass reads it again; otherwise the file would be encrypted twice.
+                            while (!m_SqlMng.UpdateCallInfo(m_strTableName, listCallinfo[iCounter].m_strTF_Id, c_iEncryptSucessfully) && m_bContinu)
+                                System.Threading.Thread.Sleep(5000);
                         }
                         else
                         {
