@@ -18,6 +18,7 @@ namespace JalvoVex
         string m_strPhysicalLayerId = "";
         bool m_bContinu = true;
         string m_strPortName = "";
+        Thread m_thrReceive;
 
         public clsReadFromSerialPort()
         {
@@ -104,7 +105,8 @@ namespace JalvoVex
         public bool OpenPort()
         {
             // Clearing the flag and waiting 1 s gives an earlier ReceiveData loop a chance to see
-            // false before a new reader thread starts.
+            // false before a new reader thread starts; a loop still waiting for a character then
+            // stops at its next turn, as it is no longer the current reader.
             m_bContinu = false;
             Thread.Sleep(1000);
             m_bContinu = true;
@@ -113,8 +115,8 @@ namespace JalvoVex
                 m_SerialPort.Open();
                 svrTelsaCallCenterPhsicalLayer.m_Log.AddSuccessfullyLog("Open Port " + m_SerialPort.PortName, PELRAVELLog.clsLog.REPORT, PELRAVELLog.clsLog.LEVEL_THREE);
 
-                Thread thr = new Thread(new ThreadStart(ReceiveData));
-                thr.Start();
+                m_thrReceive = new Thread(new ThreadStart(ReceiveData));
+                m_thrReceive.Start();
                 return true;
             }
             catch (Exception ex)
@@ -200,7 +202,7 @@ namespace JalvoVex
         void ReceiveData()
         {
             string strLine = "";
-            while (m_bContinu)
+            while (m_bContinu && m_thrReceive == Thread.CurrentThread)
             {
                 try
                 {

@@ -82,6 +82,18 @@ public class JalvoVexTests
             }
             Assert.True(Landed(strId));
             Assert.True(RecorderDb.WaitFor(() => got.Contains(strId + "||" + Line)));
+            // A changed setting reopens the port while its reader waits for a character; past the first line (of which that reader may
+            // take the one character it waits for), the lines are read whole, by one reader.
+            m_Db.Exec("update TF_GeneralSetting set intValue = 9600 where TFPointer = '572be68c-e540-4f19-9555-ab310297a0b3'");
+            RecorderDb.Console(2023, new[] { "UpdateSetting!" }, 4);
+            using (FileStream f = new FileStream(strPty + "B", FileMode.Open, FileAccess.Write))
+                foreach (char c in Line + "\r\n" + Line.Replace("101 6", "101 8") + "\r\n" + Line.Replace("101 6", "101 9") + "\r\n")
+                {
+                    f.WriteByte((byte)c);
+                    f.Flush();
+                    Thread.Sleep(20);
+                }
+            Assert.True(Landed(strId, Line.Replace("101 6", "101 8")) && Landed(strId, Line.Replace("101 6", "101 9")));
             // The call-centre decoder (024) takes the stored line from there.
             decoder = m_Db.Start("Telsa4CallCenterDecoder");
             Assert.True(RecorderDb.WaitFor(() => m_Db.Scalar("select Status from " + m_strTable).ToString() == "1"));
