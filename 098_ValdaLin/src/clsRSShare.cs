@@ -135,9 +135,9 @@ namespace ValdaLin
                 int   iGregorianMonth   = 0;
                 int   iGregorianYear    = 0;
                 DayOfWeek  WeekDay      = new DayOfWeek();
-                // The return value is ignored. If parsing fails, all fields stay 0 and the packed
-                // results below become 0, while the method still returns true.
-                GetDateTime(iGregorianStartSaveDateTime, ref iGregorianYear, ref iGregorianMonth, ref iGregorianDay, ref iPersianYear, ref iPersianMonth, ref iPersianDay, ref iPersianHour, ref iPersianMinute, ref iPersianSecond, ref WeekDay);       
+                // A start that does not parse fails here and leaves the packed results as they were.
+                if (!GetDateTime(iGregorianStartSaveDateTime, ref iGregorianYear, ref iGregorianMonth, ref iGregorianDay, ref iPersianYear, ref iPersianMonth, ref iPersianDay, ref iPersianHour, ref iPersianMinute, ref iPersianSecond, ref WeekDay))
+                    return false;
                 // The year is multiplied by 10^10, so every term is computed as long. For example,
                 // 1403/01/01 14:30:05 gives 14030101143005.
                 iPersianStartSaveDateTime = iPersianSecond + iPersianMinute * 100 + iPersianHour * 10000 + iPersianDay * 1000000 + iPersianMonth * 100000000 + iPersianYear * 10000000000;
@@ -227,11 +227,9 @@ namespace ValdaLin
             {
                 DateTime StartDate = new DateTime();
                 DateTime StopDate = new DateTime();
-                // The return values are ignored. If a parse fails, that side stays at
-                // DateTime.MinValue, and the duration becomes that of the other date measured from
-                // year 1.
-                GetGregorianDateTime(Convert.ToInt64(strStopDate), ref StopDate);
-                GetGregorianDateTime(Convert.ToInt64(strStartDate), ref StartDate);
+                // A side that does not parse fails the duration, which keeps its value.
+                if (!GetGregorianDateTime(Convert.ToInt64(strStopDate), ref StopDate) || !GetGregorianDateTime(Convert.ToInt64(strStartDate), ref StartDate))
+                    return false;
                 TimeSpan TimeSpanDuration = StopDate.Subtract(StartDate);
                 // The cast binds before the division, so fractional milliseconds are dropped first
                 // and then the result is divided down to seconds.

@@ -155,7 +155,7 @@ namespace ValdaLin
                 // extension is kept.
                 if (nFileType == TFileType.mp3)
                 {
-                    return true;
+                    return bRe;
                 }
                 string strTempSampeling = "";
                 if(!DecodeData(strSampeling,ref strTempSampeling))
@@ -177,7 +177,7 @@ namespace ValdaLin
                     return false;
                 }
 
-                return true;
+                return bRe;
             }
             catch (Exception ex)
             {

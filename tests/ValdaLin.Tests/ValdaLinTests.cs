@@ -33,6 +33,9 @@ public class ValdaLinTests
             + "RingCount: 3\nDTMF: 5\nDiallednumbers: 021123t45p6\nSubscribers: 7\nStartSaveType: BYCID\nStopSaveType: BYHOOK\nCallType: INCOMMING\nRef: r1\nvoice");
         File.WriteAllText(Path.Combine(strRec, "b.wav"), "RIFF\n\n\n\nvoice\n21/3/2024 14:30:05|Info|FileName:c2|Server:x|Card:0x1A|Channel:3\n21/3/2024 14:30:05|Save|Status:start|By:OffHook|Sampling:8KHz_8Bit_Alaw_Mono\n"
             + "21/3/2024 14:30:05|CallWindow|Status:start|CallType:Incoming_Call|x\n21/3/2024 14:30:07|Number|Type:FSK_CID|Value:0935\n21/3/2024 14:31:35|Save|Status:stop|By:OnHook|Sampling:8KHz_8Bit_Alaw_Mono\n5\nTelsa64\n");
+        // A stop time that is no time of day fails the recording, which waits where it is.
+        File.WriteAllText(Path.Combine(strRec, "d.wav"), "RIFF\nvoice\n21/3/2024 14:30:05|Info|FileName:d2|Server:x|Card:0x1A|Channel:3\n21/3/2024 14:30:05|Save|Status:start|By:OffHook|Sampling:8KHz_8Bit_Alaw_Mono\n"
+            + "21/3/2024 24:00:00|Save|Status:stop|By:OnHook|Sampling:8KHz_8Bit_Alaw_Mono\n3\nTelsa64\n");
 
         Process p = m_Db.Start("ValdaLin");
         try
@@ -49,11 +52,11 @@ public class ValdaLinTests
             Assert.Equal("r1|14030101|120000|90|Incoming_Call|021123 DTMF : 456|0912|1|-1", string.Join("|", dt.Rows[1].ItemArray));
             Assert.True(File.Exists(Path.Combine(strArch, "1403", "1403_01", "1403_01_02", strMachine, "Card 0x1a Channel 3", "c2.WAV")));
             Assert.True(File.Exists(Path.Combine(strArch, "1403", "1403_01", "1403_01_01", strMachine, "Card 0x1 Channel 2", "r1.WAV")));
-            Assert.Empty(Directory.GetFiles(strRec, "*", SearchOption.AllDirectories));
             Assert.Equal(m_Db.Scalar("select TF_Id from OfflinePath where Path like '%Channel 2\\'").ToString(), m_Db.Scalar("select LocationID from OfflineCallInfo_140301 where FileName = 'r1'").ToString());
             string[] arrAnswer = RecorderDb.Console(2021, new[] { "LogLevel:1!", "?" }, 7);
             Assert.Contains("UpdateSetting!   : Update Setting from SQL", arrAnswer);
             Assert.Contains(arrAnswer, l => l.Contains("No license for Asterisk"));
+            Assert.Equal(new[] { Path.Combine(strRec, "d.wav") }, Directory.GetFiles(strRec, "*", SearchOption.AllDirectories));
         }
         finally { p.Kill(); p.WaitForExit(); Directory.Delete(m_strRoot, true); }
     }
