@@ -233,9 +233,9 @@ namespace ValdaLin
                     return false;
                 }
                 string strV = strValue.ToLower().Replace("value:", "");
-                // Reset on every Number line, so only the last line decides the caller ID type.
-                // Lines that are not CID therefore set it back to "None".
-                strCallerIDType = "None";
+                // "None" until a CID line sets the type; lines that are not CID keep it.
+                if (strCallerIDType.Length == 0)
+                    strCallerIDType = "None";
                 switch (strValueType)
                 {
                         // Dtmf

@@ -32,7 +32,7 @@ public class ValdaLinTests
         File.WriteAllText(Path.Combine(strRec, "day1", "a.wav"), "RIFF\nSTARTSAVE: 20240320120000\nStopSAVE: 20240320120130\nServer: " + strMachine + "\nCard: 1\nChannel: 2\nCid: 0912\nCidType: FSK\n"
             + "RingCount: 3\nDTMF: 5\nDiallednumbers: 021123t45p6\nSubscribers: 7\nStartSaveType: BYCID\nStopSaveType: BYHOOK\nCallType: INCOMMING\nRef: r1\nvoice");
         File.WriteAllText(Path.Combine(strRec, "b.wav"), "RIFF\n\n\n\nvoice\n21/3/2024 14:30:05|Info|FileName:c2|Server:x|Card:0x1A|Channel:3\n21/3/2024 14:30:05|Save|Status:start|By:OffHook|Sampling:8KHz_8Bit_Alaw_Mono\n"
-            + "21/3/2024 14:30:05|CallWindow|Status:start|CallType:Incoming_Call|x\n21/3/2024 14:30:07|Number|Type:FSK_CID|Value:0935\n21/3/2024 14:31:35|Save|Status:stop|By:OnHook|Sampling:8KHz_8Bit_Alaw_Mono\n5\nTelsa64\n");
+            + "21/3/2024 14:30:05|CallWindow|Status:start|CallType:Incoming_Call|x\n21/3/2024 14:30:07|Number|Type:FSK_CID|Value:0935\n21/3/2024 14:30:09|Number|Type:DTMF_Dial|Value:5\n21/3/2024 14:31:35|Save|Status:stop|By:OnHook|Sampling:8KHz_8Bit_Alaw_Mono\n6\nTelsa64\n");
         // A stop time that is no time of day fails the recording, which waits where it is.
         File.WriteAllText(Path.Combine(strRec, "d.wav"), "RIFF\nvoice\n21/3/2024 14:30:05|Info|FileName:d2|Server:x|Card:0x1A|Channel:3\n21/3/2024 14:30:05|Save|Status:start|By:OffHook|Sampling:8KHz_8Bit_Alaw_Mono\n"
             + "21/3/2024 24:00:00|Save|Status:stop|By:OnHook|Sampling:8KHz_8Bit_Alaw_Mono\n3\nTelsa64\n");
@@ -47,9 +47,10 @@ public class ValdaLinTests
             Assert.True(RecorderDb.WaitFor(() => m_Db.Scalar("select count(*) from sys.tables where name = 'OfflineCallInfo_140301'").ToString() == "1"
                 && m_Db.Scalar("select count(*) from OfflineCallInfo_140301").ToString() == "2", 60));
             Assert.Equal(strRec + "|1|1", string.Join("|", m_Db.Fill("select Path, Type, IsActive from OfflineRecordServerPath where Path <> '/'").Rows[0].ItemArray));
-            DataTable dt = m_Db.Fill("select FileName, StartSaveDatePersian, StartSaveTime, Duration, CallType, CallNumbers, CallerID, SaveType, IsProcessed from OfflineCallInfo_140301 order by FileName");
-            Assert.Equal("c2|14030102|143005|90|Incoming_Call||0935|1|-1", string.Join("|", dt.Rows[0].ItemArray));
-            Assert.Equal("r1|14030101|120000|90|Incoming_Call|021123 DTMF : 456|0912|1|-1", string.Join("|", dt.Rows[1].ItemArray));
+            DataTable dt = m_Db.Fill("select FileName, StartSaveDatePersian, StartSaveTime, Duration, CallType, CallNumbers, CallerID, SaveType, IsProcessed, CallerIDType from OfflineCallInfo_140301 order by FileName");
+            // The caller ID type stays that of the CID line when a dialled number follows it.
+            Assert.Equal("c2|14030102|143005|90|Incoming_Call|5|0935|1|-1|FSK_CID", string.Join("|", dt.Rows[0].ItemArray));
+            Assert.Equal("r1|14030101|120000|90|Incoming_Call|021123 DTMF : 456|0912|1|-1|FSK_CID", string.Join("|", dt.Rows[1].ItemArray));
             Assert.True(File.Exists(Path.Combine(strArch, "1403", "1403_01", "1403_01_02", strMachine, "Card 0x1a Channel 3", "c2.WAV")));
             Assert.True(File.Exists(Path.Combine(strArch, "1403", "1403_01", "1403_01_01", strMachine, "Card 0x1 Channel 2", "r1.WAV")));
             Assert.Equal(m_Db.Scalar("select TF_Id from OfflinePath where Path like '%Channel 2\\'").ToString(), m_Db.Scalar("select LocationID from OfflineCallInfo_140301 where FileName = 'r1'").ToString());
