@@ -241,7 +241,7 @@ namespace DCSearchEngine
                         }
                         else
                         {
-                            lSize -= lsig;
+                            lSize -= lPrevsig + 1;
                             lsig += lPrevsig + 1;
                         }
                     }
@@ -429,7 +429,7 @@ namespace DCSearchEngine
                         }
                         else
                         {
-                            lSize -= lsig;
+                            lSize -= lPrevsig + 1;
                             lsig += lPrevsig + 1;
                         }
 

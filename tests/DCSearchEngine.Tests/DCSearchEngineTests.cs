@@ -41,6 +41,10 @@ public class DCSearchEngineTests
         Assert.Equal(1, Engine().CompileData255(ref buf, buf.Length, ref r, ref dc));
         Assert.Equal(TCompileResult.crCompiledSuccessfully, r);
         Assert.Equal(Enumerable.Range(0x41, 56).Concat(Enumerable.Range(0x41, 8)).Select(x => (short)x), dc.Take(64));
+        // Frames found well into the buffer, after as much noise as data, are decoded the same.
+        buf = Enumerable.Repeat((byte)0x55, buf.Length).Concat(Dc2(3, true)).ToArray(); dc = new short[200];
+        Engine().CompileData255(ref buf, buf.Length, ref r, ref dc);
+        Assert.Equal(Enumerable.Range(0x41, 56).Concat(Enumerable.Range(0x41, 8)).Select(x => (short)x), dc.Take(64));
     }
 
     [Fact]
