@@ -309,13 +309,13 @@ namespace LanriLio
                                               new SqlParameter("@CardJumper", strCard.Trim()),
                                               new SqlParameter("@IndexNum", strIndex.Trim()),
                                               new SqlParameter("@DataName", strDataName.Trim()),
-                                              new SqlParameter("@DataValue", strDataValue.Trim()),
-                                              new SqlParameter("@DataValueName", strDataValueName.Trim()));
+                                              new SqlParameter("@DataValue", (strDataValue ?? "").Trim()),
+                                              new SqlParameter("@DataValueName", (strDataValueName ?? "").Trim()));
                             }
                             else
                             {
-                                // The update keeps the values untrimmed and maps null to an empty
-                                // string, while the insert trims them and would throw on null.
+                                // The update keeps the values untrimmed, while the insert trims
+                                // them; both map null to an empty string.
                                 string strUpdateExpress = " update [dbo].[tblHW64Config] " +
                                                               " set " +
                                                               " DataValue=@DataValue, DataValueName=@DataValueName " +

@@ -205,6 +205,9 @@ public class SqlTests : IDisposable
             var read = new List<CDataStructure>();
             Assert.True(c2.ReadFromXml("Gain", 5, 2, ref read));
             Assert.Equal("High", read.Single().m_strValueName);
+
+            Assert.True(c.WriteToXml("Note", 5, 2, new List<CDataStructure> { new CDataStructure("Text", null) }));
+            Assert.True(c.LoadXml2Sql());
         }
         finally { c.Close(); c2.Close(); }
     }
