@@ -412,9 +412,9 @@ namespace LanriLio
                 if (m_bIsReaded == false)
                     return false;
 
-                // Deletes the rows of every server in the table, not only this machine's rows.
-                string strClearSql = " delete from [dbo].[tblHW64Config] ";
-                return Execut(strClearSql);
+                // Deletes this machine's rows only, as the other queries read and write them.
+                string strClearSql = " delete from [dbo].[tblHW64Config] where RecorderServerPointer in (select TF_Id from [dbo].[OfflineRecordServers] where ServerName=@ServerName) ";
+                return Execut(strClearSql, new SqlParameter("@ServerName", System.Environment.MachineName));
             }
 
             /// <summary>

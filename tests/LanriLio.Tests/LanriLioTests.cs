@@ -186,7 +186,7 @@ public class SqlTests : IDisposable
                   "create table tblHW64Config (TF_Id int identity(1,1) primary key, RecorderServerPointer int, SubjectName nvarchar(100), CardJumper nvarchar(30), " +
                   "IndexNum nvarchar(10), DataName nvarchar(100), DataValue nvarchar(100), DataValueName nvarchar(100)); " +
                   "insert into OfflineRecordServers (TF_Id, ServerName) values (7, @Name); " +
-                  "insert into tblHW64Config (RecorderServerPointer, SubjectName, CardJumper, IndexNum, DataName, DataValue, DataValueName) values (7, 'Seed', '5', '3', 'Level', '1', '')", new SqlParameter("@Name", Environment.MachineName));
+                  "insert into tblHW64Config (RecorderServerPointer, SubjectName, CardJumper, IndexNum, DataName, DataValue, DataValueName) values (7, 'Seed', '5', '3', 'Level', '1', ''), (8, 'Other', '5', '3', 'Level', '2', '')", new SqlParameter("@Name", Environment.MachineName));
         File.Delete(CGeneral.GetTarget() + "Config\\THW64\\THW64MessageConfig.xml");
         var c = new CConfig();
         var c2 = new CConfig();
@@ -208,6 +208,8 @@ public class SqlTests : IDisposable
 
             Assert.True(c.WriteToXml("Note", 5, 2, new List<CDataStructure> { new CDataStructure("Text", null) }));
             Assert.True(c.LoadXml2Sql());
+            Assert.True(c.ClearSql());
+            Assert.Equal("Other", Query(cs, "select SubjectName from tblHW64Config").Rows.Cast<DataRow>().Single()[0]);
         }
         finally { c.Close(); c2.Close(); }
     }
