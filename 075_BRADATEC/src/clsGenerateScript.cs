@@ -1127,8 +1127,9 @@ namespace BRADATEC
             return dt.ToString();
         }
         /// <summary>
-        /// Returns the T-SQL type text for a column. Decimal and Numeric are always written as (18,
-        /// 0), whatever precision the source had. Length types use m_iMaximumLength, so 50 gives
+        /// Returns the T-SQL type text for a column. Decimal and Numeric take the column's precision
+        /// and scale, or (18, 0) when the model holds no precision, as a column described in the
+        /// framework does. Length types use m_iMaximumLength, so 50 gives
         /// nvarchar(50). An unknown name returns "", which leaves the column definition with no
         /// type.
         /// </summary>
@@ -1144,7 +1145,7 @@ namespace BRADATEC
                 case "DateTime": return @"datetime";    
                 case "DateTime2": return @"datetime2";    
                 case "DateTimeOffset": return @"datetimeoffset";    
-                case "Decimal": return @"decimal(18, 0)";    
+                case "Decimal": return dt.m_iNumericPrecision == 0 ? @"decimal(18, 0)" : @"decimal(" + dt.m_iNumericPrecision + ", " + dt.m_iNumericScale + ")";    
                 case "Float": return @"float";    
                 case "Geography": return @"geography";    
                 case "Geometry": return @"geometry";    
@@ -1154,7 +1155,7 @@ namespace BRADATEC
                 case "Money": return @"money";    
                 case "NChar": return @"nchar(" + dt.m_iMaximumLength + ")";    
                 case "NText": return @"ntext";    
-                case "Numeric": return @"numeric(18, 0)";    
+                case "Numeric": return dt.m_iNumericPrecision == 0 ? @"numeric(18, 0)" : @"numeric(" + dt.m_iNumericPrecision + ", " + dt.m_iNumericScale + ")";    
                 case "NVarChar": return @"nvarchar("+ dt.m_iMaximumLength +")";    
                 case "NVarCharMax": return @"nvarchar(MAX)";    
                 case "Real": return @"real";    
@@ -1178,7 +1179,7 @@ namespace BRADATEC
         }
         /// <summary>
         /// This is the SMO counterpart of GetSqlDataTypeScript_FromDS and follows the same rules.
-        /// It matches on the enum name, and Decimal and Numeric are fixed at (18, 0).
+        /// It matches on the enum name, and Decimal and Numeric take the column's precision and scale.
         /// </summary>
         public static string GetSqlDataTypeScript_FromSMO(DataType dt)
         {
@@ -1192,7 +1193,7 @@ namespace BRADATEC
                 case "DateTime": return @"datetime";    
                 case "DateTime2": return @"datetime2";    
                 case "DateTimeOffset": return @"datetimeoffset";    
-                case "Decimal": return @"decimal(18, 0)";    
+                case "Decimal": return @"decimal(" + dt.NumericPrecision + ", " + dt.NumericScale + ")";    
                 case "Float": return @"float";    
                 case "Geography": return @"geography";    
                 case "Geometry": return @"geometry";    
@@ -1202,7 +1203,7 @@ namespace BRADATEC
                 case "Money": return @"money";    
                 case "NChar": return @"nchar(" + dt.MaximumLength + ")";    
                 case "NText": return @"ntext";    
-                case "Numeric": return @"numeric(18, 0)";    
+                case "Numeric": return @"numeric(" + dt.NumericPrecision + ", " + dt.NumericScale + ")";    
                 case "NVarChar": return @"nvarchar("+dt.MaximumLength+")";    
                 case "NVarCharMax": return @"nvarchar(MAX)";    
                 case "Real": return @"real";    

@@ -90,4 +90,17 @@ public class BRADATECTests
         Assert.True(clsGeneralTools.FillDataTable(m_strConn, "select Amount from Price", ref dt, ref err), err);
         Assert.Equal(12.5m, Convert.ToDecimal(dt.Rows[0][0]));
     }
+
+    [Fact]
+    public void CreateTableScriptKeepsTheColumnsPrecisionAndScale()
+    {
+        string err = "";
+        clsTable t = new clsTable { m_strName = "Rate" };
+        t.m_arrColumn.Add(new clsColumn { m_strName = "Amount", m_structDataType = new clsColumn.structDataType("Decimal", 5, 9, 2) });
+        string strScript = clsGenerateScript.GenerateCreateTableScript_FromDS(t).Replace("GO" + Environment.NewLine, "");
+        Assert.True(clsGeneralTools.ExecuteCommand(m_strConn, strScript, ref err), err + strScript);
+        DataTable dt = new DataTable();
+        Assert.True(clsGeneralTools.FillDataTable(m_strConn, "select NUMERIC_PRECISION, NUMERIC_SCALE from INFORMATION_SCHEMA.COLUMNS where TABLE_NAME = 'Rate'", ref dt, ref err), err);
+        Assert.Equal("9,2", dt.Rows[0][0] + "," + dt.Rows[0][1]);
+    }
 }
